@@ -1,0 +1,184 @@
+Module EstimateCommands
+
+    Public Sub HighlightLabels(ByVal nKnd As Integer)
+        With MemoFormInstance
+            ' Each label turns red only for its own mode; mode 3 has no label, so all three are
+            ' cleared.
+            Select Case nKnd
+                Case 1 : .MarkerLabelA.BackColor = Color.Red
+                Case Else : .MarkerLabelA.BackColor = Color.Transparent
+            End Select
+            Select Case nKnd
+                Case 2 : .MarkerLabelB.BackColor = Color.Red
+                Case Else : .MarkerLabelB.BackColor = Color.Transparent
+            End Select
+            Select Case nKnd
+                Case 4 : .MarkerLabelD.BackColor = Color.Red
+                Case Else : .MarkerLabelD.BackColor = Color.Transparent
+            End Select
+        End With
+    End Sub
+
+    Public Sub RecalculateBuiltInCost(ByVal nKnd As Integer)
+        Dim qAbk As Boolean = False
+        Dim nRowSm As Integer = 0
+        Const nClmS As Integer = 15
+
+        Select Case nKnd
+
+            Case 1 '組込費付加再(f)計算
+                q0Msg = "組込費付加再計算を実行します。" & vbNewLine & vbNewLine & "よろしいですか？"
+                q0Ttl = "■ 組込費付加再計算 ■"
+                ' Any answer other than 1 cancels.
+                If zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Exit Sub
+                qAbk = False
+
+            Case 2 '組込費除去再(g)計算
+                q0Msg = "組込費除去再計算を実行します。" & vbNewLine & vbNewLine & "よろしいですか？"
+                q0Ttl = "■ 組込費除去再計算 ■"
+                If zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Exit Sub
+                ' Only mode 2 passes True, which removes the fee; modes 1 and 4 add it.
+                qAbk = True
+
+            Case 4 '単価・組込費一括削除
+                q0Msg = "単価・組込費一括削除を実行します。" & vbNewLine & vbNewLine & "よろしいですか？"
+                q0Ttl = "■ 単価・組込費一括削除 ■"
+                If zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Exit Sub
+                qAbk = False
+                With MemoFormInstance
+                    '単価(7)・組込費(他)の削除
+                    aXss_Cls(.SpreadGrid, 7, 1, 7, o1Max.nAamRowS, True)
+                    aXss_Cls(.SpreadGrid, nClmS, 1, nClmS, o1Max.nAamRowS, True)
+                End With
+
+            ' Mode 3 and unknown modes return without recalculating or changing the labels.
+            Case 3 : Exit Sub
+
+            Case Else : Exit Sub
+
+        End Select
+
+        aZzc_Msg(True, "　組込費処理中です・・・")
+        nRowSm = nZzc_AamExiRowS()
+        With MemoFormInstance.SpreadGrid
+            .SuspendLayout()
+            aZzc_Aam4CptX(1, nRowSm, False, qAbk)
+            aZzc_Aam5CptY(False)
+            .Focus()
+            .ResumeLayout()
+        End With
+
+        HighlightLabels(nKnd)
+        aZzc_Msg(False, "　しばらくお待ちください・・・")
+    End Sub
+
+    Public Sub LoadMasterRows()
+        '***************************************
+        '　商品マスター(x31)複数行呼出
+        '***************************************
+
+        Dim r As Integer
+        aZzc_Msg(True, "　しばらくお待ちください・・・")
+
+        '-------------------------------------------------
+        '　マスター準備
+        '-------------------------------------------------
+
+        '○マスター・選択の初期化
+        aZzc_IniMas()
+        With o1MasT
+            '　カテゴリー(同時)
+            If o1Max.nCtgS > 1 Then
+                '○選択の初期化
+                aZzc_IniSel()
+                With o1SelT
+                    .qKnd = "ctg"
+                    .qDsp = "カテゴリー"
+                    .nSel = o0App.nCtg
+                    OpenForm("sel1")
+                    ' Cancelling the selection skips the load; every jump to Finish happens before
+                    ' SuspendLayout, so layout is never left suspended.
+                    If Not .bEnt Then GoTo Finish
+                    o1MasT.nCtg = .nSel
+                    ' Saving to o0App.nCtg makes this choice the default the next time.
+                    o0App.nCtg = .nSel
+                End With
+            End If
+        End With
+
+        '-------------------------------------------------
+        '　マスター処理
+        '-------------------------------------------------
+
+        aZzc_Msg(True, "　しばらくお待ちください・・・")
+
+        '○マスタデータの呼出
+        With o1MasT
+            .nKnd = 3001
+            If Not bZzf_Lod("mas") Then GoTo Finish
+            If .nRowS = 0 Then
+                '該当マスタ無し
+                q0Msg = "マスター呼出する " & .qKnd & " のデータがありません。"
+                q0Ttl = "■ マスター呼出 ■"
+                n0Dmy = zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 10, True)
+                GoTo Finish
+            End If
+            OpenForm("x31m")
+            If Not .bEnt Then GoTo Finish
+            Dim nRowSm As Integer = nZzc_AamExiRowS()
+            Dim nActRowI As Integer = 0
+            With MemoFormInstance
+                ' ActiveRowIndex is zero-based; adding 1 gives the 1-based row number the grid
+                ' helpers take.
+                nActRowI = .SpreadGrid.ActiveSheet.ActiveRowIndex + 1 'アクティブ行
+                ' Reject when the used rows plus the new block exceed the row limit, or when the
+                ' block would run past it. Example: limit 100, active row 98, 5 rows gives
+                ' 98+5-1=102, so it is refused.
+                If nRowSm + o1MasT.nRowS > o1Max.nAamRowS _
+                Or nActRowI + o1MasT.nRowS - 1 > o1Max.nAamRowS Then
+                    '複数行呼出時の行数の場合
+                    q0Msg = "マスターデータ（行数：" & o1MasT.nRowS & "）を反映させると、最後の方の行が消失します。" _
+                            & vbNewLine & vbNewLine & "再度 指定してください。"
+                    q0Ttl = "■ 商品マスター複数行呼出 ■"
+                    n0Dmy = zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 10, True)
+                    GoTo Finish
+                End If
+                aZzc_Msg(True, "　しばらくお待ちください・・・")
+
+                .SuspendLayout()
+                aXss_RowEdt(.SpreadGrid, "ins", nActRowI, o1MasT.nRowS, Nothing)
+                ' The insert grows the sheet by nRowS; trimming back drops the rows pushed past
+                ' the end, which the check above keeps empty.
+                .SpreadGrid.ActiveSheet.RowCount -= o1MasT.nRowS 'シートの拡張前の最終行へ戻す
+                aXss_SetClp(.SpreadGrid, 3, nActRowI, 16, nActRowI + o1MasT.nRowS - 1, o1MasT.qClp, False, True)
+                ' nKnd is 3001 here, so this reads q1AamPrpA(1).
+                aXss_SetTxt(.SpreadGrid, 2, nActRowI, 2, nActRowI + o1MasT.nRowS - 1, q1AamPrpA(o1MasT.nKnd - 3000)) '判別名称
+            End With
+            With FileFormInstance
+                Dim nCtg As Integer = SpreadHelper.nXss_GetNum(.XssAaf1, 1, 15)
+                Dim nSet As Integer = SpreadHelper.nXss_GetNum(.XssAaf1, 1, 16)
+                aZzc_Aam2Prw(nCtg, nSet, False)
+            End With
+            ' Only the inserted rows are prepared and re-totalled, then the sheet totals are
+            ' recalculated.
+            For r = nActRowI To nActRowI + o1MasT.nRowS - 1
+                aZzc_Aam3Prp(r, r, False)
+            Next r
+            aZzc_Aam4CptX(nActRowI, nActRowI + o1MasT.nRowS - 1, False, False)
+            aZzc_Aam5CptY(False)
+
+            With MemoFormInstance
+                aXss_CelMve(.SpreadGrid, 3, nActRowI, True, False, False)
+                .ResumeLayout()
+                .Focus()
+            End With
+
+            ' The change flag is set only when rows were actually inserted.
+            b1Chg = True
+        End With
+
+Finish:
+        aZzc_Msg(False, "　しばらくお待ちください・・・")
+    End Sub
+
+End Module
