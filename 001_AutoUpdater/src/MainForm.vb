@@ -15,14 +15,14 @@ Public Class MainForm
         Dim qRet As String = ""
 
         'アプリケーションの二重起動をチェック
-        If zz421.b_Dev() = False Then
-            If zz421.b_AppOne("stt", z2AppId, z2FrmTtl, True) = False Then
+        If AppCommon.b_Dev() = False Then
+            If AppCommon.b_AppOne("stt", z2AppId, z2FrmTtl, True) = False Then
                 GoTo TPass
             End If
         End If
 
         'フォーム（非表示）設定
-        zz421.a_FrmHid(Me, True)
+        AppCommon.a_FrmHid(Me, True)
 
         '更新対象をレジストリからの取得
         Call aUpx_Reg(1, qRet)
@@ -43,7 +43,7 @@ Public Class MainForm
             GoTo TPass
         End If
         '更新ファイルの取得
-        If zz421.b_WebUpx(o1Cmd.qPth & o1Cmd.qUpx, o1Cmd.qVer, n2FilS, q2FilA) = bSts Then
+        If AppCommon.b_WebUpx(o1Cmd.qPth & o1Cmd.qUpx, o1Cmd.qVer, n2FilS, q2FilA) = bSts Then
             '指令：可動
             Call aUpx_Reg(2, "nec")
             'タイマー起動
@@ -59,8 +59,8 @@ Public Class MainForm
 
     TPass:
         'アプリケーションの二重起動をチェック
-        If zz421.b_Dev() = False Then
-            zz421.b0Dmy = zz421.b_AppOne("end", z2AppId, z2FrmTtl, True)
+        If AppCommon.b_Dev() = False Then
+            AppCommon.b0Dmy = AppCommon.b_AppOne("end", z2AppId, z2FrmTtl, True)
         End If
     End Sub
 
@@ -92,11 +92,11 @@ Public Class MainForm
         Dim bAlt As Boolean = False
 
         Try
-            Call zz421.a_SftCtlAlt(bShf, bCtl, bAlt)
+            Call AppCommon.a_SftCtlAlt(bShf, bCtl, bAlt)
             If bShf = True And bCtl = True And bAlt = True Then
-                zz421.q0Msg = "エラー内容(" & nErr.ToString & ")： " & qErr
-                zz421.q0Ttl = "■ 自動更新 ■"
-                MessageBox.Show(zz421.q0Msg, zz421.q0Ttl, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                AppCommon.q0Msg = "エラー内容(" & nErr.ToString & ")： " & qErr
+                AppCommon.q0Ttl = "■ 自動更新 ■"
+                MessageBox.Show(AppCommon.q0Msg, AppCommon.q0Ttl, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
         End Try
@@ -110,11 +110,11 @@ Public Class MainForm
 
         Select Case nKnd
             Case 2
-                zz421.b0Dmy = zz421.b_Reg(2, qIda, z2RegSec, z2RegKnd, qRetGet, 0, "")
+                AppCommon.b0Dmy = AppCommon.b_Reg(2, qIda, z2RegSec, z2RegKnd, qRetGet, 0, "")
             Case 4
-                zz421.b0Dmy = zz421.b_Reg(4, qIda, z2RegSec, z2RegKnd, "", 0, "")
+                AppCommon.b0Dmy = AppCommon.b_Reg(4, qIda, z2RegSec, z2RegKnd, "", 0, "")
             Case Else
-                If zz421.b_Reg(1, qIda, z2RegSec, z2RegKnd, qGet, 0, "") = bSts Then
+                If AppCommon.b_Reg(1, qIda, z2RegSec, z2RegKnd, qGet, 0, "") = bSts Then
                     qRetGet = qGet
                 Else
                     qRetGet = ""
@@ -141,10 +141,10 @@ Public Class MainForm
         'リフレッシュ
         Me.Refresh()
 
-        Call zz421.a_FrmCtr(Me, False)
+        Call AppCommon.a_FrmCtr(Me, False)
 
         '開始待機開始(s)
-        zz421.a_Sleep(z2TmeSpan)
+        AppCommon.a_Sleep(z2TmeSpan)
 
         'ラベル
         Me.StatusLabel.Text = o1Cmd.qNme & " 更新処理中です・・・" & vbCrLf &
@@ -155,17 +155,17 @@ Public Class MainForm
         Me.Refresh()
 
         '更新フォルダ
-        qFol = zz421.q_AppPth(True) & "temp\"
+        qFol = AppCommon.q_AppPth(True) & "temp\"
         '更新用フォルダの取得
         bRet = bUpx_UpdDwl(qFol, nRet, qRet)
         If (bRet) Then
             '開始待機開始(s)
-            zz421.a_Sleep(z2TmeSpan)
+            AppCommon.a_Sleep(z2TmeSpan)
 
             Try
                 'キーワード
-                qKey = qFol & " " & zz421.q_AppPth(True)
-                With Process.Start(zz421.q_AppPth(True) & z2ExeCpy, qKey)
+                qKey = qFol & " " & AppCommon.q_AppPth(True)
+                With Process.Start(AppCommon.q_AppPth(True) & z2ExeCpy, qKey)
                     .WaitForExit()
                     .Dispose()
                 End With
@@ -176,7 +176,7 @@ Public Class MainForm
         End If
 
         '開始待機開始(s)
-        zz421.a_Sleep(z2TmeSpan)
+        AppCommon.a_Sleep(z2TmeSpan)
 
         If bRet = bSts Then
             Me.StatusLabel.Text = "更新を終了しました。 " & vbCrLf &
@@ -195,21 +195,21 @@ Public Class MainForm
         End If
 
         '開始待機開始(s)
-        zz421.a_Sleep(z2TmeSpan)
+        AppCommon.a_Sleep(z2TmeSpan)
         'エラー内容
         Call aUpx_HidErrDsp(nRet, qRet)
 
         'フォルダ削除
-        zz421.b0Dmy = zz421.b_FolDel(qFol, 0, "")
+        AppCommon.b0Dmy = AppCommon.b_FolDel(qFol, 0, "")
 
         '開始待機開始(s)
-        zz421.a_Sleep(z2TmeSpan)
+        AppCommon.a_Sleep(z2TmeSpan)
         'エラー内容
         Call aUpx_HidErrDsp(nRet, qRet)
 
         '再起動
         Try
-            Process.Start(zz421.q_AppPth(True) & o1Cmd.qExe)
+            Process.Start(AppCommon.q_AppPth(True) & o1Cmd.qExe)
         Catch ex As Exception
         End Try
 
@@ -264,9 +264,9 @@ Public Class MainForm
         Dim qDwlDir As String = ""      'ダウンロード先
 
         '初期化（古いフォルダが残っていたら消す)
-        zz421.b0Dmy = zz421.b_FolDel(qFolTmp, 0, "")
+        AppCommon.b0Dmy = AppCommon.b_FolDel(qFolTmp, 0, "")
         'フォルダ生成
-        If zz421.b_FolMak(qFolTmp, nRetErr, qRetErr) = False Then
+        If AppCommon.b_FolMak(qFolTmp, nRetErr, qRetErr) = False Then
             Exit Function
         End If
 
@@ -282,7 +282,7 @@ Public Class MainForm
                 Exit Function
             End If
             'ダウンロード
-            If zz421.b_WebHttpDwl(qDwlSrc, qDwlDir, nRetErr, qRetErr) = False Then
+            If AppCommon.b_WebHttpDwl(qDwlSrc, qDwlDir, nRetErr, qRetErr) = False Then
                 Exit Function
             End If
         Next

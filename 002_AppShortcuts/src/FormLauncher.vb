@@ -138,13 +138,13 @@ Module FormLauncher
         ' read even when the setting is off. The prompt appears only when the setting is on and
         ' the PDF path is blank or holds only trailing spaces.
         If LocalSettings.o1Lcl.bMlxPdf = True And PdfOptionsFormInstance.TxtPdf1.Text.TrimEnd = "" Then
-            FormLayoutHelper.q0Msg = "現在の書類を（独自メーラーで）メール添付するため、PDF出力しますか？"
-            FormLayoutHelper.q0Ttl = "■ 独自メーラー ■"
+            AppCommon.q0Msg = "現在の書類を（独自メーラーで）メール添付するため、PDF出力しますか？"
+            AppCommon.q0Ttl = "■ 独自メーラー ■"
             ' Only a result of 1 starts the export. Any other answer skips it, and the mailer
             ' still opens below.
-            Select Case zz4msb.n_MsgBox(2, FormLayoutHelper.q0Msg, FormLayoutHelper.q0Ttl, 30, True)
+            Select Case zz4msb.n_MsgBox(2, AppCommon.q0Msg, AppCommon.q0Ttl, 30, True)
                 Case 1                                  'ＯＫ
-                    Call FormStyler.aZzc_IniPrn()       '変数初期化
+                    Call AppUtility.aZzc_IniPrn()       '変数初期化
                     ' Flow 13 must be set before "pra1" runs, because print selection routes on it
                     ' after its dialog closes. Unless the document kind is -1 or -2, flow 13 opens
                     ' the print form with one copy.
@@ -170,8 +170,8 @@ Module FormLauncher
         ' Routing happens only after the selection dialog has been disposed, so it depends on
         ' o1PrnT alone, not on the form. Document kinds -1 and -2 bypass the flow value entirely.
         Select Case o1PrnT.nKndDoc
-            Case -1 : Call FormStyler.aZzc_PrvAas()
-            Case -2 : Call FormStyler.aZzc_PrvAam()
+            Case -1 : Call AppUtility.aZzc_PrvAas()
+            Case -2 : Call AppUtility.aZzc_PrvAam()
             Case Else
                 With o1PrnT
                     Select Case .nKndFlw

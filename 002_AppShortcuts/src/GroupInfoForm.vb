@@ -14,7 +14,7 @@ Public Class GroupInfoForm
         '-------------------------------------------------------------------------------
 
         ' フォームをひとまず隠す
-        FormLayoutHelper.a_FrmHid(Me, True)
+        AppCommon.a_FrmHid(Me, True)
 
         ' グループ情報を表示する
         aGrj_Prp()
@@ -32,7 +32,7 @@ Public Class GroupInfoForm
 
         ' フォームの表示設定
         aPrj_SetCon()
-        FormLayoutHelper.a_FrmCtr(Me, False)
+        AppCommon.a_FrmCtr(Me, False)
         Me.Cursor = Cursors.Default
     End Sub
 
@@ -64,7 +64,7 @@ Public Class GroupInfoForm
         ' 戻り値　：なし
         '-------------------------------------------------------------------------------
 
-        FormStyler.aZzc_Hlp(Me, "grj1")
+        AppUtility.aZzc_Hlp(Me, "grj1")
     End Sub
 
     Private Sub XssGrj1_ColumnWidthChanged(ByVal sender As System.Object, ByVal e As FarPoint.Win.Spread.ColumnWidthChangedEventArgs) Handles GroupSpread.ColumnWidthChanged
@@ -88,10 +88,10 @@ Public Class GroupInfoForm
         Dim sErrHed As String = ""
 
         ' 実行してよいか
-        FormLayoutHelper.q0Msg = "グループ情報のファイル数を、厳密に調査します。" & vbCrLf & vbCrLf & "少し時間を要しますが、実行してよろしいですか？"
-        FormLayoutHelper.q0Ttl = "■ 厳密調査 ■"
+        AppCommon.q0Msg = "グループ情報のファイル数を、厳密に調査します。" & vbCrLf & vbCrLf & "少し時間を要しますが、実行してよろしいですか？"
+        AppCommon.q0Ttl = "■ 厳密調査 ■"
         ' The recount runs only when the dialog returns 1.
-        If My.Forms.zz4msb.n_MsgBox(2, FormLayoutHelper.q0Msg, FormLayoutHelper.q0Ttl, 30, True) = 1 Then
+        If My.Forms.zz4msb.n_MsgBox(2, AppCommon.q0Msg, AppCommon.q0Ttl, 30, True) = 1 Then
 
             ' グループ生成できれば、表示更新する
             Me.Cursor = Cursors.WaitCursor
@@ -118,17 +118,17 @@ Public Class GroupInfoForm
         Dim nWid As Integer = 0
 
         ' フォーム画面設定
-        FormStyler.aZzc_FrmSty(Me, StatusLabel, z2FrmTtl, z2FrmMsg)
+        AppUtility.aZzc_FrmSty(Me, StatusLabel, z2FrmTtl, z2FrmMsg)
 
         ' ツールチップを設定する
-        FormLayoutHelper.a_TolTip(HelpButton, "表示しているウインドウのヘルプを表示します", 500, 5000)
+        AppCommon.a_TolTip(HelpButton, "表示しているウインドウのヘルプを表示します", 500, 5000)
 
         ' 上部枠
         LblAllD.Text = ""
 
         ' 全体情報
         SpreadHelper.aXss_Ini(GroupSpread, 2, True, True, True, False, True, False, False, True, True)
-        FormStyler.aZzc_XssClr(GroupSpread, 1, 1)
+        AppUtility.aZzc_XssClr(GroupSpread, 1, 1)
         With GroupSpread
             ' The spread stays hidden until aPrj_SetCon has filled it.
             .Visible = False
@@ -139,10 +139,10 @@ Public Class GroupInfoForm
         SpreadHelper.aXss_RowAlternation(GroupSpread, Nothing, Nothing)
 
         ' Exact recount is offered only when nPrdKnd is 1.
-        BtnDtl1.Enabled = (FormLayoutHelper.o0App.nPrdKnd = 1)
+        BtnDtl1.Enabled = (AppCommon.o0App.nPrdKnd = 1)
 
         ' 画面サイズを設定する
-        FormLayoutHelper.a_ScreenSiz(1, nWid, nHei)
+        AppCommon.a_ScreenSiz(1, nWid, nHei)
         Me.MinimumSize = New Size(z2FrmMinWid, z2FrmMinHei)         ' フォーム下限
         ' The form takes 95% of the screen height, for example 1000 becomes 950. Windows Forms
         ' raises anything below the 600 minimum set above.
@@ -162,10 +162,10 @@ Public Class GroupInfoForm
         Dim sCnt As String = ""
 
         ' 表示書式
-        Dim sFmt1 As String = "/" & FormLayoutHelper.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, FormStyler.o1Max.nAasRowS)                                 ' 1行当たり
+        Dim sFmt1 As String = "/" & AppCommon.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, AppUtility.o1Max.nAasRowS)                                 ' 1行当たり
         ' The overall limit is the per-group limit times the group count. For example, 500 rows
         ' per group and 20 groups gives a denominator of 10000.
-        Dim sFmt2 As String = "/" & FormLayoutHelper.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, FormStyler.o1Max.nAasRowS * FormStyler.o1Max.nGrpS)      ' 全体
+        Dim sFmt2 As String = "/" & AppCommon.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, AppUtility.o1Max.nAasRowS * AppUtility.o1Max.nGrpS)      ' 全体
 
         ' 全体のカウント数を表示する
         With GroupSpread
@@ -174,23 +174,23 @@ Public Class GroupInfoForm
             With .ActiveSheet
                 ' The row count must be set to the group count before filling, so that every index
                 ' from 0 to nGrpS - 1 exists.
-                .RowCount = FormStyler.o1Max.nGrpS
+                .RowCount = AppUtility.o1Max.nGrpS
 
                 ' グループ数だけ繰り返し
-                For nRow = 1 To FormStyler.o1Max.nGrpS
+                For nRow = 1 To AppUtility.o1Max.nGrpS
                     ' Groups are numbered from 1 in o0GrpA, but sheet rows start at 0. Column 2
                     ' holds the name and column 3 holds the count.
-                    .SetValue(nRow - 1, 2, FormLayoutHelper.o0GrpA(nRow).qGrp)
+                    .SetValue(nRow - 1, 2, AppCommon.o0GrpA(nRow).qGrp)
 
                     ' 現在開いているグループは、対象レコード数を利用する
-                    If nRow = FormLayoutHelper.o0App.nGrpNow Then
+                    If nRow = AppCommon.o0App.nGrpNow Then
                         ' The group currently open is counted from the rows on the summary screen,
                         ' not from its stored count, so the figure matches what that screen shows.
                         nFilS = FormLauncher.SummaryFormInstance.XssAas1.ActiveSheet.RowCount      ' 画面項目数（ヘッダ除く）
                     Else
-                        nFilS = FormLayoutHelper.o0GrpA(nRow).nFilS                                 ' 内部設定のレコード数
+                        nFilS = AppCommon.o0GrpA(nRow).nFilS                                 ' 内部設定のレコード数
                     End If
-                    sCnt = FormLayoutHelper.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, nFilS) & sFmt1
+                    sCnt = AppCommon.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, nFilS) & sFmt1
                     .SetValue(nRow - 1, 3, sCnt)
 
                     ' レコードが一件も無い場合は、網掛けにする
@@ -206,6 +206,6 @@ Public Class GroupInfoForm
         End With
 
         ' 全体集計を表示
-        LblAllD.Text = FormLayoutHelper.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, nAll) & sFmt2
+        LblAllD.Text = AppCommon.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, nAll) & sFmt2
     End Sub
 End Class

@@ -15,7 +15,7 @@ Public Class GroupManagementForm
         Me.Focus()
         ' -1 saves and stays open if the save fails, 0 cancels the close, and any other result
         ' closes without saving.
-        Select Case MessageBoxHelper.n_UnloadCnf(b2Chg, "保存")
+        Select Case zz4msb.n_UnloadCnf(b2Chg, "保存")
             Case -1
                 If bGrp_Sve() = False Then
                     e.Cancel = True
@@ -33,13 +33,13 @@ Public Class GroupManagementForm
 
         ' Keep b0Evt off until Shown has filled the grid, so oDataModel_Changed does not count the
         ' loaded values as unsaved edits.
-        FormLayoutHelper.b0Evt = False
+        AppCommon.b0Evt = False
 
         ' Assigning the WithEvents field is what hooks oDataModel_Changed to this sheet's data
         ' model.
         oDataModel = DirectCast(GroupSpread.ActiveSheet.Models.Data, FarPoint.Win.Spread.Model.DefaultSheetDataModel)
 
-        FormLayoutHelper.a_FrmHid(Me, True)
+        AppCommon.a_FrmHid(Me, True)
         aGrp_Prp()
 
     End Sub
@@ -48,12 +48,12 @@ Public Class GroupManagementForm
 
         aGrp_SetCon()
 
-        FormLayoutHelper.a_FrmCtr(Me, False)
+        AppCommon.a_FrmCtr(Me, False)
 
         SpreadHelper.aXss_CelMve(GroupSpread, 3, 1, True, False, False)
 
         Me.Cursor = Cursors.Default
-        FormLayoutHelper.b0Evt = True
+        AppCommon.b0Evt = True
 
     End Sub
 #End Region
@@ -66,7 +66,7 @@ Public Class GroupManagementForm
     Private Sub BtnSve1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnSve1.Click
 
         ' The result is not needed here, because bGrp_Sve clears b2Chg itself on success.
-        FormLayoutHelper.b0Dmy = bGrp_Sve()
+        AppCommon.b0Dmy = bGrp_Sve()
 
     End Sub
 #End Region
@@ -112,22 +112,22 @@ Public Class GroupManagementForm
         Dim nDsk_Hei As Integer = 0
         Dim nDsk_Wid As Integer = 0
 
-        FormStyler.aZzc_FrmSty(Me, StatusLabel, z2FrmTtl, z2FrmMsg)
+        AppUtility.aZzc_FrmSty(Me, StatusLabel, z2FrmTtl, z2FrmMsg)
 
         SpreadHelper.aXss_Ini(GroupSpread, 1, True, True, True, False, True, False, False, True, True)
-        FormStyler.aZzc_XssClr(GroupSpread, 1, 1)
+        AppUtility.aZzc_XssClr(GroupSpread, 1, 1)
         With GroupSpread
 
             .Dock = DockStyle.Fill
             .BorderStyle = BorderStyle.Fixed3D
             ' One row per group, so the loops in aGrp_SetCon and aGrp_SetDat cover every row.
-            .ActiveSheet.RowCount = FormStyler.o1Max.nGrpS
+            .ActiveSheet.RowCount = AppUtility.o1Max.nGrpS
             SpreadHelper.aXss_FmtTxt(GroupSpread, 3, -1, True, 60, False, "", False)
             SpreadHelper.aXss_RowAlternation(GroupSpread, AppFlow.o1ClrEdt1, AppFlow.o1ClrEdt2)
 
         End With
 
-        FormLayoutHelper.a_ScreenSiz(1, nDsk_Wid, nDsk_Hei)
+        AppCommon.a_ScreenSiz(1, nDsk_Wid, nDsk_Hei)
 
         Me.MinimumSize = New Size(z2FrmMinWid, z2FrmMinHei)   ' フォームの最小サイズ
         ' 95% of the screen height, for example 1080 gives 1026. A result under 600 is raised to
@@ -146,12 +146,12 @@ Public Class GroupManagementForm
 
             With .ActiveSheet
                 ' o0GrpA is 1-based and the grid is 0-based, so group 1 goes to row 0.
-                For nGrp = 1 To FormStyler.o1Max.nGrpS
-                    .SetValue(nGrp - 1, 0, FormLayoutHelper.o0GrpA(nGrp).nCla)
-                    .SetValue(nGrp - 1, 1, FormLayoutHelper.o0GrpA(nGrp).qCla)
-                    .SetValue(nGrp - 1, 2, FormLayoutHelper.o0GrpA(nGrp).qGrp)
-                    .SetValue(nGrp - 1, 3, FormLayoutHelper.o0GrpA(nGrp).nFilS)
-                    .SetValue(nGrp - 1, 4, FormLayoutHelper.o0GrpA(nGrp).qExt)
+                For nGrp = 1 To AppUtility.o1Max.nGrpS
+                    .SetValue(nGrp - 1, 0, AppCommon.o0GrpA(nGrp).nCla)
+                    .SetValue(nGrp - 1, 1, AppCommon.o0GrpA(nGrp).qCla)
+                    .SetValue(nGrp - 1, 2, AppCommon.o0GrpA(nGrp).qGrp)
+                    .SetValue(nGrp - 1, 3, AppCommon.o0GrpA(nGrp).nFilS)
+                    .SetValue(nGrp - 1, 4, AppCommon.o0GrpA(nGrp).qExt)
                 Next nGrp
             End With
 
@@ -167,15 +167,15 @@ Public Class GroupManagementForm
             .SuspendLayout()
 
             With .ActiveSheet
-                For nGrp = 1 To FormStyler.o1Max.nGrpS
+                For nGrp = 1 To AppUtility.o1Max.nGrpS
 
                     ' An empty cell converts to 0 for the Integer fields and Nothing for the
                     ' String fields.
-                    FormLayoutHelper.o0GrpA(nGrp).nCla = CType(.GetValue(nGrp - 1, 0), Integer)
-                    FormLayoutHelper.o0GrpA(nGrp).qCla = CType(.GetValue(nGrp - 1, 1), String)
-                    FormLayoutHelper.o0GrpA(nGrp).qGrp = CType(.GetValue(nGrp - 1, 2), String)
-                    FormLayoutHelper.o0GrpA(nGrp).nFilS = CType(.GetValue(nGrp - 1, 3), Integer)
-                    FormLayoutHelper.o0GrpA(nGrp).qExt = CType(.GetValue(nGrp - 1, 4), String)
+                    AppCommon.o0GrpA(nGrp).nCla = CType(.GetValue(nGrp - 1, 0), Integer)
+                    AppCommon.o0GrpA(nGrp).qCla = CType(.GetValue(nGrp - 1, 1), String)
+                    AppCommon.o0GrpA(nGrp).qGrp = CType(.GetValue(nGrp - 1, 2), String)
+                    AppCommon.o0GrpA(nGrp).nFilS = CType(.GetValue(nGrp - 1, 3), Integer)
+                    AppCommon.o0GrpA(nGrp).qExt = CType(.GetValue(nGrp - 1, 4), String)
 
                 Next nGrp
             End With
@@ -193,13 +193,13 @@ Public Class GroupManagementForm
 
         ' Success is only an empty return; on failure b2Chg stays True, so closing asks again.
         ' o0GrpA has already been overwritten by then.
-        If FormStyler.qZzc_GrpSveLod("sve", 0, 0, nFun, qMsg) = "" Then
+        If AppUtility.qZzc_GrpSveLod("sve", 0, 0, nFun, qMsg) = "" Then
 
             b2Chg = False
             If LocalSettings.o1Ini.bDiaFin Then
-                FormLayoutHelper.q0Msg = "保存しました。"
-                FormLayoutHelper.q0Ttl = "■ グループ管理保存 ■"
-                FormLayoutHelper.n0Dmy = MessageBoxHelper.n_MsgBox(1, FormLayoutHelper.q0Msg, FormLayoutHelper.q0Ttl, 10, True)
+                AppCommon.q0Msg = "保存しました。"
+                AppCommon.q0Ttl = "■ グループ管理保存 ■"
+                AppCommon.n0Dmy = zz4msb.n_MsgBox(1, AppCommon.q0Msg, AppCommon.q0Ttl, 10, True)
             End If
 
             bGrp_Sve = True
@@ -217,7 +217,7 @@ Public Class GroupManagementForm
     Private Sub oDataModel_Changed(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.Model.SheetDataModelEventArgs) Handles oDataModel.Changed
 
         ' Only counts changes after loading has finished.
-        If FormLayoutHelper.b0Evt = True Then
+        If AppCommon.b0Evt = True Then
             b2Chg = True
             SpreadHelper.aXss_DelCpyPst(GroupSpread)
         End If

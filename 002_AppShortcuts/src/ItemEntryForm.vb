@@ -87,7 +87,7 @@ Public Class ItemEntryForm
 
         ' Setup in aAam_Prp changes the data model, and oDataModel_Changed ignores changes while
         ' this flag is False, so loading the form does not mark the estimate as changed.
-        FormLayoutHelper.b0Evt = False
+        AppCommon.b0Evt = False
 
         ' The model is captured before aAam_Prp so that its Changed events reach
         ' oDataModel_Changed, which ignores them until Shown.
@@ -96,7 +96,7 @@ Public Class ItemEntryForm
         '---------- (1)
         aAam_Prp()
         aAam_Edi()
-        FormStyler.aZzc_AamHedFmt(1, True)
+        AppUtility.aZzc_AamHedFmt(1, True)
 
     End Sub
 
@@ -118,7 +118,7 @@ Public Class ItemEntryForm
 
         ' Only from here on do edits to the data model set b1Chg; the flag stays False from Load
         ' until the form is first shown.
-        FormLayoutHelper.b0Evt = True
+        AppCommon.b0Evt = True
 
     End Sub
 
@@ -392,7 +392,7 @@ Public Class ItemEntryForm
         End Select
 
         '---------- (2)
-        FormStyler.aZzc_Mas(SpreadGrid, nFun, nCol, nRow, 0)
+        AppUtility.aZzc_Mas(SpreadGrid, nFun, nCol, nRow, 0)
 
     End Sub
 
@@ -414,7 +414,7 @@ Public Class ItemEntryForm
 
         ' The x31 variant also recalculates on columns 15 and 16. Every other variant uses columns
         ' 5, 7, 10 and 16.
-        Select Case FormLayoutHelper.o0App.qCst
+        Select Case AppCommon.o0App.qCst
 
             Case "x31"
                 Select Case nCol
@@ -424,8 +424,8 @@ Public Class ItemEntryForm
                             ' SuspendLayout and ResumeLayout bracket both recalculation calls, so
                             ' the grid lays out once for the row and total updates.
                             .SuspendLayout()
-                            FormStyler.aZzc_Aam4CptX(nRow, nRow, False, False)
-                            FormStyler.aZzc_Aam5CptY(False)
+                            AppUtility.aZzc_Aam4CptX(nRow, nRow, False, False)
+                            AppUtility.aZzc_Aam5CptY(False)
                             .ResumeLayout()
                         End With
                 End Select
@@ -435,8 +435,8 @@ Public Class ItemEntryForm
                         '---------- (1)
                         With SpreadGrid
                             .SuspendLayout()
-                            FormStyler.aZzc_Aam4CptX(nRow, nRow, False, False)
-                            FormStyler.aZzc_Aam5CptY(False)
+                            AppUtility.aZzc_Aam4CptX(nRow, nRow, False, False)
+                            AppUtility.aZzc_Aam5CptY(False)
                             .ResumeLayout()
                         End With
                 End Select
@@ -444,7 +444,7 @@ Public Class ItemEntryForm
 
         ' This check is separate from the one above, so an x32 change can trigger both the
         ' recalculation and the quantity re-total.
-        Select Case FormLayoutHelper.o0App.qCst
+        Select Case AppCommon.o0App.qCst
             Case "x32"
                 '---------- (2)
                 If nCol = 3 Then
@@ -476,7 +476,7 @@ Public Class ItemEntryForm
         With SpreadGrid.ActiveSheet
 
             '---------- (1)
-            If Not FormStyler.o1Fnc.bSuuS Then
+            If Not AppUtility.o1Fnc.bSuuS Then
                 ' The loop counter is one-based, so columns 9 and 10 (数量予備 and 単位予備) are the ones
                 ' hidden.
                 For nCol = 10 To 11
@@ -485,10 +485,10 @@ Public Class ItemEntryForm
             End If
 
             '---------- (2)
-            .Columns(12).Visible = FormStyler.o1Fnc.bTax
+            .Columns(12).Visible = AppUtility.o1Fnc.bTax
 
             '---------- (3)
-            If Not FormStyler.o1Fnc.bCost Then
+            If Not AppUtility.o1Fnc.bCost Then
                 ' The loop counter is one-based, so columns 14 to 19 (標準価格 through 粗利率) are the
                 ' ones hidden.
                 For nCol = 15 To 20
@@ -518,7 +518,7 @@ Public Class ItemEntryForm
                  Not LocalSettings.o1Ini.bChkAamTab, LocalSettings.o1Ini.bChkAamEnt, True, False, False, True, True)
 
         '---------- (2), (3)
-        FormStyler.aZzc_XssClr(SpreadGrid, 1, 1)
+        AppUtility.aZzc_XssClr(SpreadGrid, 1, 1)
 
         With SpreadGrid
 
@@ -530,7 +530,7 @@ Public Class ItemEntryForm
                 .FrozenColumnCount = 2
 
                 ' This row count replaces the designer's 5 rows.
-                .RowCount = FormStyler.o1Max.nAamRowS
+                .RowCount = AppUtility.o1Max.nAamRowS
 
             End With
 
@@ -560,7 +560,7 @@ Public Class ItemEntryForm
         ' Column widths 1 to 25 are applied from local settings after the formats above are set.
         SpreadHelper.aXss_ColWidFil(SpreadGrid, 1, 25, LocalSettings.o1Lcl.qClpAamCW)
 
-        Select Case FormLayoutHelper.o0App.qCst
+        Select Case AppCommon.o0App.qCst
 
             ' Only x31 shows the bottom panel and its buttons. The designer leaves them hidden, so
             ' other variants never show them.
@@ -614,7 +614,7 @@ Public Class ItemEntryForm
 
         ' Model changes made before Shown, such as the row count and formats set in Load, are
         ' ignored here.
-        If FormLayoutHelper.b0Evt = False Then Exit Sub
+        If AppCommon.b0Evt = False Then Exit Sub
 
         AppFlow.b1Chg = True
         SpreadHelper.aXss_DelCpyPst(SpreadGrid)

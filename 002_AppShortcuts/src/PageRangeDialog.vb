@@ -21,7 +21,7 @@ Public Class PageRangeDialog
         '*******************************************************************************/
         PrintSettings.o1PrnT.bX31Pge = False
         '本ウインドウを非表示にする
-        FormLayoutHelper.a_FrmHid(Me, True)
+        AppCommon.a_FrmHid(Me, True)
 
         'フォームのプロパティ表示値をセット
         aX31_Prp()
@@ -32,7 +32,7 @@ Public Class PageRangeDialog
         'フォームの表示
         aX31_SetCon()
         '位置指定
-        FormLayoutHelper.a_FrmCtr(Me, False)
+        AppCommon.a_FrmCtr(Me, False)
         'フォーカス
         Me.NumPge1.Focus()
         'カーソルを元に戻す
@@ -59,7 +59,7 @@ Public Class PageRangeDialog
     Private Sub aX31_Prp()
         'フォームのプロパティ表示値をセット
         '   2014/04/04
-        FormStyler.aZzc_FrmSty(Me, Me.StatusLabel, z2FrmTtl, z2FrmMsg)
+        AppUtility.aZzc_FrmSty(Me, Me.StatusLabel, z2FrmTtl, z2FrmMsg)
         ' Set after styling, so this title stands whatever the styling set.
         Me.Text = z2FrmTtl
     End Sub

@@ -21,7 +21,7 @@ Public Class ShortcutGuideForm
 
     Private Sub ShortcutGuideForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' The form stays hidden while properties are set here. Centering and focus wait for Shown.
-        Call FormLayoutHelper.a_FrmHid(Me, True)       'フォームを不可視とする
+        Call AppCommon.a_FrmHid(Me, True)       'フォームを不可視とする
         '-------------------プロパティ設定
         Call g2rj_Prp()
 
@@ -29,7 +29,7 @@ Public Class ShortcutGuideForm
 
     Private Sub ShortcutGuideForm_Shown(sender As Object, e As System.EventArgs) Handles MyBase.Shown
 
-        Call FormLayoutHelper.a_FrmCtr(Me, False)      'フォームを画面中央に表示
+        Call AppCommon.a_FrmCtr(Me, False)      'フォームを画面中央に表示
 
         ' Focus is set in Shown, because a control that is not yet visible cannot take focus.
         BtnClo1.Focus()
@@ -57,7 +57,7 @@ Public Class ShortcutGuideForm
 
         ' The help key "sht1" matches the form Name set in the designer. Keep both in step if
         ' either is renamed.
-        Call FormStyler.aZzc_Hlp(Me, "sht1")      'ヘルプ表示
+        Call AppUtility.aZzc_Hlp(Me, "sht1")      'ヘルプ表示
 
     End Sub
 
@@ -71,13 +71,13 @@ Public Class ShortcutGuideForm
     Private Sub g2rj_Prp()
 
         '---------------------フォームタイトル
-        Call FormStyler.aZzc_FrmSty(Me, StatusLabel, mFrmTtl, mFrmMsg)
+        Call AppUtility.aZzc_FrmSty(Me, StatusLabel, mFrmTtl, mFrmMsg)
         '--------------------見出しツールチップ
-        Call FormLayoutHelper.a_TolTip(HelpButton, "表示しているウインドウのヘルプを表示します", 500, 5000)
+        Call AppCommon.a_TolTip(HelpButton, "表示しているウインドウのヘルプを表示します", 500, 5000)
         '--------------------スプレッド初期化
         Call SpreadHelper.aXss_Ini(SpreadGrid, 2, True, True, True, False, False, False, False, True, True)
         '--------------------スプレッドクリア
-        Call FormStyler.aZzc_XssClr(SpreadGrid, 1, 1)
+        Call AppUtility.aZzc_XssClr(SpreadGrid, 1, 1)
 
     End Sub
 #End Region

@@ -1,0 +1,108 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class MessageForm
+    Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.PnlTop1 = New System.Windows.Forms.Panel()
+        Me.BtnOk1 = New System.Windows.Forms.Button()
+        Me.BtnCan1 = New System.Windows.Forms.Button()
+        Me.StaStr1 = New System.Windows.Forms.StatusStrip()
+        Me.StatusLabel = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.TxtMes1 = New System.Windows.Forms.TextBox()
+        Me.PnlTop1.SuspendLayout()
+        Me.StaStr1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'PnlTop1
+        '
+        Me.PnlTop1.Controls.Add(Me.BtnOk1)
+        Me.PnlTop1.Controls.Add(Me.BtnCan1)
+        Me.PnlTop1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PnlTop1.Name = "PnlTop1"
+        Me.PnlTop1.Size = New System.Drawing.Size(480, 56)
+        Me.PnlTop1.TabIndex = 10
+        '
+        'BtnOk1
+        '
+        Me.BtnOk1.Location = New System.Drawing.Point(8, 8)
+        Me.BtnOk1.Name = "BtnOk1"
+        Me.BtnOk1.Size = New System.Drawing.Size(88, 39)
+        Me.BtnOk1.TabIndex = 50
+        Me.BtnOk1.Text = "決定"
+        Me.BtnOk1.UseVisualStyleBackColor = True
+        '
+        'BtnCan1
+        '
+        Me.BtnCan1.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BtnCan1.Location = New System.Drawing.Point(112, 8)
+        Me.BtnCan1.Name = "BtnCan1"
+        Me.BtnCan1.Size = New System.Drawing.Size(88, 39)
+        Me.BtnCan1.TabIndex = 51
+        Me.BtnCan1.Text = "取消"
+        Me.BtnCan1.UseVisualStyleBackColor = True
+        '
+        'StaStr1
+        '
+        Me.StaStr1.BackColor = System.Drawing.Color.Navy
+        Me.StaStr1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StatusLabel})
+        Me.StaStr1.Name = "StaStr1"
+        Me.StaStr1.SizingGrip = False
+        Me.StaStr1.TabIndex = 11
+        '
+        'StatusLabel
+        '
+        Me.StatusLabel.ForeColor = System.Drawing.Color.White
+        Me.StatusLabel.Name = "StatusLabel"
+        Me.StatusLabel.Text = "　"
+        '
+        'TxtMes1
+        '
+        Me.TxtMes1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TxtMes1.Multiline = True
+        Me.TxtMes1.Name = "TxtMes1"
+        Me.TxtMes1.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.TxtMes1.TabIndex = 0
+        '
+        'MessageForm
+        '
+        Me.CancelButton = Me.BtnCan1
+        Me.ClientSize = New System.Drawing.Size(480, 360)
+        Me.Controls.Add(Me.TxtMes1)
+        Me.Controls.Add(Me.StaStr1)
+        Me.Controls.Add(Me.PnlTop1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "MessageForm"
+        Me.ShowInTaskbar = False
+        Me.PnlTop1.ResumeLayout(False)
+        Me.StaStr1.ResumeLayout(False)
+        Me.StaStr1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents PnlTop1 As Panel
+    Friend WithEvents BtnOk1 As Button
+    Friend WithEvents BtnCan1 As Button
+    Friend WithEvents StaStr1 As StatusStrip
+    Friend WithEvents StatusLabel As ToolStripStatusLabel
+    Friend WithEvents TxtMes1 As TextBox
+End Class
