@@ -12,6 +12,46 @@ Public Module TestEnv
 		Return q
 	End Function
 
+	Public ReadOnly StubDir As String = BinDir & "../stubs/"
+
+	' 一時のプログラムフォルダ：bin の写しと、代替サーバーへ向ける UrlMap を足した Tests.exe.config
+	Public Function NewPrg() As String
+		Dim q As String = NewDir()
+		For Each qFil As String In IO.Directory.GetFiles(BinDir)
+			IO.File.Copy(qFil, q & IO.Path.GetFileName(qFil))
+		Next
+		IO.Directory.CreateDirectory(q & "home")
+		Dim oCfg As XDocument = XDocument.Load(q & "Tests.exe.config")
+		oCfg.Root.Add(XDocument.Load(StubDir & "VendorServer/mib8.exe.config").Root.Element("appSettings"))
+		oCfg.Save(q & "Tests.exe.config")
+		Return q
+	End Function
+
+	' 見積番８をシナリオ（クラス.メソッド）付きで子プロセスとして動かし、終わるまで待って記録を返す
+	Public Function RunApp(ByVal qPrg As String, ByVal qScn As String, Optional ByVal nSec As Integer = 120) As String()
+		Dim p As Process = StartApp(qPrg, qScn)
+		If Not p.WaitForExit(nSec * 1000) Then p.Kill()
+		Return IO.File.ReadAllLines(qPrg & "drive.log")
+	End Function
+
+	Public Function StartApp(ByVal qPrg As String, ByVal qScn As String) As Process
+		Dim o As New ProcessStartInfo("mono", """" & qPrg & "Tests.exe"" " & qScn & " """ & qPrg & "drive.log""") With {.UseShellExecute = False}
+		o.EnvironmentVariables("MONO_IOMAP") = "all"
+		o.EnvironmentVariables("HOME") = qPrg & "home"
+		o.EnvironmentVariables("TMPDIR") = qPrg & "home"
+		o.EnvironmentVariables("XDG_OPEN_LOG") = qPrg & "xdg.log"
+		o.EnvironmentVariables("PATH") = StubDir & ":" & Environment.GetEnvironmentVariable("PATH")
+		Return Process.Start(o)
+	End Function
+
+	' 子プロセスのレジストリ値（なければ ""）
+	Public Function Reg(ByVal qPrg As String, ByVal qSec As String, ByVal qKey As String) As String
+		Dim qFil As String = qPrg & "home/.mono/registry/CurrentUser/software/vb and vba program settings/mib8/" & qSec & "/values.xml"
+		If Not IO.File.Exists(qFil) Then Return ""
+		Dim oVal As XElement = XDocument.Load(qFil).Root.Elements("value").FirstOrDefault(Function(x) x.@name = qKey)
+		Return If(oVal Is Nothing, "", oVal.Value)
+	End Function
+
 	Public Function RunMono(ByVal qExe As String, ByVal qArg As String) As Process
 		Dim o As New ProcessStartInfo("mono", """" & qExe & """ " & qArg) With {.UseShellExecute = False}
 		o.EnvironmentVariables("MONO_IOMAP") = "all"

@@ -156,7 +156,12 @@ Module AppUtility
 	'　ページ・フォルダ・文書を開く（開けなければエラー表示）
 	Private Function bPrc_Stt(ByVal qTgt As String) As Boolean
 		Try
-			Process.Start(qTgt)
+			If Environment.OSVersion.Platform = PlatformID.Unix Then
+				'Mono は既定の開き方（xdg-open）を起動できないため、直接呼ぶ（引数の \ と " は逃がす）
+				Process.Start("xdg-open", """" & qTgt.Replace("\", "\\").Replace("""", "\""") & """")
+			Else
+				Process.Start(qTgt)
+			End If
 			Return True
 		Catch ex As Exception
 			q0Msg = "次の内容を開くことができませんでした。" & vbCrLf & vbCrLf & qTgt & vbCrLf & vbCrLf & "エラー内容： " & ex.Message
