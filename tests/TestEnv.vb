@@ -13,6 +13,8 @@ Public Module TestEnv
 	End Function
 
 	Public ReadOnly StubDir As String = BinDir & "../stubs/"
+	' 代替サーバーのポート（HTTP, FTP, SMTP）：環境変数 TEST_PORTS で変えられる
+	Public ReadOnly PortA() As String = If(Environment.GetEnvironmentVariable("TEST_PORTS"), "18180,18121,18125").Split(","c)
 
 	' 一時のプログラムフォルダ：bin の写しと、代替サーバーへ向ける UrlMap を足した Tests.exe.config
 	Public Function NewPrg() As String
@@ -24,6 +26,7 @@ Public Module TestEnv
 		Dim oCfg As XDocument = XDocument.Load(q & "Tests.exe.config")
 		oCfg.Root.Add(XDocument.Load(StubDir & "VendorServer/mib8.exe.config").Root.Element("appSettings"))
 		oCfg.Save(q & "Tests.exe.config")
+		IO.File.WriteAllText(q & "Tests.exe.config", IO.File.ReadAllText(q & "Tests.exe.config").Replace(":18080/", ":" & PortA(0) & "/").Replace(":18021/", ":" & PortA(1) & "/").Replace(":18025", ":" & PortA(2)))
 		Return q
 	End Function
 
@@ -60,7 +63,7 @@ Public Module TestEnv
 
 	' 代替サーバー（VendorServer）を root で起動し、ready を待つ
 	Public Function StartServer(ByVal qRoot As String) As Process
-		Dim o As New ProcessStartInfo("mono", """" & BinDir & "VendorServer.exe"" """ & qRoot & """ 18180 18121 18125") With {
+		Dim o As New ProcessStartInfo("mono", """" & BinDir & "VendorServer.exe"" """ & qRoot & """ " & String.Join(" ", PortA)) With {
 			.UseShellExecute = False, .RedirectStandardOutput = True}
 		Dim p As Process = Process.Start(o)
 		Dim q As String

@@ -21,7 +21,7 @@ Public Class UpdaterTests
 		IO.File.WriteAllText(qPrg & "mib8.exe", "#!/bin/sh" & vbLf & "echo ok > """ & qPrg & "started""" & vbLf)
 		Process.Start("chmod", "+x " & qPrg & "mib8.exe").WaitForExit()
 		SaveSetting("mib8", "zzz", "upx", "")
-		Return RunMono(qPrg & "AutoUpdater.exe", "<stt> mib8 8.0.2.07 mib8.exe mib8 http://127.0.0.1:18180/upd/ mib8.upx <end>")
+		Return RunMono(qPrg & "AutoUpdater.exe", "<stt> mib8 8.0.2.07 mib8.exe mib8 http://127.0.0.1:" & PortA(0) & "/upd/ mib8.upx <end>")
 	End Function
 
 	Private Function Run(ByVal qLst As String, ByVal qCmd As String) As Process
