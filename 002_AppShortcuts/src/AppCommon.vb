@@ -205,6 +205,7 @@ Module AppCommon
 	'　フォルダ作成（あれば何もしない）
 	'-------------------------------------------------------------------------------
 	Public Function b_FolMak(ByVal qFol As String, Optional ByRef nRetErr As Integer = 0, Optional ByRef qRetErr As String = "") As Boolean
+		qFol = qFol.Replace("\"c, IO.Path.DirectorySeparatorChar)         'Mono は「C:\…」等の「\」を変換しないため、この OS の区切りにそろえる
 		Try
 			If Not IO.Directory.Exists(qFol) Then IO.Directory.CreateDirectory(qFol)
 			Return True
@@ -218,6 +219,7 @@ Module AppCommon
 	'　フォルダ削除（中身ごと、なければ何もしない）
 	'-------------------------------------------------------------------------------
 	Public Function b_FolDel(ByVal qFol As String, Optional ByRef nRetErr As Integer = 0, Optional ByRef qRetErr As String = "") As Boolean
+		qFol = qFol.Replace("\"c, IO.Path.DirectorySeparatorChar)         '作る時（b_FolMak）・展開する時と同じ綴りで消す
 		Try
 			If IO.Directory.Exists(qFol) Then IO.Directory.Delete(qFol, True)
 			Return True
