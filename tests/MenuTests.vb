@@ -1,14 +1,12 @@
-Option Strict Off
 Imports Xunit
 Imports App.Shortcuts
+Imports AC = App.Shortcuts.AppCommon
 
 ' 初期メニュー（issue 6）：ローカルスタートから開く初期メニューの仕事（M1～M8）と、その土台の規則
 Public Class MenuTests
 	Private ReadOnly qPrg As String = NewPrg()
 
-	'@------------------------------------------------------------------------------
-	'　手順の部品
-	'-------------------------------------------------------------------------------
+	' ■ 手順の部品
 	' ローカルスタート（起動画面の開発用パネルは隠れているだけなので直接押す）：はい ハイパ、いいえ ライト
 	Private Shared Function LclStt(ByVal bHyp As Boolean, ByVal ParamArray oStp() As Func(Of Boolean)) As List(Of Func(Of Boolean))
 		Return Steps({Act("LaunchForm", Sub(f) Driver.Click(f, "BtnSttL")), Press("zz4msb", If(bHyp, "BtnYes1", "BtnNo1"))}.Concat(oStp).ToArray())
@@ -25,11 +23,11 @@ Public Class MenuTests
 	' フォルダ選択（Mono の FolderBrowserDialog）：利用者と同じく木でフォルダを選んで OK（木がたどれるのはホームの下）
 	Private Shared Function Pick(ByVal oFol As Func(Of String)) As Func(Of Boolean)
 		Return Act("Browse For Folder", Sub(f)
-											Dim oTre As TreeView = Driver.Controls(f).OfType(Of TreeView)().First()
-											oTre.GetType().GetProperty("SelectedPath").SetValue(oTre, oFol())
-											Driver.Log("pick " & If(oTre.SelectedNode Is Nothing, "-", oTre.SelectedNode.FullPath))
-											Driver.Click(f, "OK")
-										End Sub)
+					Dim oTre As TreeView = Driver.Controls(f).OfType(Of TreeView)().First()
+					oTre.GetType().GetProperty("SelectedPath").SetValue(oTre, oFol())
+					Driver.Log("pick " & If(oTre.SelectedNode Is Nothing, "-", oTre.SelectedNode.FullPath))
+					Driver.Click(f, "OK")
+				End Sub)
 	End Function
 
 	Private Shared Function Pick(ByVal qSub As String) As Func(Of Boolean)
@@ -39,32 +37,30 @@ Public Class MenuTests
 	' 入力画面（PasswordDialog・旧製品情報）に書いて OK
 	Private Shared Function Enter(ByVal qFrm As String, ByVal ParamArray qTxt() As String) As Func(Of Boolean)
 		Return Act(qFrm, Sub(f)
-							 For n As Integer = 0 To qTxt.Length - 2 Step 2 : Driver.Ctl(f, qTxt(n)).Text = qTxt(n + 1) : Next
-							 Driver.Click(f, "BtnOk1")
-						 End Sub)
+					For n As Integer = 0 To qTxt.Length - 2 Step 2 : Driver.Ctl(f, qTxt(n)).Text = qTxt(n + 1) : Next
+					Driver.Click(f, "BtnOk1")
+				End Sub)
 	End Function
 
 	' 利用者と同じく、前の表示が終わるまで待つ
 	Private Shared Function Wait(ByVal nSec As Integer) As Func(Of Boolean)
 		Dim oEnd As Date = Nothing
 		Return Function()
-				   If oEnd = Nothing Then oEnd = Now.AddSeconds(nSec)
-				   Return Now > oEnd
-			   End Function
+				If oEnd = Nothing Then oEnd = Now.AddSeconds(nSec)
+				Return Now > oEnd
+			End Function
 	End Function
 
-	'@------------------------------------------------------------------------------
-	'　準備と確認の部品
-	'-------------------------------------------------------------------------------
+	' ■ 準備と確認の部品
 	' 子プロセスのレジストリに値（AppFlow.aZza_RegSet と同じ符号化）
 	Private Shared Sub RegSet(ByVal ParamArray qKv() As String)
 		For n As Integer = 0 To qKv.Length - 2 Step 2
-			SaveSetting("mib8", "app", qKv(n), App.Shortcuts.AppCommon.q_PwdEnc(2, qKv(n + 1), False))
+			SaveSetting("mib8", "app", qKv(n), AC.q_PwdEnc(2, qKv(n + 1), False))
 		Next
 	End Sub
 
 	Private Shared Function RegDec(ByVal qPrg As String, ByVal qKey As String) As String
-		Return App.Shortcuts.AppCommon.q_PwdDec(2, Reg(qPrg, "app", qKey), False)
+		Return AC.q_PwdDec(2, Reg(qPrg, "app", qKey), False)
 	End Function
 
 	' データフォルダ（date）に今の版のデータファイル（グループ 1 まで）
@@ -80,7 +76,7 @@ Public Class MenuTests
 			oCon.Open()
 			For Each q As String In qSqlA
 				Using oCmd As IDbCommand = oCon.CreateCommand()
-					oCmd.CommandText = q : oRet = oCmd.ExecuteScalar()
+				oCmd.CommandText = q : oRet = oCmd.ExecuteScalar()
 				End Using
 			Next
 		End Using
@@ -103,38 +99,36 @@ Public Class MenuTests
 		Return qLog.Any(Function(q) q.Contains(qTxt))
 	End Function
 
-	'@------------------------------------------------------------------------------
-	'　M1 稼働・グループ選択・グループ管理
-	'-------------------------------------------------------------------------------
+	' ■ M1 稼働・グループ選択・グループ管理
 	Private Shared Function GrpCel(ByVal f As Form) As DataGridViewCell
-		Return Driver.Controls(Driver.Ctl(f, "GroupSpread")).OfType(Of DataGridView)().First()(2, 1)       'グループ 2 の名称
+		Return Driver.Controls(Driver.Ctl(f, "GroupSpread")).OfType(Of DataGridView)().First()(2, 1)  'グループ 2 の名称
 	End Function
 
 	Public Shared Function Groups1() As List(Of Func(Of Boolean))
-		RegSet("sbs", "1", "knd", "1", "edi", "lit", "nbx", "T001")             '有料ライト（グループ 20）
+		RegSet("sbs", "1", "knd", "1", "edi", "lit", "nbx", "T001")  '有料ライト（グループ 20）
 		Return LclStt(False, Menu("BtnGrx1"),
-					  Act("GroupManagementForm", Sub(f)
-													 GrpCel(f).Value = "営業二課"
-													 f.Close()
-												 End Sub), Ok("BtnCan1"),                 '変更あり：［キャンセル］で留まる
-					  Act("GroupManagementForm", Sub(f) f.Close()), Ok("BtnYes1"), Ok(),    '［はい］で保存して閉じる
-					  Menu("BtnGrp1"), Act("SelectGroupForm", Sub(f)
-																  CType(Driver.Ctl(f, "LstSel1"), ListBox).SelectedIndex = 1
-																  Driver.Click(f, "BtnOk1")
-															  End Sub),
-					  Act("MainMenuForm", Sub(f)
-											  Driver.Log("label " & Driver.Ctl(f, "PreviousGroupLabel").Text)
-											  Driver.Click(f, "BtnStt1")
-										  End Sub), Ok(), Act("MainForm", Sub(f) f.Close()), Ok("BtnCan1"))
+				Act("GroupManagementForm", Sub(f)
+					GrpCel(f).Value = "営業二課"
+					f.Close()
+				End Sub), Ok("BtnCan1"),  '変更あり：［キャンセル］で留まる
+				Act("GroupManagementForm", Sub(f) f.Close()), Ok("BtnYes1"), Ok(),  '［はい］で保存して閉じる
+				Menu("BtnGrp1"), Act("SelectGroupForm", Sub(f)
+					CType(Driver.Ctl(f, "LstSel1"), ListBox).SelectedIndex = 1
+					Driver.Click(f, "BtnOk1")
+				End Sub),
+				Act("MainMenuForm", Sub(f)
+					Driver.Log("label " & Driver.Ctl(f, "PreviousGroupLabel").Text)
+					Driver.Click(f, "BtnStt1")
+				End Sub), Ok(), Act("MainForm", Sub(f) f.Close()), Ok("BtnCan1"))
 	End Function
 
 	Public Shared Function Groups2() As List(Of Func(Of Boolean))
 		Return LclStt(False, Menu("BtnGrx1"),
-					  Act("GroupManagementForm", Sub(f)
-													 Driver.Log("name " & CStr(GrpCel(f).Value))
-													 GrpCel(f).Value = "破棄"
-													 f.Close()
-												 End Sub), Ok("BtnNo1"), Menu("BtnEnd1"))     '［いいえ］は保存せずに閉じる
+				Act("GroupManagementForm", Sub(f)
+					Driver.Log("name " & CStr(GrpCel(f).Value))
+					GrpCel(f).Value = "破棄"
+					f.Close()
+				End Sub), Ok("BtnNo1"), Menu("BtnEnd1"))  '［いいえ］は保存せずに閉じる
 	End Function
 
 	<Fact>
@@ -153,18 +147,16 @@ Public Class MenuTests
 		End Try
 	End Sub
 
-	'@------------------------------------------------------------------------------
-	'　M2 バックアップ・リストア
-	'-------------------------------------------------------------------------------
+	' ■ M2 バックアップ・リストア
 	Public Shared Function BackupRestore() As List(Of Func(Of Boolean))
 		DatFill()
 		IO.Directory.CreateDirectory(BinDir & "home/bak")
 		Return LclStt(True, Menu("BtnBak1"), Ok(), Pick("bak"), Ok(),
-					  Act("MainMenuForm", Sub(f)
-											  IO.File.Delete(BinDir & "date/mib8x001.mdb")
-											  Driver.Click(f, "BtnRes1")
-										  End Sub), Ok(), Pick("bak"), Ok(),             'ファイルのないフォルダ：再指定
-					  Pick(Function() IO.Directory.GetDirectories(BinDir & "home/bak")(0)), Ok())
+				Act("MainMenuForm", Sub(f)
+					IO.File.Delete(BinDir & "date/mib8x001.mdb")
+					Driver.Click(f, "BtnRes1")
+				End Sub), Ok(), Pick("bak"), Ok(),  'ファイルのないフォルダ：再指定
+				Pick(Function() IO.Directory.GetDirectories(BinDir & "home/bak")(0)), Ok())
 	End Function
 
 	<Fact>
@@ -195,7 +187,7 @@ Public Class MenuTests
 	Public Sub M2_Backup_RefusesTargetWithTooLittleRoom()
 		Dim qUsb As String = qPrg & "home/usb"
 		IO.Directory.CreateDirectory(qUsb)
-		Dim p As Process = Process.Start("mount", "-t tmpfs -o size=4k /dev/mib8usb " & qUsb)    'Mono は /dev/ 名のものだけをドライブとする
+		Dim p As Process = Process.Start("mount", "-t tmpfs -o size=4k /dev/mib8usb " & qUsb)  'Mono は /dev/ 名のものだけをドライブとする
 		p.WaitForExit()
 		Assert.True(p.ExitCode = 0, "a small filesystem is needed (mount, as root)")
 		Try
@@ -207,9 +199,7 @@ Public Class MenuTests
 		End Try
 	End Sub
 
-	'@------------------------------------------------------------------------------
-	'　M3 コンバージョン
-	'-------------------------------------------------------------------------------
+	' ■ M3 コンバージョン
 	' 旧版 nVer のファイル（グループ情報 .grp、データ 000・001）をフォルダに作る：bZip はパスワード zip で
 	Private Shared Sub OldFiles(ByVal qFol As String, ByVal nVer As Integer, ByVal qGrp As String, ByVal bZip As Boolean)
 		Dim qTmp As String = NewDir()
@@ -218,10 +208,10 @@ Public Class MenuTests
 			Dim qFil As String = qTmp & "mib" & nVer & "x" & If(qNme = "", ".grp", qNme & ".mdb")
 			Select Case qNme
 				Case "" : Sql(qFil, "CREATE TABLE TblGrp (Grp INTEGER PRIMARY KEY, Cla INTEGER, Cod TEXT, Nme TEXT, FilS INTEGER, Ext TEXT)",
-							  "INSERT INTO TblGrp VALUES (1, 0, '', '" & qGrp & "', 3, '')")
+					"INSERT INTO TblGrp VALUES (1, 0, '', '" & qGrp & "', 3, '')")
 				Case "000" : Sql(qFil, "CREATE TABLE TblIni (Nme TEXT PRIMARY KEY, Val TEXT)", "INSERT INTO TblIni VALUES ('qOld', '" & qGrp & "')")
 				Case Else : Sql(qFil, "CREATE TABLE TblAax (Ank INTEGER PRIMARY KEY, Aas TEXT, Aaf TEXT, Aao TEXT, Aam TEXT, Aar TEXT)",
-								"INSERT INTO TblAax VALUES (7, '" & qGrp & "', '', '', '', '')")
+					"INSERT INTO TblAax VALUES (7, '" & qGrp & "', '', '', '', '')")
 			End Select
 			If bZip Then
 				Using oZip As New Ionic.Zip.ZipFile With {.Password = "mib" & nVer & "pwd"}
@@ -236,17 +226,17 @@ Public Class MenuTests
 
 	Public Shared Function Conv() As List(Of Func(Of Boolean))
 		IO.Directory.CreateDirectory(BinDir & "home/empty")
-		OldFiles(BinDir & "home/old/", 6, "六", False)             'v6 の .mdb と v7 の zip：v7 を取る
+		OldFiles(BinDir & "home/old/", 6, "六", False)  'v6 の .mdb と v7 の zip：v7 を取る
 		OldFiles(BinDir & "home/old/", 7, "七", True)
 		Return LclStt(True, Act("MainMenuForm", Sub(f)
-													App.Shortcuts.AppCommon.o0App.nPrdKnd = 2             'スカイ製品の初期メニュー
-													Driver.Click(f, "ConvertButton")
-												End Sub), Ok(), Enter("■ 旧製品情報 ■", "TxtSko1", "12345", "TxtSko2", "pw", "TxtSko3", "old@example.jp"),
-					  Ok("BtnCan1"),                                                     'リファレンスは断られる：再試行しない
-					  Act("MainMenuForm", Sub(f)
-											  App.Shortcuts.AppCommon.o0App.nPrdKnd = 1
-											  Driver.Click(f, "ConvertButton")
-										  End Sub), Ok(), Pick("empty"), Ok(), Pick("old"), Ok(), Ok())
+					AC.o0App.nPrdKnd = 2  'スカイ製品の初期メニュー
+					Driver.Click(f, "ConvertButton")
+				End Sub), Ok(), Enter("■ 旧製品情報 ■", "TxtSko1", "12345", "TxtSko2", "pw", "TxtSko3", "old@example.jp"),
+				Ok("BtnCan1"),  'リファレンスは断られる：再試行しない
+				Act("MainMenuForm", Sub(f)
+					AC.o0App.nPrdKnd = 1
+					Driver.Click(f, "ConvertButton")
+				End Sub), Ok(), Pick("empty"), Ok(), Pick("old"), Ok(), Ok())
 	End Function
 
 	<Fact>
@@ -263,7 +253,7 @@ Public Class MenuTests
 		Assert.Equal("七", Sql(qPrg & "date/mib8xgrp.mdb", "SELECT Nme FROM TblGrp WHERE Grp = 1"))
 		Assert.Equal("七", Sql(qPrg & "date/mib8x000.mdb", "SELECT Val FROM TblIni WHERE Nme = 'qOld'"))
 		Assert.Equal("七", Sql(qPrg & "date/mib8x001.mdb", "SELECT Aas FROM TblAax WHERE Ank = 7"))
-		Assert.DoesNotContain(IO.Directory.GetDirectories(qPrg, "*", IO.SearchOption.AllDirectories), Function(q) q.Contains("ProgramWxTmp"))   '展開先は片付ける
+		Assert.DoesNotContain(IO.Directory.GetDirectories(qPrg, "*", IO.SearchOption.AllDirectories), Function(q) q.Contains("ProgramWxTmp"))  '展開先は片付ける
 	End Sub
 
 	' 同じ版の .mdb と zip があれば .mdb を取る
@@ -279,9 +269,7 @@ Public Class MenuTests
 		Assert.Equal("MDB", Sql(qPrg & "date/mib8xgrp.mdb", "SELECT Nme FROM TblGrp WHERE Grp = 1"))
 	End Sub
 
-	'@------------------------------------------------------------------------------
-	'　M4 データフォルダー設定・データ補充
-	'-------------------------------------------------------------------------------
+	' ■ M4 データフォルダー設定・データ補充
 	Public Shared Function FillData() As List(Of Func(Of Boolean))
 		IO.Directory.CreateDirectory(BinDir & "date")
 		Sql(BinDir & "date/mib8x000.mdb", "CREATE TABLE Mark (V TEXT)", "INSERT INTO Mark VALUES ('keep')")
@@ -289,19 +277,19 @@ Public Class MenuTests
 	End Function
 
 	Public Shared Function SetFolder() As List(Of Func(Of Boolean))
-		RegSet("ist", "2")                                                     'マルチインストール（2 台）
+		RegSet("ist", "2")  'マルチインストール（2 台）
 		IO.Directory.CreateDirectory(BinDir & "home/shared")
 		Return LclStt(True, Act("MainMenuForm", Sub(f)
-													Driver.Log("enabled " & Driver.Ctl(f, "BtnDat1").Enabled)
-													Driver.Click(f, "BtnDat1")
-												End Sub), Ok(), Pick("shared"), Ok())
+					Driver.Log("enabled " & Driver.Ctl(f, "BtnDat1").Enabled)
+					Driver.Click(f, "BtnDat1")
+				End Sub), Ok(), Pick("shared"), Ok())
 	End Function
 
 	<Fact>
 	Public Sub M4_DataFillKeepsExistingAndDataFolderSet()
 		Dim qLog() As String = RunApp(qPrg, "MenuTests.FillData", 60)
 		Assert.True(Has(qLog, "msg データ補充を完了しました"), String.Join(vbLf, qLog))
-		Assert.Equal("keep", Sql(qPrg & "date/mib8x000.mdb", "SELECT V FROM Mark"))                '既存のファイルはそのまま
+		Assert.Equal("keep", Sql(qPrg & "date/mib8x000.mdb", "SELECT V FROM Mark"))  '既存のファイルはそのまま
 		Assert.Equal(0L, Sql(qPrg & "date/mib8x000.mdb", "SELECT COUNT(*) FROM sqlite_master WHERE name = 'TblIni'"))
 		Assert.Equal("TblGrp", Sql(qPrg & "date/mib8xgrp.mdb", "SELECT name FROM sqlite_master"))
 		Assert.Equal("TblAax", Sql(qPrg & "date/mib8xtpl.mdb", "SELECT name FROM sqlite_master"))
@@ -313,21 +301,19 @@ Public Class MenuTests
 		Assert.Equal(qPrg & "home/shared/", RegDec(qPrg, "fol"))
 	End Sub
 
-	'@------------------------------------------------------------------------------
-	'　M5 エバー排他クリア・排他クリア
-	'-------------------------------------------------------------------------------
+	' ■ M5 エバー排他クリア・排他クリア
 	Public Shared Function ExcClear() As List(Of Func(Of Boolean))
 		RegSet("nbx", "T001", "mal", "user@example.jp")
 		IO.Directory.CreateDirectory(BinDir & "date")
 		IO.File.WriteAllText(BinDir & "date/mib8xexc.dat", "1" & vbTab & "OTHERPC" & vbTab & "2026/01/01 09:00:00" & vbCrLf)
 		Return Steps(Act("LaunchForm", Sub(f)
-										   AppUtility.o1Fnc.bCstExcEvr = True                  'エバー排他管理のある製品
-										   Driver.Click(f, "BtnSttL")
-									   End Sub), Ok("BtnYes1"),
-					 Act("MainMenuForm", Sub(f)
-											 Driver.Log("shown " & Driver.Ctl(f, "BtnExcE").Visible)
-											 Driver.Click(f, "BtnExcE")
-										 End Sub), Ok(), Ok(), Menu("BtnExcS"), Ok(), Ok(), Menu("BtnEnd1"))
+					AppUtility.o1Fnc.bCstExcEvr = True  'エバー排他管理のある製品
+					Driver.Click(f, "BtnSttL")
+				End Sub), Ok("BtnYes1"),
+				Act("MainMenuForm", Sub(f)
+					Driver.Log("shown " & Driver.Ctl(f, "BtnExcE").Visible)
+					Driver.Click(f, "BtnExcE")
+				End Sub), Ok(), Ok(), Menu("BtnExcS"), Ok(), Ok(), Menu("BtnEnd1"))
 	End Function
 
 	<Fact>
@@ -351,9 +337,7 @@ Public Class MenuTests
 		End Try
 	End Sub
 
-	'@------------------------------------------------------------------------------
-	'　M6 ライセンス情報・ライセンス削除
-	'-------------------------------------------------------------------------------
+	' ■ M6 ライセンス情報・ライセンス削除
 	Public Shared Function Licence() As List(Of Func(Of Boolean))
 		RegSet("sbs", "1", "knd", "1", "edi", "lit", "nbx", "T001", "app", "見積番８ ライトエディション", "lmt", "20991231")
 		Return LclStt(False, Menu("BtnInf1"), Ok(), Menu("BtnLix1"), Ok(), Ok())
@@ -361,9 +345,9 @@ Public Class MenuTests
 
 	Public Shared Function AfterLicence() As List(Of Func(Of Boolean))
 		Return Steps(Act("LaunchForm", Sub(f)
-										   Driver.Log("sbs " & App.Shortcuts.AppCommon.o0App.nPrdSbs & " edi " & App.Shortcuts.AppCommon.o0App.qEdi & " nbx " & App.Shortcuts.AppCommon.o0App.qNbx)
-										   Driver.Click(f, "BtnEnd1")
-									   End Sub))
+					Driver.Log("sbs " & AC.o0App.nPrdSbs & " edi " & AC.o0App.qEdi & " nbx " & AC.o0App.qNbx)
+					Driver.Click(f, "BtnEnd1")
+				End Sub))
 	End Function
 
 	<Fact>
@@ -376,13 +360,11 @@ Public Class MenuTests
 		Assert.Contains("sbs 0 edi  nbx ", qLog)
 	End Sub
 
-	'@------------------------------------------------------------------------------
-	'　M7 共有伝言・バージョン情報
-	'-------------------------------------------------------------------------------
+	' ■ M7 共有伝言・バージョン情報
 	Public Shared Function Message() As List(Of Func(Of Boolean))
 		RegSet("nbx", "T001")
 		Return LclStt(True, Menu("BtnMes1"), Enter("MessageForm", "TxtMes1", "明日は休業です"),
-					  Menu("BtnVer1"), Press("VersionForm", "BtnCan1"), Menu("BtnEnd1"))
+				Menu("BtnVer1"), Press("VersionForm", "BtnCan1"), Menu("BtnEnd1"))
 	End Function
 
 	<Fact>
@@ -403,19 +385,17 @@ Public Class MenuTests
 		End Try
 	End Sub
 
-	'@------------------------------------------------------------------------------
-	'　M8 データベース最適化・パスワード変更
-	'-------------------------------------------------------------------------------
+	' ■ M8 データベース最適化・パスワード変更
 	Public Shared Function PakPwd() As List(Of Func(Of Boolean))
 		DatFill()
 		Sql(BinDir & "date/mib8x001.mdb", "INSERT INTO TblAax (Ank, Aas) VALUES (1, 'keep')", "CREATE TABLE Big (B BLOB)",
 			"INSERT INTO Big VALUES (zeroblob(300000))", "DROP TABLE Big")
 		RegSet("nbx", "T001")
-		SaveSetting("mib8", "app", "pwd", App.Shortcuts.AppCommon.q_PwdEnc(2, App.Shortcuts.AppCommon.q_PwdEnc(1, "secret", False), False))
+		SaveSetting("mib8", "app", "pwd", AC.q_PwdEnc(2, AC.q_PwdEnc(1, "secret", False), False))
 		Return LclStt(True, Menu("BtnPak1"), Ok(), Ok(),
-					  Menu("ChangePasswordButton"), Enter("PasswordDialog", "TxtPwd1", "wrong"), Ok(), Wait(4),
-					  Menu("ChangePasswordButton"), Enter("PasswordDialog", "TxtPwd1", "secret"), Enter("PasswordDialog", "TxtPwd1", "newpw"),
-					  Enter("PasswordDialog", "TxtPwd1", "newpw"), Ok(), Menu("BtnEnd1"))
+				Menu("ChangePasswordButton"), Enter("PasswordDialog", "TxtPwd1", "wrong"), Ok(), Wait(4),
+				Menu("ChangePasswordButton"), Enter("PasswordDialog", "TxtPwd1", "secret"), Enter("PasswordDialog", "TxtPwd1", "newpw"),
+				Enter("PasswordDialog", "TxtPwd1", "newpw"), Ok(), Menu("BtnEnd1"))
 	End Function
 
 	<Fact>
@@ -425,7 +405,7 @@ Public Class MenuTests
 			Dim qLog() As String = RunApp(qPrg, "MenuTests.PakPwd", 90)
 			Assert.True(Has(qLog, "msg データベース最適化を終了しました"), String.Join(vbLf, qLog))
 			Assert.True(Has(qLog, "msg パスワードが異なります"))
-			Assert.True(Has(qLog, "msg クラウド接続で、エラー"))                               'アカウントは代替サーバーが断る
+			Assert.True(Has(qLog, "msg クラウド接続で、エラー"))  'アカウントは代替サーバーが断る
 		Finally
 			oSvr.Kill()
 		End Try
@@ -433,13 +413,11 @@ Public Class MenuTests
 		Assert.Equal("keep", Sql(qPrg & "date/mib8x001.mdb", "SELECT Aas FROM TblAax WHERE Ank = 1"))
 	End Sub
 
-	'@------------------------------------------------------------------------------
-	'　規則：ファイル名、グループ情報の保存・読込
-	'-------------------------------------------------------------------------------
+	' ■ 規則：ファイル名、グループ情報の保存・読込
 	<Fact>
 	Public Sub Rule_FileNames()
 		Dim qNme() As String = {AppUtility.qZzc_FilNme("bas", 0), AppUtility.qZzc_FilNme("bas", 12), AppUtility.qZzc_FilNme("bas", -1),
-								AppUtility.qZzc_FilNme("bas", -2), AppUtility.qZzc_FilNme("mdx", 12), AppUtility.qZzc_FilNme("etc", -11), AppUtility.qZzc_FilNme("etc", -21)}
+				AppUtility.qZzc_FilNme("bas", -2), AppUtility.qZzc_FilNme("mdx", 12), AppUtility.qZzc_FilNme("etc", -11), AppUtility.qZzc_FilNme("etc", -21)}
 		Assert.Equal("mib8x000.mdb", qNme(0))
 		Assert.Equal("mib8x012.mdb", qNme(1))
 		Assert.Equal("mib8x012.mdx", qNme(4))
@@ -449,21 +427,21 @@ Public Class MenuTests
 
 	<Fact>
 	Public Sub Rule_GroupSaveLoadRoundTrip()
-		With App.Shortcuts.AppCommon.o0App
+		With AC.o0App
 			.nPrdSbs = 1 : .nPrdKnd = 1 : .qFolDatE = qPrg & "grp"
 		End With
 		AppUtility.o1Max.nGrpS = 3
-		ReDim App.Shortcuts.AppCommon.o0GrpA(3)
-		Assert.NotEqual("", AppUtility.qZzc_GrpSveLod("lod", 0, 0))                       'ファイルがなければエラー
-		App.Shortcuts.AppCommon.o0GrpA(3).qGrp = "三課"
-		App.Shortcuts.AppCommon.o0GrpA(3).qCla = "C3"
+		ReDim AC.o0GrpA(3)
+		Assert.NotEqual("", AppUtility.qZzc_GrpSveLod("lod", 0, 0))  'ファイルがなければエラー
+		AC.o0GrpA(3).qGrp = "三課"
+		AC.o0GrpA(3).qCla = "C3"
 		Assert.Equal("", AppUtility.qZzc_GrpSveLod("sve", 2, 9))
-		ReDim App.Shortcuts.AppCommon.o0GrpA(3)
+		ReDim AC.o0GrpA(3)
 		Assert.Equal("", AppUtility.qZzc_GrpSveLod("lod", 0, 0))
-		With App.Shortcuts.AppCommon.o0GrpA(3)
+		With AC.o0GrpA(3)
 			Assert.Equal("三課", .qGrp)
 			Assert.Equal("C3", .qCla)
 		End With
-		Assert.Equal(9, App.Shortcuts.AppCommon.o0GrpA(2).nFilS)
+		Assert.Equal(9, AC.o0GrpA(2).nFilS)
 	End Sub
 End Class
