@@ -128,6 +128,7 @@ Public Class CloudTests
 	End Sub
 
 	'--- A4：有料版の起動画面、直接稼働の有効期限、オフライン稼働（エバー・スカイ） ---
+	' 直接稼働（BtnStt1）は接続成功後の稼働タブにある：ライセンスサーバーは常に拒否するため、ボタンの処理を直接押す
 	Public Shared Function EvrExpired() As List(Of Func(Of Boolean))
 		Paid(1, Lmt(-1))
 		Return Steps(Tabs(), Press("LaunchForm", "BtnStt1"), Ans("有効期限が過ぎています", "BtnOk1"),
@@ -263,17 +264,15 @@ Public Class CloudTests
 		Assert.Equal(0, Has(qLog, "有効期限が過ぎています"))
 		Dim oSvr As Process = StartServer(qRoot)
 		Try
-			Dim nErr As Integer = 0, qErr As String = "", qClp As String = ""
+			Dim nErr As Integer = 0, qErr As String = ""
 			Dim qFtp As String = "ftp://127.0.0.1:" & PortA(1) & "/public_html/mib8/evr/", qUrl As String = "http://127.0.0.1:" & PortA(0) & "/cloud/mib8/evr/aco/"
 			CloudService.aSky_SetBas("", qFtp & "aco/", qFtp & "log/", "", "", "u", "p", "", qUrl, "", "mib8x", "")
 			CloudService.aSky_SetApp(False, "mib8x", 80, 1, "", "", "", "PC1", "00AA", 0, "", "", "", "", "", "")
 			App.Shortcuts.AppCommon.o0App.nPrdKnd = 1
-			App.Shortcuts.AppCommon.o0App.qNbx = "-"
-			Assert.False(CloudService.bSky_GetSku2(qUrl & z2Nbx & ".sku", qClp, nErr, qErr))
-			Assert.Equal(403, nErr)
-			Assert.Equal("-", App.Shortcuts.AppCommon.o0App.qNbx & qClp)
+			App.Shortcuts.AppCommon.o0App.qClpSkv = ""
 			Assert.False(CloudService.bSky_GetSkv(qUrl & z2Nbx & ".skv", nErr, qErr))
-			nErr = 0
+			Assert.Equal(403, nErr)
+			Assert.Equal("", App.Shortcuts.AppCommon.o0App.qClpSkv)
 			Assert.False(CloudService.bSky_UplSkuSkv(z2Nbx, "x", "", nErr, qErr))
 			Assert.Equal(550, nErr)
 			Assert.False(IO.File.Exists(qRoot & z2Cld & "aco/" & z2Nbx & ".sku"))
