@@ -1080,7 +1080,7 @@ Namespace FarPoint.Win.Spread
 		Inherits Control
 		Implements ISupportInitialize
 
-		Private WithEvents G As New DataGridView()
+		Private WithEvents G As New Grid()
 		Private ReadOnly _dirty As New HashSet(Of Long)
 		Private ReadOnly _hooked As New List(Of ComboBox)
 		Private _active, _sync, _init, _lastCol As Integer
@@ -1335,7 +1335,8 @@ Namespace FarPoint.Win.Spread
 			If r < 0 OrElse c < 0 OrElse r >= G.RowCount OrElse c >= G.ColumnCount Then Return
 			Try
 				If G.Rows(r).Visible AndAlso G.Columns(c).Visible Then G.CurrentCell = G(c, r)
-			Catch ex As InvalidOperationException
+			Catch ex As Exception When TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is ArgumentOutOfRangeException
+				' Mono：行が一つも見えない高さでは、セルを移した後のスクロールで範囲外になる（セルは移っている）
 			End Try
 		End Sub
 #End Region
@@ -1421,6 +1422,7 @@ Namespace FarPoint.Win.Spread
 		End Function
 
 		Private Sub G_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles G.EditingControlShowing
+			EditEnd()
 			_edit = e.Control
 			Dim cc = G.CurrentCell
 			Dim tct = TryCast(ActiveSheet?.TypeAt(cc.RowIndex, cc.ColumnIndex), TextCellType)
@@ -1444,9 +1446,7 @@ Namespace FarPoint.Win.Spread
 		End Sub
 
 		Private Sub G_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles G.CellEndEdit
-			If _edit Is Nothing Then Return
-			RaiseEvent EditModeOff(Me, EventArgs.Empty)
-			_edit = Nothing
+			EditEnd()
 		End Sub
 
 		Private Sub G_ColumnWidthChanged(sender As Object, e As DataGridViewColumnEventArgs) Handles G.ColumnWidthChanged
