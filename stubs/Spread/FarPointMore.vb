@@ -41,8 +41,12 @@ Namespace FarPoint.Win.Spread
 			End Function
 
 			Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
+				Dim bEdt As Boolean = IsCurrentCellInEditMode
 				ProcessDataGridViewKey = MyBase.ProcessDataGridViewKey(e)
-				If Not IsCurrentCellInEditMode Then RaiseEvent EditCanceled(Me, EventArgs.Empty)
+				If bEdt AndAlso Not IsCurrentCellInEditMode Then
+					Focus()                                 '取り消しで外したエディターからグリッドへ
+					RaiseEvent EditCanceled(Me, EventArgs.Empty)
+				End If
 			End Function
 		End Class
 	End Class
