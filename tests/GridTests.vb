@@ -124,6 +124,13 @@ Public Class GridTests
 	' 計算の決まり（行・端数処理・小計／中計／大計・雑費・値引・減量・外税／内税）：明細行の計算をそのまま呼ぶ
 	<Fact>
 	Public Sub Rule_RowAndTotalCalculations_Rounding_Tax()
+		Dim oIni As LocalSettings.IniStr = LocalSettings.o1Ini, oHed As LocalSettings.HedStr = LocalSettings.o1Hed, qPrpA() As String = AppFlow.q1AamPrpA, qTaxA() As String = AppFlow.q1TaxNumA
+		Try : Calc() : Finally                                                                   '共通の値を戻す
+			LocalSettings.o1Ini = oIni : LocalSettings.o1Hed = oHed : AppFlow.q1AamPrpA = qPrpA : AppFlow.q1TaxNumA = qTaxA
+		End Try
+	End Sub
+
+	Private Sub Calc()
 		With LocalSettings.o1Ini
 			.qPrpSumS = "【 小計 】" : .qPrpSumM = "【 中計 】" : .qPrpSumL = "【 大計 】" : .qPrpNeb = "【 値引 】"
 			.qPrpZap = "【 雑費 】" : .qPrpMmo = "【 メモ 】" : .qPrpKil = "【 相殺 】" : .dRteZap = 10
@@ -132,7 +139,7 @@ Public Class GridTests
 		LocalSettings.o1Hed.qClpNumFmt = String.Join(vbCrLf, {1, 0, 0, 0, 0, 0, 0, 0, 0, 2}.Select(Function(n) "小数桁" & n))
 		AppFlow.q1AamPrpA = {"", "+", "-", "S", "M", "L", "/", Nothing, "&", "0", Nothing}
 		AppFlow.q1TaxNumA = {"", "－", "10%", "8%", "5%", "3%", "非課税", Nothing}
-		AppCommon.o0App.qCst = "" : AppUtility.o1Fnc.bSuuS = True
+		AppCommon.o0App.qCst = "" : AppUtility.o1Fnc.bSuuS = False
 		Doc(9)
 		Dim oSht As SheetView = FormLauncher.MemoFormInstance.SpreadGrid.ActiveSheet
 		oSht.RowCount = 10
