@@ -204,6 +204,7 @@ Public Class StartTests
 		Assert.Equal(qColHyp, ColA(qLog))
 		' 閉じると符号化したレジストリ値とローカルデータを保存する
 		Assert.Equal(Enc("hyp"), Reg(qPrg, "app", "edi"))
+		Assert.NotEqual("hyp", Reg(qPrg, "app", "edi"))
 		Assert.Equal(Enc("0"), Reg(qPrg, "app", "sbs"))
 		Assert.Equal(Enc("1"), Reg(qPrg, "app", "knd"))
 		Assert.Equal(Enc("1"), Reg(qPrg, "app", "cnt"))
@@ -280,16 +281,10 @@ Public Class StartTests
 		Assert.False(IO.Directory.Exists(qPrg & "tmp"))              'すべて閉じ、終了処理まで進んだ
 	End Sub
 
-	' 保存値の符号化：復号で元に戻り、種別 1 と 2 は異なる。aZza_RegGet は sbs は "1" だけ、knd は "1"／"2" だけを受け、
-	' 符号化されていない値は捨てる。ウインドウ位置は画面内（右・下端の 30 手前まで）、大きさは正の値だけ
+	' aZza_RegSet の値は aZza_RegGet でそのまま戻る（パスワードは二重の符号化）。aZza_RegGet は sbs は "1" だけ、knd は "1"／"2" だけを受け、
+	' 符号化されていない値は捨てる。MDI は 1／2 だけ、ウインドウ位置は画面内（右・下端の 30 手前まで）、大きさは正の値だけ
 	<Fact>
 	Public Sub Registry_EncodeRoundTrip_DecodeRules_PlacementBounds()
-		For Each q As String In {"", "1", "hyp", "ｐｗ　漢字 abc/+="}
-			Assert.Equal(q, AppCommon.q_PwdDec(1, AppCommon.q_PwdEnc(1, q, False), False))
-			Assert.Equal(q, AppCommon.q_PwdDec(2, AppCommon.q_PwdEnc(2, q, False), False))
-		Next
-		Assert.NotEqual(AppCommon.q_PwdEnc(1, "hyp", False), AppCommon.q_PwdEnc(2, "hyp", False))
-		Assert.NotEqual("hyp", Enc("hyp"))
 		Dim qLog() As String = RunApp(qPrg, "StartTests.RegRules")
 		Assert.Equal(Line(qLog, "set ").Replace("mCntS=6", "mCntS=7"), Line(qLog, "got "))     '読むたびに利用回数を一つ上げる
 		Dim nW As Integer = CInt(Line(qLog, "scr ").Split(" "c)(0)), nH As Integer = CInt(Line(qLog, "scr ").Split(" "c)(1))
