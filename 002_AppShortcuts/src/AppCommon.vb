@@ -202,10 +202,17 @@ Module AppCommon
 	End Function
 
 	'@------------------------------------------------------------------------------
+	'　「\」区切りのパスをこの OS の区切りにそろえる（Mono は「C:\…」等の「\」を変換せず、SQLite・圧縮部品はパスをそのまま OS に渡すため）
+	'-------------------------------------------------------------------------------
+	Public Function q_PthOs(ByVal qPth As String) As String
+		Return qPth.Replace("\"c, IO.Path.DirectorySeparatorChar)
+	End Function
+
+	'@------------------------------------------------------------------------------
 	'　フォルダ作成（あれば何もしない）
 	'-------------------------------------------------------------------------------
 	Public Function b_FolMak(ByVal qFol As String, Optional ByRef nRetErr As Integer = 0, Optional ByRef qRetErr As String = "") As Boolean
-		qFol = qFol.Replace("\"c, IO.Path.DirectorySeparatorChar)         'Mono は「C:\…」等の「\」を変換しないため、この OS の区切りにそろえる
+		qFol = q_PthOs(qFol)
 		Try
 			If Not IO.Directory.Exists(qFol) Then IO.Directory.CreateDirectory(qFol)
 			Return True
@@ -219,7 +226,7 @@ Module AppCommon
 	'　フォルダ削除（中身ごと、なければ何もしない）
 	'-------------------------------------------------------------------------------
 	Public Function b_FolDel(ByVal qFol As String, Optional ByRef nRetErr As Integer = 0, Optional ByRef qRetErr As String = "") As Boolean
-		qFol = qFol.Replace("\"c, IO.Path.DirectorySeparatorChar)         '作る時（b_FolMak）・展開する時と同じ綴りで消す
+		qFol = q_PthOs(qFol)                   '作る時（b_FolMak）・展開する時と同じ綴りで消す
 		Try
 			If IO.Directory.Exists(qFol) Then IO.Directory.Delete(qFol, True)
 			Return True

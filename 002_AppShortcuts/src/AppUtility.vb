@@ -228,11 +228,11 @@ Module AppUtility
 		End With
 	End Function
 
-	'　フォルダパスをこの環境の区切り文字にそろえ、末尾に区切り文字を付ける（SQLite はパスを変換しないため）
+	'　フォルダパスをこの環境の区切り文字にそろえ、末尾に区切り文字を付ける
 	Private Function qPth_Nrm(ByVal qFol As String) As String
 		Dim cSep As Char = IO.Path.DirectorySeparatorChar
 		qFol = If(qFol, "")
-		If cSep = "/"c Then qFol = qFol.Replace("\"c, cSep)
+		qFol = AppCommon.q_PthOs(qFol)
 		If qFol <> "" AndAlso Not qFol.EndsWith(cSep) Then qFol &= cSep
 		Return qFol
 	End Function

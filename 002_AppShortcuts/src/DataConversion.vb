@@ -20,7 +20,7 @@ Module DataConversion
 		Dim qSrc As String
 		Dim qFil As String
 
-		qPthRef = AppCommon.q_AddYen(qPthRef).Replace("\"c, IO.Path.DirectorySeparatorChar)      '「C:\…」も展開先と同じくこの OS の区切りで読む
+		qPthRef = AppCommon.q_PthOs(AppCommon.q_AddYen(qPthRef))      '「C:\…」も展開先と同じくこの OS の区切りで読む
 		For nIdx As Integer = -2 To AppUtility.o1Max.nGrpS
 			If nIdx = -1 Then Continue For                          '電子帳簿テンプレートは変換しない
 			qSrc = qPthRef & "mib" & nVer & "x" & If(nIdx = -2, ".grp", AppCommon.q_StrRit((nIdx + 1000).ToString, 3, 0) & ".mdb")

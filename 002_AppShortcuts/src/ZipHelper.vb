@@ -18,9 +18,9 @@ Module ZipHelper
 			Using oZip As New ZipFile()
 				oZip.Password = qPwd
 				For nIdx As Integer = 1 To nFilS
-					oZip.AddFile(qZip_Pth(qPthA(nIdx)), qDir)
+					oZip.AddFile(AppCommon.q_PthOs(qPthA(nIdx)), qDir)
 				Next
-				oZip.Save(qZip_Pth(AppCommon.q_AddYen(qFolZip) & qNme & ".zip"))
+				oZip.Save(AppCommon.q_PthOs(AppCommon.q_AddYen(qFolZip) & qNme & ".zip"))
 			End Using
 			Return True
 		Catch ex As Exception
@@ -36,9 +36,9 @@ Module ZipHelper
 								   Optional ByRef nRetErr As Integer = 0, Optional ByRef qRetErr As String = "") As Boolean
 		Try
 			For nIdx As Integer = 1 To nFilS
-				Using oZip As ZipFile = ZipFile.Read(qZip_Pth(qPthA(nIdx)))
+				Using oZip As ZipFile = ZipFile.Read(AppCommon.q_PthOs(qPthA(nIdx)))
 					For Each oEnt As ZipEntry In oZip
-						oEnt.ExtractWithPassword(qZip_Pth(qFolTgt), ExtractExistingFileAction.OverwriteSilently, qPwd)
+						oEnt.ExtractWithPassword(AppCommon.q_PthOs(qFolTgt), ExtractExistingFileAction.OverwriteSilently, qPwd)
 					Next
 				End Using
 			Next
@@ -47,11 +47,6 @@ Module ZipHelper
 			nRetErr = Err.Number : qRetErr = ex.Message
 			Return False
 		End Try
-	End Function
-
-	'「\」区切りのパスをこの OS の区切りにする（部品はパスをそのまま OS に渡すため）
-	Private Function qZip_Pth(ByVal qPth As String) As String
-		Return qPth.Replace("\"c, IO.Path.DirectorySeparatorChar)
 	End Function
 
 End Module
