@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ' 子プロセス側（mono Tests.exe <クラス.シナリオ> <記録ファイル>）：
-' シナリオの手順を開いている画面に対して順に行いながら、見積番８を AppFlow.Main から動かす。
+' シナリオの手順を開いている画面に対して順に行いながら、見積プログラムを AppFlow.Main から動かす。
 ' 画面が開くたびに「form 名前 表題」、メッセージには「msg 本文」を記録する。
 Public Module Driver
 	Private oStpA As New List(Of Func(Of Boolean))
@@ -19,6 +19,7 @@ Public Module Driver
 		Dim oTmr As New Timer With {.Interval = 150}
 		AddHandler oTmr.Tick, AddressOf aTick
 		oTmr.Start()
+		AddHandler AppDomain.CurrentDomain.UnhandledException, Sub(s, e) Log("err " & e.ExceptionObject.ToString)
 		App.Shortcuts.AppFlow.Main()
 		Return 0
 	End Function

@@ -5,7 +5,7 @@ Imports FarPoint.Win.Spread
 ' 明細行・マスター・印刷前・メール・グループ情報（issue 7）：無料版で開始し、メイン画面の共有フォームとメニューから操作する。
 ' 明細行への入力は利用者と同じ道（セルを選び、編集を始めてエディターに文字を入れ、編集を終える）で行う。
 ' x31・x32 は子プロセスのレジストリ app\cst（aZza_RegGet が q_PwdDec(2) で読む）に置いて開始する。
-' 体験版には PDF 出力・電子帳簿保存がないため、それを試す手順だけ o1Fnc.bPdf・bEle を入れる。
+' 体験版には PDF 出力・電子帳簿保存・独自メーラーがないため、それを試す手順だけ o1Fnc.bPdf・bEle・bMlx を入れる（bMlx はメイン画面が開く前に）。
 Public Class GridTests
 	Private ReadOnly qPrg As String = NewPrg()
 
@@ -251,7 +251,7 @@ Public Class GridTests
 
 	' W4：メール（PDF 添付あり、PDF 出力先なし）は確認し、［OK］で印刷前（PDF 出力を指す）を経てメーラー、［キャンセル］ならすぐメーラー
 	Public Shared Function Mail() As List(Of Func(Of Boolean))
-		Return Scn("EvrHyperButton", "",
+		Dim o As List(Of Func(Of Boolean)) = Scn("EvrHyperButton", "",
 				   Act("MainForm", Sub(f)
 									   LocalSettings.o1Lcl.bMlxPdf = True
 									   Menu(f, "MnuMlx1")
@@ -262,12 +262,14 @@ Public Class GridTests
 											 End Sub),
 				   Press("PrintForm", "BtnCan1"), Press("MailerForm", "BtnCan1"),
 				   Mnu("MnuMlx1"), Press("zz4msb", "BtnCan1"), Press("MailerForm", "BtnCan1"))
+		o.Insert(1, Act("zz4msb", Sub(f) AppUtility.o1Fnc.bMlx = True))
+		Return o
 	End Function
 
 	<Fact>
 	Public Sub W4_MailWithPdfAttach_AsksRunsPrintSelectionThenMailer()
 		Dim q() As String = RunApp(qPrg, "GridTests.Mail")
-		Assert.Equal({"form zz4msb ■ 独自メーラー ■", "form PrintSelectionForm 印刷前　『見積番８』", "form PrintForm 印刷", "form MailerForm 独自メーラー",
+		Assert.Equal({"form zz4msb ■ 独自メーラー ■", "form PrintSelectionForm 印刷前　" & AppFlow.z1AppNme, "form PrintForm 印刷", "form MailerForm 独自メーラー",
 					  "form zz4msb ■ 独自メーラー ■", "form MailerForm 独自メーラー"}, q.Where(Function(s) s.StartsWith("form ")).Skip(8))
 		Assert.Contains("pdf True", q)
 	End Sub

@@ -245,7 +245,7 @@ Public Class MenuTests
 		Try
 			Dim qLog() As String = RunApp(qPrg, "MenuTests.Conv", 90)
 			Assert.True(Has(qLog, "msg エラーが発生しました"), String.Join(vbLf, qLog))
-			Assert.True(Has(qLog, "msg 指定した「" & qPrg & "home/empty」フォルダーには、旧『見積番』のファイルが存在しません"))
+			Assert.True(Has(qLog, "msg 指定した「" & qPrg & "home/empty」フォルダーには、"))
 			Assert.True(Has(qLog, "msg コンバージョンを終了しました"))
 		Finally
 			oSvr.Kill()
@@ -339,7 +339,7 @@ Public Class MenuTests
 
 	' ■ M6 ライセンス情報・ライセンス削除
 	Public Shared Function Licence() As List(Of Func(Of Boolean))
-		RegSet("sbs", "1", "knd", "1", "edi", "lit", "nbx", "T001", "app", "見積番８ ライトエディション", "lmt", "20991231")
+		RegSet("sbs", "1", "knd", "1", "edi", "lit", "nbx", "T001", "app", "見本ソフト ライトエディション", "lmt", "20991231")
 		Return LclStt(False, Menu("BtnInf1"), Ok(), Menu("BtnLix1"), Ok(), Ok())
 	End Function
 
@@ -353,7 +353,7 @@ Public Class MenuTests
 	<Fact>
 	Public Sub M6_LicenceInfoAndDelete()
 		Dim qLog() As String = RunApp(qPrg, "MenuTests.Licence", 60)
-		Assert.True(Has(qLog, "msg ◆製品名：見積番８ ライトエディション ◇有効期限：2099/12/31"), String.Join(vbLf, qLog))
+		Assert.True(Has(qLog, "msg ◆製品名：見本ソフト ライトエディション ◇有効期限：2099/12/31"), String.Join(vbLf, qLog))
 		Assert.True(Has(qLog, "msg ライセンスを 削除しました"))
 		Assert.Equal("", Reg(qPrg, "app", "sbs"))
 		qLog = RunApp(qPrg, "MenuTests.AfterLicence", 60)
@@ -367,19 +367,45 @@ Public Class MenuTests
 				Menu("BtnVer1"), Press("VersionForm", "BtnCan1"), Menu("BtnEnd1"))
 	End Function
 
+	' 起動画面の伝言ラベル（有料版の接続後に呼ばれる aFst_Mes）：新しい伝言があれば色が付く
+	Private Shared Function MesLabel() As Func(Of Boolean)
+		Return Act("LaunchForm", Sub(f)
+					f.GetType().GetMethod("aFst_Mes", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+					Driver.Log("label " & (CType(f, LaunchForm).MessageLabel.ForeColor = Color.Maroon))
+				End Sub)
+	End Function
+
+	' 同じお客様の別の PC：伝言ラベルを見てから初期メニューで共有伝言を開き、表示された伝言を記録して閉じる
+	Public Shared Function MessageOther() As List(Of Func(Of Boolean))
+		RegSet("nbx", "T001")
+		Dim o As List(Of Func(Of Boolean)) = LclStt(True, Menu("BtnMes1"), Act("MessageForm", Sub(f)
+					Driver.Log("mes " & Driver.Ctl(f, "TxtMes1").Text)
+					Driver.Click(f, "BtnCan1")
+				End Sub), Menu("BtnEnd1"))
+		o.Insert(0, MesLabel())
+		Return o
+	End Function
+
+	Public Shared Function MessageAgain() As List(Of Func(Of Boolean))
+		Return Steps(MesLabel(), Press("LaunchForm", "BtnEnd1"))
+	End Function
+
 	<Fact>
 	Public Sub M7_SharedMessageAndVersion()
 		Dim qRot As String = Root()
-		Dim qMes As String = qRot & "ftp/public_html/mib8/evr/dat/T001/mib8xmes.txt"
-		IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(qMes))
-		IO.File.WriteAllText(qMes, "伝言")
-		IO.File.SetLastWriteTimeUtc(qMes, New Date(2030, 1, 2, 12, 0, 0))
+		Dim qOth As String = NewPrg()
 		Dim oSvr As Process = StartServer(qRot)
 		Try
 			Dim qLog() As String = RunApp(qPrg, "MenuTests.Message", 60)
 			Assert.True(Has(qLog, "form VersionForm"), String.Join(vbLf, qLog))
-			Assert.Equal("明日は休業です", IO.File.ReadAllText(qPrg & "date/mib8xmes.txt"))
-			Assert.StartsWith("20300102", RegDec(qPrg, "mes"))
+			Assert.Equal("明日は休業です", IO.File.ReadAllText(qRot & "ftp/public_html/mib8/evr/dat/T001/mib8xmes.txt"))
+			' 別のプログラムフォルダ（別の HOME）：ラベルに色が付き、伝言はクラウドの写し。メニューで開いた後は色が付かない
+			qLog = RunApp(qOth, "MenuTests.MessageOther", 60)
+			Assert.True(qLog.Contains("label True"), String.Join(vbLf, qLog))
+			Assert.Contains("mes 明日は休業です", qLog)
+			IO.File.Delete(qOth & "drive.log")
+			qLog = RunApp(qOth, "MenuTests.MessageAgain", 60)
+			Assert.True(qLog.Contains("label False"), String.Join(vbLf, qLog))
 		Finally
 			oSvr.Kill()
 		End Try

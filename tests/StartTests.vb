@@ -44,7 +44,7 @@ Public Class StartTests
 	End Function
 
 	Public Shared Function HyperStart() As List(Of Func(Of Boolean))
-		Return FreeStart("EvrHyperButton", Sub(f) Log("hyp"))
+		Return FreeStart("EvrHyperButton", Sub(f) Log("mlx " & CType(f, MainForm).MnuMlx1.Enabled))
 	End Function
 
 	' ライトで開始し、ウインドウ位置と品名１の幅を変えて閉じる
@@ -59,6 +59,13 @@ Public Class StartTests
 	Public Shared Function LaterUpdate() As List(Of Func(Of Boolean))
 		SaveSetting("mib8", "zzz", "app", "x")
 		Return Steps(Press("LaunchForm", "EvrHyperButton"), Press("■ ソフト更新 ■", "OK"))
+	End Function
+
+	' 前回の起動があった（レジストリの目印あり）として、ハイパで開始し、郵便番号辞書の更新のお知らせに OK する
+	Public Shared Function LaterZip() As List(Of Func(Of Boolean))
+		SaveSetting("mib8", "zzz", "app", "x")
+		Return Steps(Press("LaunchForm", "EvrHyperButton"), Press("■ 郵便番号辞書ファイル更新 ■", "BtnOk1"), Press("zz4msb", "BtnOk1"),
+					 Act("MainForm", Sub(f) f.Close()))
 	End Function
 
 	Public Shared Function ForcedUpdate() As List(Of Func(Of Boolean))
@@ -151,14 +158,14 @@ Public Class StartTests
 		Return qRoot
 	End Function
 
-	' 自動更新と再起動される見積番８も代替サーバーへ向ける
+	' 自動更新と再起動される見積プログラムも代替サーバーへ向ける
 	Private Sub MapCfg()
 		For Each qExe As String In {"AutoUpdater", "mib8"}
 			IO.File.WriteAllText(qPrg & qExe & ".exe.config", IO.File.ReadAllText(StubDir & "VendorServer/" & qExe & ".exe.config").Replace(":18080/", ":" & PortA(0) & "/").Replace(":18021/", ":" & PortA(1) & "/").Replace(":18025", ":" & PortA(2)))
 		Next
 	End Sub
 
-	' 更新：子が終わったあと、自動更新が新しいファイルを置き見積番８を再起動するのを待ち、再起動したものを終える
+	' 更新：子が終わったあと、自動更新が新しいファイルを置き見積プログラムを再起動するのを待ち、再起動したものを終える
 	Private Function RunUpdate(ByVal qScn As String, ByVal qUpx As String) As String()
 		MapCfg()
 		Dim oSvr As Process = StartServer(Root(qUpx, ""))
@@ -199,9 +206,10 @@ Public Class StartTests
 		Finally
 			oSvr.Kill()
 		End Try
-		Assert.Equal("2026/12/01　『見積番８』修正版 8.0.2.08 を公開しました。 | mnt True サーバーメンテ 3:00～5:00", Line(qLog, "news "))
+		Assert.Equal("2026/12/01　修正版 8.0.2.08 を公開しました。 | mnt True サーバーメンテ 3:00～5:00", Line(qLog, "news "))
 		Assert.Contains(qLog, Function(q) q.StartsWith("form MainForm"))
 		Assert.Equal(qColHyp, ColA(qLog))
+		Assert.Contains("mlx False", qLog)                              '体験版に独自メーラーはない
 		' 閉じると符号化したレジストリ値とローカルデータを保存する
 		Assert.Equal(Enc("hyp"), Reg(qPrg, "app", "edi"))
 		Assert.NotEqual("hyp", Reg(qPrg, "app", "edi"))
@@ -237,6 +245,23 @@ Public Class StartTests
 		Assert.True(IO.File.Exists(qPrg & "mib8new1.txt"))
 	End Sub
 
+	' C1：2 回目以降のオンライン起動（ハイパ）は、代替サーバーの郵便番号辞書の更新リストが新しければ記載ファイルとリストを取得する
+	<Fact>
+	Public Sub C1_LaterOnlineHyperLaunch_UpdatesZipDictionary()
+		Dim oSvr As Process = StartServer(Root("8.0.2.07" & vbLf, ""))
+		Dim qLog() As String
+		Try
+			qLog = RunApp(qPrg, "StartTests.LaterZip")
+		Finally
+			oSvr.Kill()
+		End Try
+		Assert.Contains("form zz4msb ■ 郵便番号辞書ファイル更新 ■", qLog)
+		Assert.Contains(qLog, Function(q) q.StartsWith("form MainForm"))
+		For Each qFil As String In {AppFlow.z1UpyFil, "zipadr.dat"}
+			Assert.Equal(IO.File.ReadAllText(StubDir & "VendorServer/root/www/site/upy/" & qFil), IO.File.ReadAllText(qPrg & qFil))
+		Next
+	End Sub
+
 	<Fact>
 	Public Sub ForcedUpdate_SameVersionList_StartsUpdaterAndEnds()
 		Dim qLog() As String = RunUpdate("StartTests.ForcedUpdate", "8.0.2.07" & vbLf & "mib8new1.txt" & vbLf)
@@ -252,6 +277,7 @@ Public Class StartTests
 			Assert.True(WaitFor(Function() IO.File.Exists(qPrg & "drive.log") AndAlso IO.File.ReadAllText(qPrg & "drive.log").Contains("news ")))
 			Dim qLog() As String = RunApp(qPrg, "StartTests.Second", 60)
 			Assert.Contains("form MessageBoxForm " & AppFlow.z1AppNme, qLog)
+			Assert.DoesNotContain(qLog, Function(q) q.StartsWith("err "))      '終了処理まで例外なく終わる
 			Assert.Single(qLog, Function(q) q.StartsWith("form LaunchForm"))
 			IO.File.WriteAllText(qPrg & "go", "")
 			Assert.True(p.WaitForExit(60000))

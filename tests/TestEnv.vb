@@ -30,7 +30,7 @@ Public Module TestEnv
 		Return q
 	End Function
 
-	' 見積番８をシナリオ（クラス.メソッド）付きで子プロセスとして動かし、終わるまで待って記録を返す
+	' 見積プログラムをシナリオ（クラス.メソッド）付きで子プロセスとして動かし、終わるまで待って記録を返す
 	Public Function RunApp(ByVal qPrg As String, ByVal qScn As String, Optional ByVal nSec As Integer = 120) As String()
 		Dim p As Process = StartApp(qPrg, qScn)
 		If Not p.WaitForExit(nSec * 1000) Then p.Kill()

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' 共通部品（自動更新と見積番８の両方にコンパイルされる一つのファイル）。
+''' 共通部品（自動更新と見積プログラムの両方にコンパイルされる一つのファイル）。
 ''' フレームワーク以外のものは参照しない。
 ''' </summary>
 Module AppCommon
@@ -212,8 +212,8 @@ Module AppCommon
 	'　フォルダ作成（あれば何もしない）
 	'-------------------------------------------------------------------------------
 	Public Function b_FolMak(ByVal qFol As String, Optional ByRef nRetErr As Integer = 0, Optional ByRef qRetErr As String = "") As Boolean
-		qFol = q_PthOs(qFol)
 		Try
+			qFol = q_PthOs(qFol)
 			If Not IO.Directory.Exists(qFol) Then IO.Directory.CreateDirectory(qFol)
 			Return True
 		Catch ex As Exception
@@ -226,8 +226,8 @@ Module AppCommon
 	'　フォルダ削除（中身ごと、なければ何もしない）
 	'-------------------------------------------------------------------------------
 	Public Function b_FolDel(ByVal qFol As String, Optional ByRef nRetErr As Integer = 0, Optional ByRef qRetErr As String = "") As Boolean
-		qFol = q_PthOs(qFol)                   '作る時（b_FolMak）・展開する時と同じ綴りで消す
 		Try
+			qFol = q_PthOs(qFol)                   '作る時（b_FolMak）・展開する時と同じ綴りで消す
 			If IO.Directory.Exists(qFol) Then IO.Directory.Delete(qFol, True)
 			Return True
 		Catch ex As Exception

@@ -5,7 +5,7 @@ Imports FarPoint.Win.Spread
 Imports Mono.Data.Sqlite
 
 ''' <summary>
-''' 見積番８の共通処理（画面の体裁・ヘルプ・サイト・データファイル・グループ情報・明細行計算・マスター・印刷前設定）。
+''' 見積プログラムの共通処理（画面の体裁・ヘルプ・サイト・データファイル・グループ情報・明細行計算・マスター・印刷前設定）。
 ''' データファイルは SQLite（Mono.Data.Sqlite）で、ファイル名は qZzc_FilNme だけが決める。
 ''' </summary>
 Module AppUtility
@@ -252,7 +252,7 @@ Module AppUtility
 		With AppCommon.o0App
 			.qFolDatE = AppCommon.q_AddYen(qFol)
 			AppCommon.b0Dmy = AppCommon.b_Reg(2, z1AppId, "app", "fol", AppCommon.q_PwdEnc(2, .qFolDatE, False), 0, "")    '格納フォルダ
-			q0Msg = "データフォルダーを変更しました。" & vbCrLf & vbCrLf & .qFolDatE & vbCrLf & vbCrLf & "整合性保持のため、『見積番８』を終了します。"
+			q0Msg = "データフォルダーを変更しました。" & vbCrLf & vbCrLf & .qFolDatE & vbCrLf & vbCrLf & "整合性保持のため、" & z1AppNme & "を終了します。"
 		End With
 		n0Dmy = zz4msb.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
 		Return True

@@ -178,7 +178,7 @@ Module CloudService
 			.qAppNme = AppUtility.qZzc_AppNme(True, .qEdi, .nIstS)
 		End With
 		AppFlow.aZza_RegSet()
-		AppCommon.n0Dmy = zz4msb.n_MsgBox(1, "お客様番号 " & qNbx & " でクラウド接続しました。" & vbCrLf & vbCrLf & "『見積番８』を再起動してください。", qTtl, 30, True)
+		AppCommon.n0Dmy = zz4msb.n_MsgBox(1, "お客様番号 " & qNbx & " でクラウド接続しました。" & vbCrLf & vbCrLf & AppFlow.z1AppNme & "を再起動してください。", qTtl, 30, True)
 	End Sub
 
 	' 使用許可：この PC を使用許可PC の空き行に設定する
@@ -460,14 +460,14 @@ Module CloudService
 	End Function
 
 	' サーバー番号（0 はこのお客様のサーバー、未設定は 1：弊社テスト用サーバー）
-	Private Function nSky_Svr(ByVal nSvr As Integer) As Integer
+	Public Function nSky_Svr(ByVal nSvr As Integer) As Integer
 		If nSvr < 1 Then nSvr = AppCommon.o0App.nSvrNbr
 		If nSvr < 1 OrElse nSvr > UBound(o0SksA) Then nSvr = 1
 		Return nSvr
 	End Function
 
 	' お客様のデータフォルダ（製品種別による）
-	Private Function qSky_Dat(ByVal nSvr As Integer, ByVal qNbx As String) As String
+	Public Function qSky_Dat(ByVal nSvr As Integer, ByVal qNbx As String) As String
 		Return qSky_Knd(o0SksA(nSvr).qFtpEvrDat, o0SksA(nSvr).qFtpSkyDat) & qNbx & "/"
 	End Function
 

@@ -4,7 +4,7 @@ Option Explicit On
 Imports Mono.Data.Sqlite
 
 ''' <summary>
-''' 旧『見積番』（v6／v7）データのコンバージョン
+''' 旧版（v6／v7）データのコンバージョン
 ''' </summary>
 Module DataConversion
 

@@ -16,6 +16,7 @@ Public Class MainForm
             Me.SetBounds(.nMdiLft, .nMdiTop, .nMdiWid, .nMdiHei)        '前回の位置・大きさ
             Me.IsMdiContainer = (.nMdiWin = 2)                          'MDI表示／新規表示
         End With
+        MnuMlx1.Enabled = AppUtility.o1Fnc.bMlx                         '独自メーラー（体験版はなし）
     End Sub
 
     Private Sub MainForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown

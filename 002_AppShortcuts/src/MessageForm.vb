@@ -2,20 +2,25 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' 共有伝言（mes1）：データフォルダーの共有伝言ファイル（qZzc_FilNme("etc", -21)）を表示・編集し、決定で保存する。
+''' 共有伝言（mes1）：共有伝言ファイル（qZzc_FilNme("etc", -21)）のクラウドの写し（bSky_MesDtx が日付を見るお客様のデータフォルダー）を
+''' データフォルダーに取得して表示・編集し（取得できなければ手元の写し）、決定で保存してクラウドに送る。
 ''' </summary>
 Public Class MessageForm
 
     Private Const z2FrmTtl As String = "共有伝言"
     Private Const z2FrmMsg As String = "　共有伝言を編集して、決定してください。"
     Private q2Fil As String = ""                '共有伝言ファイル
+    Private n2Svr As Integer = 0                'クラウドのサーバー
+    Private q2Svr As String = ""                'クラウドのお客様データフォルダー
 
     Private Sub MessageForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Call AppCommon.a_FrmHid(Me, True)       'フォームを不可視とする
         Call AppUtility.aZzc_FrmSty(Me, StatusLabel, z2FrmTtl, z2FrmMsg)
         Me.Text = z2FrmTtl
-        q2Fil = AppUtility.qZzc_FolDat & AppUtility.qZzc_FilNme("etc", -21)
-        If System.IO.File.Exists(q2Fil) Then TxtMes1.Text = System.IO.File.ReadAllText(q2Fil)     'まだ無ければ空
+        q2Fil = AppUtility.qZzc_FilNme("etc", -21)
+        n2Svr = CloudService.nSky_Svr(0) : q2Svr = CloudService.qSky_Dat(n2Svr, AppCommon.o0App.qNbx)
+        AppCommon.b0Dmy = CloudService.bSky_DwlFilEch(n2Svr, q2Svr, AppUtility.qZzc_FolDat, q2Fil)     'クラウドの写しを取得する
+        If System.IO.File.Exists(AppUtility.qZzc_FolDat & q2Fil) Then TxtMes1.Text = System.IO.File.ReadAllText(AppUtility.qZzc_FolDat & q2Fil)     'まだ無ければ空
     End Sub
 
     Private Sub MessageForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
@@ -25,7 +30,8 @@ Public Class MessageForm
     End Sub
 
     Private Sub BtnOk1_Click(sender As Object, e As EventArgs) Handles BtnOk1.Click
-        System.IO.File.WriteAllText(q2Fil, TxtMes1.Text)    '保存
+        System.IO.File.WriteAllText(AppUtility.qZzc_FolDat & q2Fil, TxtMes1.Text)    '保存
+        AppCommon.b0Dmy = CloudService.bSky_UplFilEch(n2Svr, q2Svr, AppUtility.qZzc_FolDat, q2Fil)      'クラウドに送る
         Me.Close()
     End Sub
 

@@ -2,6 +2,8 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
+''' 代替：印刷エンジンのプレビュー（描画）の代わり。作り直さず、何も描かない。ここに届くもの：出力の種類（o1PrnT.nKndFlw 12）、
+''' 書類（o1PrnT.nKndDoc）、印刷範囲（o1PrnT.nStt・nEnd、ページ指定 nX31PgeStt・nX31PgeS）、部数（常に 1）。
 ''' プレビュー（題名と閉じるボタンだけの画面）。Esc でも閉じる（CancelButton）。
 ''' </summary>
 Public Class PreviewForm

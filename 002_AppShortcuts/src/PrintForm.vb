@@ -2,6 +2,10 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
+''' 代替：印刷・PDF 出力・電子帳簿保存の印刷エンジン（描画・プリンター・PDF 作成）の代わり。作り直さず、何も出力しない
+''' （電子帳簿保存の「保存しました」もファイルは書かない）。ここに届くもの：出力の種類（o1PrnT.nKndFlw 11 印刷、13 PDF・メール、
+''' 31 電子帳簿保存）、書類（o1PrnT.nKndDoc）、印刷範囲と部数（o1PrnT.nStt・nEnd・nCpyS、ページ指定 nX31PgeStt・nX31PgeS）、
+''' PDF の出力先（OptionForm.TxtPdf1）、電子帳簿保存のファイル（AppFlow.q1FilEle）。
 ''' 印刷（題名と閉じるボタンだけの画面）。Esc でも閉じる（CancelButton）。
 ''' </summary>
 Public Class PrintForm
