@@ -110,6 +110,7 @@ Public Class GridTests
 											Driver.Log("vis " & String.Join(",", Enumerable.Range(0, 20).Where(Function(c) x.ActiveSheet.Columns(c).Visible).Select(Function(c) c + 1)))
 											Typ(x, 5, 1, "3") : Typ(x, 5, 2, "5.5") : Typ(x, 3, 3, "【数量合計】") : Typ(x, 3, 4, "数量合計")
 											Cel(x, 3, 5) : Cel(x, 4, 5)
+											Typ(x, 5, 1, "4") : Typ(x, 3, 3, "") : Typ(x, 3, 3, "【数量合計】") : Cel(x, 3, 5) '合計行の入れ直しは自分の数量を足さない
 										End Sub))
 	End Function
 
@@ -118,6 +119,7 @@ Public Class GridTests
 		Dim q() As String = RunApp(qPrg, "GridTests.LiteX32")
 		Assert.Contains("vis 1,2,3,4,5,6,7,8,9,12", q)
 		Assert.Contains("r3 8.50", q)
+		Assert.Contains("r3 9.50", q)
 		Assert.Contains("r4 ", q)
 	End Sub
 

@@ -11,7 +11,7 @@ Public Class UpdaterTests
 	End Function
 
 	' 更新リストを置き、プログラムフォルダを用意して自動更新を起動する
-	Private Function StartUpdater(ByVal qLst As String) As Process
+	Private Function StartUpdater(ByVal qLst As String, Optional ByVal qReg As String = "") As Process
 		IO.Directory.CreateDirectory(qRoot & "www/upd")
 		IO.File.WriteAllText(qRoot & "www/upd/mib8.upx", qLst)
 		IO.File.WriteAllText(qRoot & "www/upd/mib8new1.txt", "one")
@@ -20,7 +20,7 @@ Public Class UpdaterTests
 		IO.File.Copy(BinDir & "cpy.exe", qPrg & "cpy.exe")
 		IO.File.WriteAllText(qPrg & "mib8.exe", "#!/bin/sh" & vbLf & "echo ok > """ & qPrg & "started""" & vbLf)
 		Process.Start("chmod", "+x " & qPrg & "mib8.exe").WaitForExit()
-		SaveSetting("mib8", "zzz", "upx", "")
+		SaveSetting("mib8", "zzz", "upx", qReg)
 		Return RunMono(qPrg & "AutoUpdater.exe", "<stt> mib8 8.0.2.07 mib8.exe mib8 http://127.0.0.1:" & PortA(0) & "/upd/ mib8.upx <end>")
 	End Function
 
@@ -66,6 +66,16 @@ Public Class UpdaterTests
 		Run("8.0.2.08" & vbLf & "mib8new1.txt" & vbLf, "end")
 		Assert.False(IO.File.Exists(qPrg & "mib8new1.txt"))
 		Assert.False(IO.File.Exists(qPrg & "started"))
+		Assert.Equal("", Upx())
+	End Sub
+
+	' 起動時に nec（応答済み）なら、更新リストを読まずに指令を待つ
+	<Fact>
+	Public Sub NecAtStart_WaitsForCommand()
+		Dim p As Process = StartUpdater("8.0.2.07" & vbLf, "nec")
+		Assert.False(WaitFor(Function() Upx() <> "nec", 8))
+		SaveSetting("mib8", "zzz", "upx", "end")
+		Assert.True(p.WaitForExit(30000))
 		Assert.Equal("", Upx())
 	End Sub
 

@@ -24,6 +24,12 @@ Public Class MainForm
         'フォーム（非表示）設定
         AppCommon.a_FrmHid(Me, True)
 
+        'コマンドライン取得（引数文字に全角文字使えない不具合対応）
+        If bUpx_Cmd() = False Then
+            '異常があれば停止
+            Call aUpx_end()
+            GoTo TPass
+        End If
         '更新対象をレジストリからの取得
         Call aUpx_Reg(1, qRet)
         '指令：停止
@@ -36,12 +42,6 @@ Public Class MainForm
             GoTo TPass
         End If
 
-        'コマンドライン取得（引数文字に全角文字使えない不具合対応）
-        If bUpx_Cmd() = False Then
-            '異常があれば停止
-            Call aUpx_end()
-            GoTo TPass
-        End If
         '更新ファイルの取得
         If AppCommon.b_WebUpx(o1Cmd.qPth & o1Cmd.qUpx, o1Cmd.qVer, n2FilS, q2FilA) = bSts Then
             '指令：可動

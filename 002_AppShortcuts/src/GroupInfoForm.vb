@@ -193,8 +193,8 @@ Public Class GroupInfoForm
                     sCnt = AppCommon.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, nFilS) & sFmt1
                     .SetValue(nRow - 1, 3, sCnt)
 
-                    ' レコードが一件も無い場合は、網掛けにする
-                    If nFilS = 0 Then .Rows(nRow - 1).ForeColor = Color.Gray
+                    ' レコードが一件も無い場合は、網掛けにする（ある場合は戻す）
+                    .Rows(nRow - 1).ForeColor = If(nFilS = 0, Color.Gray, Color.Empty)
                     ' The total adds up exactly the counts shown in the rows, including the
                     ' on-screen count of the open group.
                     nAll += nFilS

@@ -586,11 +586,11 @@ Public Class ItemEntryForm
         Dim dSum As Decimal = 0                             '再計算値
 
         With SpreadGrid.ActiveSheet
-            ' The loop runs from row 1 through nRowNow inclusive, so the total row's own quantity
-            ' cell is added too. With quantities 3 and 5 in rows 1 and 2 and a blank quantity in
-            ' total row 3, the sum is 8. A blank cell adds nothing. If nRowNow is 0 the loop does
-            ' not run and 0 is written.
-            For nRow = 1 To nRowNow
+            ' The loop runs from row 1 through the row above nRowNow, so the total row's own
+            ' quantity cell is not added again. With quantities 3 and 5 in rows 1 and 2 and total
+            ' row 3, the sum is 8. A blank cell adds nothing. If nRowNow is 1 the loop does not run
+            ' and 0 is written.
+            For nRow = 1 To nRowNow - 1
                 dSum += .GetValue(nRow - 1, 4)
             Next nRow
         End With

@@ -482,7 +482,7 @@ Public Class LaunchForm
 
                 Select Case o0App.nPrdKnd
                     Case 2
-                        For i As Integer = 0 To o0App.nGrpNow Step o0App.nGrpNow
+                        For i As Integer = 0 To o0App.nGrpNow Step Math.Max(o0App.nGrpNow, 1)
                             nGrpIdx = i
                             If nGrpIdx <> 0 Then
 

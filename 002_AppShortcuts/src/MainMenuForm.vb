@@ -270,8 +270,12 @@ Public Class MainMenuForm
         End If
 
         'バックアップ先OSメディアの空き容量を算出し、次の判断に供する
-        Dim objDrv As New System.IO.DriveInfo(qPthTgt)
-        If objDrv.IsReady Then
+        Dim objDrv As System.IO.DriveInfo = Nothing
+        Try
+            objDrv = New System.IO.DriveInfo(qPthTgt)
+        Catch ex As ArgumentException                                           'ネットワーク上のフォルダ等はドライブとして扱えず、空き容量は確認しない
+        End Try
+        If objDrv IsNot Nothing AndAlso objDrv.IsReady Then
             nLenFre = objDrv.TotalFreeSpace                                     'ドライブの空き容量が返る（バイト単位）
             ' nLenFil is the size computed from the zip files, not from the original databases.
             If nLenFre < nLenFil Then
@@ -1069,11 +1073,11 @@ CnvZip:
         ' Clears the fixed folder after conversion, both for zip input and for direct .mdb input.
         a_DelTmp("C:\ProgramWxTmp\")
 
-        StatusLabel.Text = z2FrmMsg
-        Me.Cursor = Cursors.Default
         bFst_CnvEvr = True                                                      'True:正しく処理された
 
 CnvPath:
+        StatusLabel.Text = z2FrmMsg
+        Me.Cursor = Cursors.Default
     End Function
 
 
