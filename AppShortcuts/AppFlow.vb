@@ -388,14 +388,14 @@ Module AppFlow
 								If LocalSettings.o1Ini.bDiaFin = True Then                                                                  '各「終了確認」機能設定
 									AppCommon.q0Msg = "郵便番号辞書ファイルを更新しました。"
 									AppCommon.q0Ttl = "■ 郵便番号辞書ファイル更新 ■"
-									AppCommon.n0Dmy = zz4msb.n_MsgBox(1, AppCommon.q0Msg, AppCommon.q0Ttl, 10, True)
+									AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(1, AppCommon.q0Msg, AppCommon.q0Ttl, 10, True)
 								End If
 							End If
 						End If
 					End If
 					' If the OS check fails, the main form is never opened and nothing is saved
 					' back to the registry or local data.
-					If zz424.bSrt_WinVer(j1WinVerL, j1WinVerH, n1WInBldL, n1WinBldH, z1AppNme, q1WinOsx, True, z1UrlQst) = True Then     'OSバージョン・ビルド番号を確認する
+					If OsVersionCheck.bSrt_WinVer(j1WinVerL, j1WinVerH, n1WInBldL, n1WinBldH, z1AppNme, q1WinOsx, True, z1UrlQst) = True Then     'OSバージョン・ビルド番号を確認する
 						' After aaa1 returns, "abt" or "end" skips every exit-time save below; any
 						' other value saves cloud, registry and local data.
 						Call FormLauncher.OpenForm("aaa1")                    '顧客マスター編集処理
@@ -723,7 +723,7 @@ aEvrEnd_Loop:
 				' skipped.
 				bRet = CloudService.bSky_UseSttEnd(2, .qNbx, 0, 0, .qClpSkv, nErr, qErr)            '新規作成番号ファイルをクラウドサーバーから呼び出す
 				If bRet = False Then           'クラウドエラー処理
-					If zz4msb.b_ErrRetry(nErr, "クラウドエラー", qErr) = True Then
+					If MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qErr) = True Then
 						GoTo aEvrEnd_Loop
 					Else
 						q1Flw = "end"                                                       '終端処理にエラー発生をセット
@@ -761,7 +761,7 @@ aEvrFst_Loop:
 				' this call.
 				bRet = CloudService.bSky_UseSttEnd(1, .qNbx, AppCommon.o0App.nGrpNow, 0, .qClpSkv, nErr, qErr)            '新規作成番号ファイルをクラウドサーバーから呼び出す
 				If bRet = False Then           'クラウドエラー処理
-					If zz4msb.b_ErrRetry(nErr, "クラウドエラー", qErr) = True Then
+					If MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qErr) = True Then
 						GoTo aEvrFst_Loop
 					Else
 						q1Flw = "end"                                                       '終端処理にエラー発生をセット
@@ -1502,7 +1502,7 @@ aEvrFst_Loop:
 ' renames are skipped.
 Aaa200_Loop:
 		If CloudService.bSky_UseUpl(qSrc, nErr, qMsg) = False Then           'Skyサーバーファイル送信処理
-			If zz4msb.b_ErrRetry(nErr, "ファイルエラー", qMsg) = True Then
+			If MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) = True Then
 				GoTo Aaa200_Loop                            'ファイルエラーが発生した場合のリトライ処理
 			Else
 				Exit Sub
@@ -1515,7 +1515,7 @@ Aaa200_Loop:
 			qSrc = AppUtility.qZzc_FilNme("bas", 0)
 Aaa200B_Loop:
 			If CloudService.bSky_UseUpl(qSrc, nErr, qMsg) = False Then           'Skyサーバーファイル送信処理
-				If zz4msb.b_ErrRetry(nErr, "ファイルエラー", qMsg) = True Then
+				If MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) = True Then
 					GoTo Aaa200B_Loop                            'ファイルエラーが発生した場合のリトライ処理
 				Else
 					Exit Sub
@@ -1529,7 +1529,7 @@ Aaa200B_Loop:
 			qSrc = AppUtility.qZzc_FilNme("bas", -1)
 Aaa200C_Loop:
 			If CloudService.bSky_UseUpl(qSrc, nErr, qMsg) = False Then           'Skyサーバーファイル送信処理
-				If zz4msb.b_ErrRetry(nErr, "ファイルエラー", qMsg) = True Then
+				If MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) = True Then
 					GoTo Aaa200C_Loop                            'ファイルエラーが発生した場合のリトライ処理
 				Else
 					Exit Sub
@@ -1545,7 +1545,7 @@ aZza_SkyEnd_Loop:
 			' Unlike the uploads, a declined retry here moves on to the next file instead of
 			' leaving the sub.
 			If AppCommon.b_FilMve(qFil, qToo, nErr, qMsg) = False Then
-				If zz4msb.b_ErrRetry(nErr, "ファイルエラー", qMsg) = True Then
+				If MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) = True Then
 					GoTo aZza_SkyEnd_Loop
 				End If
 			End If
@@ -1580,13 +1580,13 @@ aZza_SkyEnd_Loop:
 										"そのファイルを、スカイサーバーにアップロードしますか？" & vbCrLf & vbCrLf &
 										"（通常は［はい］を選択しますが、マルチインストールの場合は慎重にご判断ください）"
 			AppCommon.q0Ttl = "■ ファイルアップロード ■"
-			If zz4msb.n_MsgBox(2, AppCommon.q0Msg, AppCommon.q0Ttl, 0, True) = 1 Then
+			If MessageBoxHelper.n_MsgBox(2, AppCommon.q0Msg, AppCommon.q0Ttl, 0, True) = 1 Then
 				For nIdx = 1 To nMdbS
 aZza_SkyFst_LoopUpl:
 					' If b_ErrRetry returns False, that file is skipped and the loop continues
 					' with the next.
 					If CloudService.bSky_UseUpl(qMdb(nIdx), nErr, qMsg) = False Then
-						If zz4msb.b_ErrRetry(nErr, "ファイルエラー", qMsg) = True Then
+						If MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) = True Then
 							GoTo aZza_SkyFst_LoopUpl                            'ファイルエラーが発生した場合のリトライ処理
 						End If
 					End If
@@ -1601,7 +1601,7 @@ aZza_SkyFst_LoopUpl:
 			qSrc = AppUtility.qZzc_FilNme("bas", 0)                                                 '@@@v8(システムデータベース取得)
 aZza_SkyFst_Loop:
 			If CloudService.bSky_UseDwl(qSrc, 0, nErr, qMsg) = False Then           'Skyサーバーファイル取得処理
-				If zz4msb.b_ErrRetry(nErr, "クラウドエラー", qMsg) = True Then
+				If MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qMsg) = True Then
 					GoTo aZza_SkyFst_Loop                            'ファイルエラーが発生した場合のリトライ処理
 				Else
 					' Declining the retry ends the run; Main checks q1Flw right after this sub
@@ -1623,7 +1623,7 @@ aZza_SkyFst_Loop:
 		qSys = AppUtility.qZzc_FilNme("bas", AppCommon.o0App.nGrpNow)														 'マスターデータベースパス名
 aZza_SkyFst_Loop2:
 		If CloudService.bSky_UseDwl(qSys, AppCommon.o0App.nGrpNow, nErr, qMsg) = False Then           'Skyサーバーファイル取得処理
-			If zz4msb.b_ErrRetry(nErr, "クラウドエラー", qMsg) = True Then
+			If MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qMsg) = True Then
 				GoTo aZza_SkyFst_Loop2                            'ファイルエラーが発生した場合のリトライ処理
 			Else
 				q1Flw = "end"
@@ -1638,7 +1638,7 @@ aZza_SkyFst_Loop2:
 			qSrc = AppUtility.qZzc_FilNme("bas", -1)
 aZza_SkyFst_Loop3:
 			If CloudService.bSky_UseDwl(qSrc, AppCommon.o0App.nGrpNow, nErr, qMsg) = False Then           'Skyサーバーファイル取得処理
-				If zz4msb.b_ErrRetry(nErr, "クラウドエラー", qMsg) = True Then
+				If MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qMsg) = True Then
 					GoTo aZza_SkyFst_Loop3                            'ファイルエラーが発生した場合のリトライ処理
 				Else
 					' This is the last step, so setting "end" here needs no Exit Sub.

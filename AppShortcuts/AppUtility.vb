@@ -148,7 +148,7 @@ Module AppUtility
 		If bAsk Then
 			q0Msg = "ブラウザを起動して、次のページを表示します。" & vbCrLf & vbCrLf & qUrl & vbCrLf & vbCrLf & "よろしいですか？"
 			q0Ttl = "■ ブラウザ起動 ■"
-			If zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Return False
+			If MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Return False
 		End If
 		Return bPrc_Stt(AppCommon.q_UrlMap(qUrl))
 	End Function
@@ -166,7 +166,7 @@ Module AppUtility
 		Catch ex As Exception
 			q0Msg = "次の内容を開くことができませんでした。" & vbCrLf & vbCrLf & qTgt & vbCrLf & vbCrLf & "エラー内容： " & ex.Message
 			q0Ttl = "■ 起動エラー ■"
-			n0Dmy = zz4msb.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
+			n0Dmy = MessageBoxHelper.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
 			Return False
 		End Try
 	End Function
@@ -245,7 +245,7 @@ Module AppUtility
 		q0Ttl = "■ データフォルダー設定 ■"
 		If bAsk Then
 			q0Msg = "データフォルダーを変更します。" & vbCrLf & vbCrLf & "現在のデータフォルダー：" & AppCommon.o0App.qFolDatE & vbCrLf & vbCrLf & "よろしいですか？"
-			If zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Return False
+			If MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Return False
 		End If
 		qFol = AppCommon.q_FolRef("データフォルダーを指定してください。", AppCommon.o0App.qFolDatE, False)
 		If qFol = "" Then Return False
@@ -254,7 +254,7 @@ Module AppUtility
 			AppCommon.b0Dmy = AppCommon.b_Reg(2, z1AppId, "app", "fol", AppCommon.q_PwdEnc(2, .qFolDatE, False), 0, "")    '格納フォルダ
 			q0Msg = "データフォルダーを変更しました。" & vbCrLf & vbCrLf & .qFolDatE & vbCrLf & vbCrLf & "整合性保持のため、" & z1AppNme & "を終了します。"
 		End With
-		n0Dmy = zz4msb.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
+		n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
 		Return True
 	End Function
 
@@ -300,7 +300,7 @@ Module AppUtility
 		Catch ex As Exception
 			q0Msg = "データ補充でエラーがありました。" & vbCrLf & vbCrLf & qPth & vbCrLf & "エラー内容： " & ex.Message
 			q0Ttl = "■ データ補充 ■"
-			n0Dmy = zz4msb.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
+			n0Dmy = MessageBoxHelper.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
 			Return False
 		End Try
 	End Function
@@ -418,14 +418,14 @@ Module AppUtility
 		q0Ttl = "■ グループ確認 ■"
 		If nGrp < 1 OrElse nGrp > o1Max.nGrpS Then
 			q0Msg = "グループ（" & nGrp & "）が存在しません。" & vbCrLf & vbCrLf & "グループ選択で、グループ（1～" & o1Max.nGrpS & "）を選択してください。"
-			n0Dmy = zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
+			n0Dmy = MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
 			Return False
 		End If
 		If o1Fnc.bCstExcEvr Then
 			nRet = AppCommon.n_Exc(1, qZzc_FolDat() & qZzc_FilNme("etc", -11), nGrp, oExc, bExc, qMsg)     '排他を取る
 			If nRet <> 1 Then
 				q0Msg = "グループ（" & AppCommon.o0GrpA(nGrp).qGrp & "）を開始できません。" & vbCrLf & vbCrLf & "エラー内容(" & nRet & ")： " & qMsg
-				n0Dmy = zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
+				n0Dmy = MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
 				Return False
 			End If
 		End If
@@ -449,7 +449,7 @@ Module AppUtility
 					"前回クラウドバックアップ日付：" & If(.qCldBak = "", "－", .qCldBak) & vbCrLf & .qCldBax & vbCrLf & vbCrLf & .qCldBaq
 		End With
 		q0Ttl = "■ クラウドバックアップ ■"
-		Return zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) = 1
+		Return MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) = 1
 	End Function
 
 	'@------------------------------------------------------------------------------
@@ -853,7 +853,7 @@ Module AppUtility
 							Call oDb_Exe(oCon, False, "CREATE TABLE IF NOT EXISTS " & z1TblMas & " (Ctg INTEGER, Knd TEXT, Seq INTEGER, Clp TEXT)")
 							If CInt(oDb_Exe(oCon, True, "SELECT COUNT(*) FROM " & z1TblMas)) >= o1Max.nMasS Then
 								q0Msg = "マスター登録数が上限（" & o1Max.nMasS & "件）です。" & vbCrLf & vbCrLf & "不要なマスターを削除してから、登録してください。"
-								n0Dmy = zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
+								n0Dmy = MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
 								Exit Sub
 							End If
 							Call oDb_Exe(oCon, False, "INSERT INTO " & z1TblMas & " (Ctg, Knd, Seq, Clp) VALUES (@p0, @p1, " &
@@ -862,18 +862,18 @@ Module AppUtility
 						End Using
 					Catch ex As Exception
 						q0Msg = "マスター登録でエラーがありました。" & vbCrLf & vbCrLf & "エラー内容： " & ex.Message
-						n0Dmy = zz4msb.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
+						n0Dmy = MessageBoxHelper.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
 						Exit Sub
 					End Try
 					If LocalSettings.o1Ini.bDiaFin Then
 						q0Msg = "マスター登録しました。"
-						n0Dmy = zz4msb.n_MsgBox(1, q0Msg, q0Ttl, 10, True)
+						n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 10, True)
 					End If
 				Case 1, 3                                                           '呼出・編集
 					If Not LocalSettings.bZzf_Lod("mas") Then Exit Sub
 					If nFun = 1 AndAlso .nRowS = 0 Then
 						q0Msg = "マスター呼出する " & .qKnd & " のデータがありません。"
-						n0Dmy = zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 10, True)
+						n0Dmy = MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 10, True)
 						Exit Sub
 					End If
 					.nKnd = nFun

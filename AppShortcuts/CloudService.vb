@@ -162,7 +162,7 @@ Module CloudService
 		Dim qErr As String = ""
 		Dim qClp As String = ""
 		Dim qTtl As String = "■ クラウド接続 ■"
-		Dim qNbx As String = zz4inp.q_InpBox(qTtl, "▼お客様番号", AppCommon.o0App.qNbx, False, "接続するお客様番号を入力してください。", 180).Trim
+		Dim qNbx As String = InputDialog.q_InpBox(qTtl, "▼お客様番号", AppCommon.o0App.qNbx, False, "接続するお客様番号を入力してください。", 180).Trim
 		If qNbx = "" Then Exit Sub
 		Dim qUrl As String = qSky_Knd(o0Sky.qUrlEvrAco, o0Sky.qUrlSkyAco) & qNbx
 		If Not bSky_GetSku2(qUrl & ".sku", qClp, nErr, qErr) OrElse Not bSky_GetSkv(qUrl & ".skv", nErr, qErr) Then
@@ -170,7 +170,7 @@ Module CloudService
 			Exit Sub
 		End If
 		If PasswordDialog.q_Pwd("パスワードを入力してください。", qTtl, "", False) <> AppCommon.o0App.qPwd Then
-			AppCommon.n0Dmy = zz4msb.n_MsgBox(3, "パスワードが異なります。", qTtl, 30, True)
+			AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(3, "パスワードが異なります。", qTtl, 30, True)
 			Exit Sub
 		End If
 		With AppCommon.o0App
@@ -178,7 +178,7 @@ Module CloudService
 			.qAppNme = AppUtility.qZzc_AppNme(True, .qEdi, .nIstS)
 		End With
 		AppFlow.aZza_RegSet()
-		AppCommon.n0Dmy = zz4msb.n_MsgBox(1, "お客様番号 " & qNbx & " でクラウド接続しました。" & vbCrLf & vbCrLf & AppFlow.z1AppNme & "を再起動してください。", qTtl, 30, True)
+		AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(1, "お客様番号 " & qNbx & " でクラウド接続しました。" & vbCrLf & vbCrLf & AppFlow.z1AppNme & "を再起動してください。", qTtl, 30, True)
 	End Sub
 
 	' 使用許可：この PC を使用許可PC の空き行に設定する
@@ -192,16 +192,16 @@ Module CloudService
 				Exit Sub
 			End If
 			If bSky_Adm(.qClpSkv) Then
-				AppCommon.n0Dmy = zz4msb.n_MsgBox(1, "このPC ≪" & .qMyPc & "≫ は、使用許可PCです。", qTtl, 30, True)
+				AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(1, "このPC ≪" & .qMyPc & "≫ は、使用許可PCです。", qTtl, 30, True)
 				Exit Sub
 			End If
 			Dim qRow As List(Of String) = .qClpSkv.Split({vbCrLf, vbLf}, StringSplitOptions.None).ToList
 			Dim nRow As Integer = qRow.FindIndex(Function(q) q.Split(vbTab)(0).Trim = "")
 			If nRow < 0 OrElse nRow >= .nIstS Then
-				AppCommon.n0Dmy = zz4msb.n_MsgBox(3, "使用許可PCの台数（" & .nIstS & "台）に達しています。" & vbCrLf & vbCrLf & "他のPCの使用許可を解除してから、再試行してください。", qTtl, 30, True)
+				AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(3, "使用許可PCの台数（" & .nIstS & "台）に達しています。" & vbCrLf & vbCrLf & "他のPCの使用許可を解除してから、再試行してください。", qTtl, 30, True)
 				Exit Sub
 			End If
-			If zz4msb.n_MsgBox(2, "このPC ≪" & .qMyPc & "≫ を、使用許可PCに設定しますか？", qTtl, 30, True) <> 1 Then Exit Sub
+			If MessageBoxHelper.n_MsgBox(2, "このPC ≪" & .qMyPc & "≫ を、使用許可PCに設定しますか？", qTtl, 30, True) <> 1 Then Exit Sub
 			qRow(nRow) = String.Join(vbTab, { .qMyPc, .qMacAdr, "", "", "", "", Now.ToString, ""})
 			Dim qClp As String = String.Join(vbCrLf, qRow)
 			If Not bSky_UplSkuSkv(.qNbx, "", qClp, nErr, qErr) Then
@@ -211,7 +211,7 @@ Module CloudService
 			.qClpSkv = qClp
 			AppCommon.b0Dmy = bSky_UplLog(qClp, 0, "")
 			AppCommon.b0Dmy = bSky_MalSnd(.qApp & "製品の使用許可内容が、ユーザー様のPC ≪" & .qMyPc & "≫ により変更されました。", 0, "")
-			AppCommon.n0Dmy = zz4msb.n_MsgBox(1, "使用許可処理できました。", qTtl, 30, True)
+			AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(1, "使用許可処理できました。", qTtl, 30, True)
 		End With
 	End Sub
 
@@ -224,7 +224,7 @@ Module CloudService
 		Dim qPwd As String = PasswordDialog.q_Pwd("新しいパスワードを入力してください。", qTtl, "", False)
 		If qPwd = "" Then Exit Sub
 		If PasswordDialog.q_Pwd("確認のため、新しいパスワードを再度入力してください。", qTtl, "", False) <> qPwd Then
-			AppCommon.n0Dmy = zz4msb.n_MsgBox(3, "パスワードが一致しません。", qTtl, 30, True)
+			AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(3, "パスワードが一致しません。", qTtl, 30, True)
 			Exit Sub
 		End If
 		With AppCommon.o0App
@@ -241,7 +241,7 @@ Module CloudService
 			.qPwd = qPwd : .qPwdMry = ""
 		End With
 		AppFlow.aZza_RegSet()
-		AppCommon.n0Dmy = zz4msb.n_MsgBox(1, "パスワードを変更しました。", qTtl, 30, True)
+		AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(1, "パスワードを変更しました。", qTtl, 30, True)
 	End Sub
 
 	' 旧製品情報の入力（キャンセルは bEnt = False）
@@ -395,7 +395,7 @@ Module CloudService
 			Catch ex As Exception
 				nErr = Err.Number : qErr = ex.Message
 			End Try
-		Loop While zz4msb.b_ErrRetry(nErr, "クラウドバックアップエラー", qErr)
+		Loop While MessageBoxHelper.b_ErrRetry(nErr, "クラウドバックアップエラー", qErr)
 	End Sub
 
 	' 共有伝言ファイルの日付スタンプ（yyyyMMddHHmmss）
@@ -444,7 +444,7 @@ Module CloudService
 		Dim dSec As Double = Math.Max(oSw.Elapsed.TotalSeconds, 0.001)
 		Cursor.Current = Cursors.Default
 		If bRet Then
-			AppCommon.n0Dmy = zz4msb.n_MsgBox(1, "通信速度（ダウンロード）： " & (oDat.Length * 8 / dSec / 1000000).ToString("0.00") & " Mbps" & vbCrLf & vbCrLf &
+			AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(1, "通信速度（ダウンロード）： " & (oDat.Length * 8 / dSec / 1000000).ToString("0.00") & " Mbps" & vbCrLf & vbCrLf &
 											  "（" & oDat.Length.ToString("#,0") & " バイト ／ " & dSec.ToString("0.000") & " 秒）", qTtl, 60, True)
 		Else
 			aSky_ErrMsg(nErr, qErr, qTtl)
@@ -479,7 +479,7 @@ Module CloudService
 	End Function
 
 	Private Sub aSky_ErrMsg(ByVal nErr As Integer, ByVal qErr As String, ByVal qTtl As String)
-		AppCommon.n0Dmy = zz4msb.n_MsgBox(3, "クラウド接続で、エラー（" & nErr.ToString & "）がありました。" & vbCrLf & vbCrLf & "エラー内容： " & qErr & vbCrLf & vbCrLf &
+		AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(3, "クラウド接続で、エラー（" & nErr.ToString & "）がありました。" & vbCrLf & vbCrLf & "エラー内容： " & qErr & vbCrLf & vbCrLf &
 										  "お客様番号を確認し、もし問題なければ 弊社にご連絡ください。", qTtl, 120, True)
 	End Sub
 

@@ -33,11 +33,11 @@ Module DataConversion
 					Call aZzv_Tbl(qSrc, AppUtility.qZzc_FolDat & qFil)
 					Exit Do
 				Catch ex As Exception
-					If Not zz4msb.b_ErrRetry(Err.Number, "ファイルエラー", ex.Message) Then Exit Do
+					If Not MessageBoxHelper.b_ErrRetry(Err.Number, "ファイルエラー", ex.Message) Then Exit Do
 				End Try
 			Loop
 			Do Until bEvr OrElse CloudService.bSky_UplFilEch(AppCommon.o0App.nSvrNbr, CloudService.o0SksA(AppCommon.o0App.nSvrNbr).qFtpSkyDat & AppCommon.o0App.qNbx & "/", AppUtility.qZzc_FolDat, qFil, nErr, qErr)
-				If Not zz4msb.b_ErrRetry(nErr, "クラウドエラー", qErr) Then Exit Do
+				If Not MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qErr) Then Exit Do
 			Loop
 		Next
 		AppCommon.q0Dmy = AppUtility.qZzc_GrpSveLod("lod", 0, 0, 0, "")        'グループ情報を読み直す

@@ -30,20 +30,20 @@ Module EstimateCommands
                 q0Msg = "組込費付加再計算を実行します。" & vbNewLine & vbNewLine & "よろしいですか？"
                 q0Ttl = "■ 組込費付加再計算 ■"
                 ' Any answer other than 1 cancels.
-                If zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Exit Sub
+                If MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Exit Sub
                 qAbk = False
 
             Case 2 '組込費除去再(g)計算
                 q0Msg = "組込費除去再計算を実行します。" & vbNewLine & vbNewLine & "よろしいですか？"
                 q0Ttl = "■ 組込費除去再計算 ■"
-                If zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Exit Sub
+                If MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Exit Sub
                 ' Only mode 2 passes True, which removes the fee; modes 1 and 4 add it.
                 qAbk = True
 
             Case 4 '単価・組込費一括削除
                 q0Msg = "単価・組込費一括削除を実行します。" & vbNewLine & vbNewLine & "よろしいですか？"
                 q0Ttl = "■ 単価・組込費一括削除 ■"
-                If zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Exit Sub
+                If MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Exit Sub
                 qAbk = False
                 With MemoFormInstance
                     '単価(7)・組込費(他)の削除
@@ -120,7 +120,7 @@ Module EstimateCommands
                 '該当マスタ無し
                 q0Msg = "マスター呼出する " & .qKnd & " のデータがありません。"
                 q0Ttl = "■ マスター呼出 ■"
-                n0Dmy = zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 10, True)
+                n0Dmy = MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 10, True)
                 GoTo Finish
             End If
             OpenForm("x31m")
@@ -140,7 +140,7 @@ Module EstimateCommands
                     q0Msg = "マスターデータ（行数：" & o1MasT.nRowS & "）を反映させると、最後の方の行が消失します。" _
                             & vbNewLine & vbNewLine & "再度 指定してください。"
                     q0Ttl = "■ 商品マスター複数行呼出 ■"
-                    n0Dmy = zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 10, True)
+                    n0Dmy = MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 10, True)
                     GoTo Finish
                 End If
                 aZzc_Msg(True, "　しばらくお待ちください・・・")

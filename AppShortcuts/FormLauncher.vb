@@ -142,7 +142,7 @@ Module FormLauncher
             AppCommon.q0Ttl = "■ 独自メーラー ■"
             ' Only a result of 1 starts the export. Any other answer skips it, and the mailer
             ' still opens below.
-            Select Case zz4msb.n_MsgBox(2, AppCommon.q0Msg, AppCommon.q0Ttl, 30, True)
+            Select Case MessageBoxHelper.n_MsgBox(2, AppCommon.q0Msg, AppCommon.q0Ttl, 30, True)
                 Case 1                                  'ＯＫ
                     Call AppUtility.aZzc_IniPrn()       '変数初期化
                     ' Flow 13 must be set before "pra1" runs, because print selection routes on it

@@ -91,7 +91,7 @@ Public Class GroupInfoForm
         AppCommon.q0Msg = "グループ情報のファイル数を、厳密に調査します。" & vbCrLf & vbCrLf & "少し時間を要しますが、実行してよろしいですか？"
         AppCommon.q0Ttl = "■ 厳密調査 ■"
         ' The recount runs only when the dialog returns 1.
-        If My.Forms.zz4msb.n_MsgBox(2, AppCommon.q0Msg, AppCommon.q0Ttl, 30, True) = 1 Then
+        If My.Forms.MessageBoxHelper.n_MsgBox(2, AppCommon.q0Msg, AppCommon.q0Ttl, 30, True) = 1 Then
 
             ' グループ生成できれば、表示更新する
             Me.Cursor = Cursors.WaitCursor

@@ -15,7 +15,7 @@ Public Class GroupManagementForm
         Me.Focus()
         ' -1 saves and stays open if the save fails, 0 cancels the close, and any other result
         ' closes without saving.
-        Select Case zz4msb.n_UnloadCnf(b2Chg, "保存")
+        Select Case MessageBoxHelper.n_UnloadCnf(b2Chg, "保存")
             Case -1
                 If bGrp_Sve() = False Then
                     e.Cancel = True
@@ -199,7 +199,7 @@ Public Class GroupManagementForm
             If LocalSettings.o1Ini.bDiaFin Then
                 AppCommon.q0Msg = "保存しました。"
                 AppCommon.q0Ttl = "■ グループ管理保存 ■"
-                AppCommon.n0Dmy = zz4msb.n_MsgBox(1, AppCommon.q0Msg, AppCommon.q0Ttl, 10, True)
+                AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(1, AppCommon.q0Msg, AppCommon.q0Ttl, 10, True)
             End If
 
             bGrp_Sve = True

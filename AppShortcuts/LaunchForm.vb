@@ -235,7 +235,7 @@ Public Class LaunchForm
             q0Msg = "クラウド接続で、エラー（" & nErr.ToString & "）がありました" & vbCrLf _
                 & vbCrLf & "お客様番号を確認し、もし問題なければ 弊社にご連絡ください。"
             q0Ttl = "■ クラウドエラー ■"
-            n0Dmy = zz4msb.n_MsgBox(3 _
+            n0Dmy = MessageBoxHelper.n_MsgBox(3 _
                         , q0Msg, q0Ttl, 120, True)
 
             Exit Sub
@@ -249,7 +249,7 @@ Public Class LaunchForm
             q0Msg = "クラウド接続で、エラー（" & nErr.ToString & "）がありました" & vbCrLf _
                 & vbCrLf & "お客様番号を確認し、もし問題なければ 弊社にご連絡ください。"
             q0Ttl = "■ クラウドエラー ■"
-            n0Dmy = zz4msb.n_MsgBox(3 _
+            n0Dmy = MessageBoxHelper.n_MsgBox(3 _
                         , q0Msg, q0Ttl, 120, True)
 
             Exit Sub
@@ -316,7 +316,7 @@ Public Class LaunchForm
             & vbCrLf & "（ライトエディションの場合、［いいえ］を選択してください）"
         q0Ttl = "■ ローカルスタート ■"
 
-        Select Case zz4msb.n_MsgBox(-2, q0Msg, q0Ttl, 30, True)
+        Select Case MessageBoxHelper.n_MsgBox(-2, q0Msg, q0Ttl, 30, True)
             Case 1
                 qEdi = "hyp"
             Case 2
@@ -390,7 +390,7 @@ Public Class LaunchForm
                                 & AppCommon.q_Dte(.nLmt, False, 11) _
                                 & vbCrLf & vbCrLf & "お手数をおかけいたしますが、弊社までご連絡いただけますでしょうか。"
                                 q0Ttl = "■ 有効期限 ■"
-                                n0Dmy = zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 120, True)
+                                n0Dmy = MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 120, True)
                                 Exit Sub
                             End If
                         End With
@@ -406,7 +406,7 @@ Public Class LaunchForm
                                         & vbCrLf & "※同処理には 数十秒程度の処理時間を要します。"
                                     q0Ttl = "■ 使用許可PC ■"
 
-                                    Select Case zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 120, False)
+                                    Select Case MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 120, False)
                                         Case 1
                                             If bFst_AdmAdd(.nIstS, .qClpSkv, n) = False Then
                                                 Exit Sub
@@ -419,7 +419,7 @@ Public Class LaunchForm
                                     q0Msg = "現在ご使用のPCは、使用許可PCでありません。" & vbCrLf _
                                         & vbCrLf & "使用許可で、使用許可PCに設定してください。"
                                     q0Ttl = "■ 使用許可PC ■"
-                                    n0Dmy = zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 120, True)
+                                    n0Dmy = MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 120, True)
                                     Exit Sub
                                 End If
                             End If
@@ -477,7 +477,7 @@ Public Class LaunchForm
 
         q0Ttl = "■ オフライン稼働 ■"
 
-        Select Case zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 120, False)
+        Select Case MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 120, False)
             Case 1
 
                 Select Case o0App.nPrdKnd
@@ -491,7 +491,7 @@ Public Class LaunchForm
                                 qPthFrm = AppUtility.qZzc_FolDat & qFilNme
 
                                 Do
-                                Loop Until b_FilMve(qPthFrm, qPth9, nErr1, qErr1) = True OrElse zz4msb.b_ErrRetry(nErr1, "ファイルエラー", qErr1) = False
+                                Loop Until b_FilMve(qPthFrm, qPth9, nErr1, qErr1) = True OrElse MessageBoxHelper.b_ErrRetry(nErr1, "ファイルエラー", qErr1) = False
 
                             End If
 
@@ -528,7 +528,7 @@ Public Class LaunchForm
                     & vbCrLf & vbCrLf & "エラー内容(" & nErr1.ToString & ")： " & qErr1
 
             q0Ttl = "■ オフライン稼働 ■"
-            n0Dmy = zz4msb.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
+            n0Dmy = MessageBoxHelper.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
         End If
 
     End Sub
@@ -560,7 +560,7 @@ Public Class LaunchForm
             q0Msg = "クラウド接続で、エラー（" & nErr.ToString & "）がありました" & vbCrLf _
                 & vbCrLf & "お客様番号を確認し、もし問題なければ 弊社にご連絡ください。"
             q0Ttl = "■ クラウドエラー ■"
-            n0Dmy = zz4msb.n_MsgBox(3 _
+            n0Dmy = MessageBoxHelper.n_MsgBox(3 _
                         , q0Msg, q0Ttl, 120, True)
 
             Exit Sub
@@ -574,7 +574,7 @@ Public Class LaunchForm
             q0Msg = "クラウド接続で、エラー（" & nErr.ToString & "）がありました" & vbCrLf _
                 & vbCrLf & "お客様番号を確認し、もし問題なければ 弊社にご連絡ください。"
             q0Ttl = "■ クラウドエラー ■"
-            n0Dmy = zz4msb.n_MsgBox(3 _
+            n0Dmy = MessageBoxHelper.n_MsgBox(3 _
                         , q0Msg, q0Ttl, 120, True)
 
             Exit Sub
@@ -601,7 +601,7 @@ Public Class LaunchForm
 
             q0Ttl = "■ 有料版変更 ■"
 
-            Select Case zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, False)
+            Select Case MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, False)
                 Case 1
                     Me.Cursor = Cursors.WaitCursor
                     Dim qDspWrk As String = StatusLabel.Text
@@ -625,14 +625,14 @@ Public Class LaunchForm
                             & vbCrLf & vbCrLf & "お手数ですが、終了後『見積番８』を起動していただけますでしょうか。"
                     q0Ttl = "■ 有料版変更 ■"
 
-                    n0Dmy = zz4msb.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
+                    n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
 
                 Case Else
                     q0Msg = "『見積番８』を有料版に変更いたしました。" _
                             & vbCrLf & vbCrLf & "環境等整合性のため、『見積番８』を一度終了します。" _
                             & vbCrLf & vbCrLf & "お手数ですが、終了後『見積番８』を起動していただけますでしょうか。"
                     q0Ttl = "■ 有料版変更 ■"
-                    n0Dmy = zz4msb.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
+                    n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
 
             End Select
 
@@ -664,7 +664,7 @@ Public Class LaunchForm
 
             Do
             Loop Until b_FilCpy(True, qPthFrm, qPthTo8, nErr, qErr) = True _
-                OrElse zz4msb.b_ErrRetry(nErr, "ファイルエラー", qErr) = False
+                OrElse MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qErr) = False
 
         Next
 
@@ -693,7 +693,7 @@ Public Class LaunchForm
 
             Do
             Loop Until bSky_UplFilEch(o0App.nSvrNbr, qSvrSabDat, qFolDatF, qFilNme, nErr, qErr) = True _
-                OrElse zz4msb.b_ErrRetry(nErr, "クラウドエラー", qErr) = False
+                OrElse MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qErr) = False
 
         Next
 
@@ -792,7 +792,7 @@ Public Class LaunchForm
 
         q0Ttl = "■ ソフト強制更新 ■"
 
-        Select Case zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
+        Select Case MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
             Case 1
                 Dim qUrlUpx As String = "https://www.vendor.example/upx/mib8/"
                 Dim qFilUpx As String = "mib8.upx"
@@ -815,7 +815,7 @@ Public Class LaunchForm
 
         q0Ttl = "■ ブラウザ起動 ■"
 
-        Select Case zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
+        Select Case MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
             Case 1
                 b0Dmy = AppUtility.bZzc_Sit(False, "https://www.vendor.example/qfrm/SslReg.html")
                 a_Sleep(3) '   再登録した場合、Firefoxを使用しているとここで WebExplorer がエラーで落ちるため3秒まつ
@@ -865,7 +865,7 @@ Public Class LaunchForm
                     & vbCrLf & vbCrLf & "エラー内容(" & nErr.ToString & ")： " & qErr _
                     & vbCrLf & vbCrLf & "考えられる対策を施してから、再試行してください。"
                 q0Ttl = "■ 使用許可エラー ■"
-                n0Dmy = zz4msb.n_MsgBox(4 _
+                n0Dmy = MessageBoxHelper.n_MsgBox(4 _
                             , q0Msg, q0Ttl, 180, True)
 
             Else
@@ -898,7 +898,7 @@ Public Class LaunchForm
 
                 '   本処理がOKの場合のエラーもこの関数のエラーだが、しかしいちおうＯｋをかえす
 
-                n0Dmy = zz4msb.n_MsgBox(1 _
+                n0Dmy = MessageBoxHelper.n_MsgBox(1 _
                             , q0Msg, q0Ttl, 30, True)
 
                 bRetSky = True
@@ -983,7 +983,7 @@ Public Class LaunchForm
                         q0Msg = "パスワードが異なります。"
                         q0Ttl = "■ パスワード不合致 ■"
 
-                        n0Dmy = zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
+                        n0Dmy = MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
 
                     Case Else
 
@@ -992,7 +992,7 @@ Public Class LaunchForm
 
                         q0Ttl = "■ パスワード不合致 ■"
 
-                        n0Dmy = zz4msb.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
+                        n0Dmy = MessageBoxHelper.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
 
                         Me.Cursor = Cursors.WaitCursor
                         StatusLabel.Text = "　強制終了中です・・・"

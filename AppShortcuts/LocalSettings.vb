@@ -111,7 +111,7 @@ Module LocalSettings
 			Return True
 		Catch ex As Exception
 			nRetErr = Err.Number : qRetErr = ex.Message
-			If bMsg Then AppCommon.n0Dmy = zz4msb.n_MsgBox(4, "設定データを保存できませんでした。" & vbCrLf & vbCrLf & ex.Message, "■ 設定データ保存 ■", 30, True)
+			If bMsg Then AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(4, "設定データを保存できませんでした。" & vbCrLf & vbCrLf & ex.Message, "■ 設定データ保存 ■", 30, True)
 			Return False
 		End Try
 	End Function

@@ -103,7 +103,7 @@ Public Class MainMenuForm
     Private Sub BtnInf1_Click(sender As Object, e As EventArgs) Handles BtnInf1.Click
         q0Msg = o0App.qLicInf
         q0Ttl = "■ ライセンス情報 ■"
-        n0Dmy = My.Forms.zz4msb.n_MsgBox(1, q0Msg, q0Ttl, 0, True)
+        n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 0, True)
     End Sub
 
 
@@ -181,7 +181,7 @@ Public Class MainMenuForm
                 "よろしいですか？"
         q0Ttl = "■ バックアップ ■"
         ' Any answer other than 1 cancels before anything is touched.
-        If My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then GoTo ExitPath
+        If My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then GoTo ExitPath
 
         q0Msg = "USBメモリー等の バックアップ先を指定してください。" &
                 vbCrLf &
@@ -214,7 +214,7 @@ Public Class MainMenuForm
                         Me.Cursor = Cursors.WaitCursor
                         ' Continue Do retries the same file; declining aborts the whole backup.
                         If Not bSky_DwlFilEch(o0App.nSvrNbr, qSvrFol, o0App.qFolTmp, qFilTgt, nErr, qMsg) Then
-                            If My.Forms.zz4msb.b_ErrRetry(nErr, "ファイルエラー", qMsg) Then Continue Do
+                            If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) Then Continue Do
                             GoTo ExitPath
                         End If
                         Exit Do
@@ -233,7 +233,7 @@ Public Class MainMenuForm
                             vbCrLf &
                             "再試行しますか？"
                     q0Ttl = "■ バックアップ ■"
-                Loop While My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) = 1
+                Loop While My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) = 1
                 GoTo ExitPath
         End Select
 
@@ -247,7 +247,7 @@ Public Class MainMenuForm
             Do
                 ' qPthMdbA holds one path at index 1, matching the count of 1 passed first.
                 If Not bXc1_ZipFilPak(1, qPthMdbA, o0App.qFolTmp, "mib8pwd", qFilTgt, "", nErr, qMsg) Then
-                    If My.Forms.zz4msb.b_ErrRetry(nErr, "ファイルエラー", qMsg) Then Continue Do
+                    If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) Then Continue Do
                     GoTo ExitPath
                 End If
                 Exit Do
@@ -265,7 +265,7 @@ Public Class MainMenuForm
                     vbCrLf &
                     "エラーを確認し、ご対応の程お願い申しあげます。"
             q0Ttl = "■ バックアップ ■"
-            n0Dmy = My.Forms.zz4msb.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
+            n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
             GoTo ExitPath
         End If
 
@@ -289,7 +289,7 @@ Public Class MainMenuForm
                         vbCrLf &
                         "別の空き容量の多い USBメモリー等を用意し、処理をやり直してください。"
                 q0Ttl = "■ バックアップ ■"
-                n0Dmy = My.Forms.zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
+                n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
                 GoTo ExitPath
             End If
         End If
@@ -313,7 +313,7 @@ Public Class MainMenuForm
                     vbCrLf &
                     "再試行しますか？"
             q0Ttl = "■ バックアップ ■"
-        Loop While My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) = 1
+        Loop While My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) = 1
         GoTo ExitPath
 
 2:      q0Msg = "バックアップを完了いたしました。" &
@@ -321,7 +321,7 @@ Public Class MainMenuForm
                 vbCrLf &
                 "バックアップ先：" & qFolTgt
         q0Ttl = "■ バックアップ ■"
-        n0Dmy = My.Forms.zz4msb.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
+        n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
 
 ' Every path, success or failure, passes here, so the temp folder is always recreated empty and
 ' the status and cursor are reset.
@@ -372,7 +372,7 @@ ExitPath:
                 vbCr &
                 "　そして 整合性保持のため、コンバージョン実行後『見積番８』を終了します。"
         q0Ttl = "■ コンバージョン ■"
-        If My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 60, True) = 1 Then
+        If My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 60, True) = 1 Then
             Select Case o0App.nPrdKnd
                 Case = 2        'Skyの場合の処理
                     If Not bFst_CnvSky(nDat7, qPthChkMdbA) Then GoTo ExitPath
@@ -384,7 +384,7 @@ ExitPath:
                     vbCrLf &
                     "整合性保持のため、『見積番８』を終了します。"
             q0Ttl = "■ コンバージョン ■"
-            n0Dmy = My.Forms.zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
+            n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
             Me.Close()
         End If
 
@@ -408,7 +408,7 @@ ExitPath:
                 vbCrLf &
                 "※データ補充後、整合性保持のため、『見積番８』を終了します。"
         q0Ttl = "■ データ補充 ■"
-        If My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then GoTo ExitPath
+        If My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then GoTo ExitPath
 
         ' The menu closes only when bZzc_DatFill returns True; cancel or failure keeps it open.
         If bZzc_DatFill(qZzc_FolDat()) Then
@@ -417,7 +417,7 @@ ExitPath:
                     vbCrLf &
                     "整合性保持のため、『見積番８』を終了します。"
             q0Ttl = "■ データ補充 ■"
-            n0Dmy = My.Forms.zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
+            n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
             Me.Close()
         End If
 
@@ -450,7 +450,7 @@ ExitPath:
                 vbCrLf &
                 "（※処理後、登録メールアドレスに送信いたします）"
         q0Ttl = "■ 排他クリア ■"
-        mbRes = My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
+        mbRes = My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
         If mbRes <> MsgBoxResult.Ok Then GoTo ExitPath
 
         Me.Cursor = Cursors.WaitCursor
@@ -472,7 +472,7 @@ ExitPath:
                     vbCrLf &
                     "再試行しますか？"
             q0Ttl = "■ 排他クリア ■"
-            mbRes = My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
+            mbRes = My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
         Loop While mbRes = MsgBoxResult.Ok
         GoTo ExitPath
 
@@ -491,7 +491,7 @@ ExcSend:
 
         q0Msg = "排他管理情報を、全クリアしました。"
         q0Ttl = "■ 排他クリア ■"
-        mbRes = My.Forms.zz4msb.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
+        mbRes = My.Forms.MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
 
 ExitPath:
         StatusLabel.Text = z2FrmMsg
@@ -524,7 +524,7 @@ ExitPath:
                 vbCrLf &
                 "（※処理後、登録メールアドレスに送信いたします）"
         q0Ttl = "■ エバー排他クリア ■"
-        mbRes = My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
+        mbRes = My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
         If mbRes <> MsgBoxResult.Ok Then Exit Sub
 
         '排他ファイルに対する操作
@@ -541,7 +541,7 @@ Exec:
                     vbCrLf &
                     "再試行しますか？"
             q0Ttl = "■ エバー排他クリア ■"
-            mbRes = My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
+            mbRes = My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
             If mbRes = MsgBoxResult.Ok Then GoTo Exec
             ' This method changes neither the cursor nor the status, so leaving here needs no
             ' cleanup.
@@ -557,7 +557,7 @@ Exec:
 
         q0Msg = "排他管理情報を、全クリアしました。"
         q0Ttl = "■ エバー排他クリア ■"
-        n0Dmy = My.Forms.zz4msb.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
+        n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
     End Sub
 
 
@@ -590,7 +590,7 @@ ExitPath:
                 vbCrLf &
                 "ライセンスを削除しますか？"
         q0Ttl = "■ ライセンス削除 ■"
-        If My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, False) <> 1 Then GoTo ExitPath
+        If My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, False) <> 1 Then GoTo ExitPath
 
         ' The menu closes only after a successful delete; on error it stays open.
         If bZza_RegLix(nErr, qMsg) Then
@@ -599,14 +599,14 @@ ExitPath:
                     vbCrLf &
                     "整合性保持のため、『見積番８』を終了します。"
             q0Ttl = "■ ライセンス削除 ■"
-            n0Dmy = My.Forms.zz4msb.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
+            n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
         Else
             q0Msg = "ライセンス削除処理でエラーがありました。" &
                     vbCrLf &
                     vbCrLf &
                     "エラー内容(" & nErr.ToString & ")： " & qMsg
             q0Ttl = "■ ライセンス削除 ■"
-            n0Dmy = My.Forms.zz4msb.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
+            n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
             GoTo ExitPath
         End If
 
@@ -655,7 +655,7 @@ ExitPath:
                 vbCrLf &
                 "最適化してよろしいですか？"
         q0Ttl = "■ データベース最適化 ■"
-        If My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then GoTo ExitPath
+        If My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then GoTo ExitPath
 
         Me.Cursor = Cursors.WaitCursor
         StatusLabel.Text = "　DB最適化実行中です。長時間を要しますが、お待ちください・・・"
@@ -671,7 +671,7 @@ ExitPath:
                     qFil = qZzc_FilNme("bas", nIdx)
                     Do
                         If Not bSky_DwlFilEch(o0App.nSvrNbr, qSvrFol, o0App.qFolTmp, qFil, nErr, qMsg) Then
-                            If My.Forms.zz4msb.b_ErrRetry(nErr, "クラウドエラー", qMsg) Then Continue Do
+                            If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qMsg) Then Continue Do
                             GoTo ExitPath
                         End If
                         Exit Do
@@ -680,7 +680,7 @@ ExitPath:
             Case Else
                 Do
                     If Not b_FilCpyWil(True, qZzc_FolDat, "mib8x*.*", o0App.qFolTmp, nErr, qMsg) Then
-                        If My.Forms.zz4msb.b_ErrRetry(nErr, "ファイルエラー", qMsg) Then Continue Do
+                        If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) Then Continue Do
                         GoTo ExitPath
                     End If
                     Exit Do
@@ -708,7 +708,7 @@ ExitPath:
                         If bEvr Then
                             Do
                                 If Not bSky_UplGrp(qSvrFol, o0App.qFolTmp, qFil, nErr, qMsg) Then
-                                    If My.Forms.zz4msb.b_ErrRetry(nErr, "クラウドエラー", qMsg) Then Continue Do
+                                    If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qMsg) Then Continue Do
                                     GoTo ExitPath
                                 End If
                                 Exit Do
@@ -719,7 +719,7 @@ ExitPath:
             Case Else
                 Do
                     If Not b_FilCpyWil(True, o0App.qFolTmp, "mib8x*.*", qZzc_FolDat, nErr, qMsg) Then
-                        If My.Forms.zz4msb.b_ErrRetry(nErr, "ファイルエラー", qMsg) Then Continue Do
+                        If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) Then Continue Do
                         GoTo ExitPath
                     End If
                     Exit Do
@@ -731,7 +731,7 @@ ExitPath:
 
         q0Msg = "データベース最適化を終了しました。"
         q0Ttl = "■ データベース最適化 ■"
-        n0Dmy = My.Forms.zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
+        n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
 
 ExitPath:
         StatusLabel.Text = z2FrmMsg
@@ -777,7 +777,7 @@ ExitPath:
         If qPwd1 <> o0App.qPwd Then
             q0Msg = "パスワードが異なります。"
             q0Ttl = "■ パスワード不合致 ■"
-            n0Dmy = My.Forms.zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
+            n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
             a_Sleep(3)                                                          '一定時間表示する
             GoTo ExitPath
         End If
@@ -820,7 +820,7 @@ ExitPath:
                 vbCrLf &
                 "よろしいですか？"
         q0Ttl = "■ リストア ■"
-        mbRes = My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
+        mbRes = My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
 
         If mbRes <> MsgBoxResult.Ok Then GoTo ExitPath
 
@@ -843,7 +843,7 @@ ReFolder:
                     vbCrLf &
                     "エラーを確認し、ご対応の程お願い申しあげます。"
             q0Ttl = "■ リストア ■"
-            n0Dmy = My.Forms.zz4msb.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
+            n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
             GoTo ExitPath
         ElseIf nIdxDay > 0 Then                                                 'リストア対象条件を満たしている
         Else
@@ -854,7 +854,7 @@ ReFolder:
                     vbCrLf &
                     "バックアップ元を再指定しますか？"
             q0Ttl = "■ リストア ■"
-            mbRes = My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
+            mbRes = My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
             If mbRes = MsgBoxResult.Ok Then GoTo ReFolder
             GoTo ExitPath
         End If
@@ -882,7 +882,7 @@ ReFolder:
                 If bEvr Then
                     Do
                         If Not bXc1_ZipFilExp(1, qPthRefA, o0App.qFolTmp, "mib8pwd", nErr, qMsg) Then
-                            If My.Forms.zz4msb.b_ErrRetry(nErr, "ファイルエラー", qMsg) Then Continue Do
+                            If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) Then Continue Do
                             GoTo ExitPath
                         End If
                         Exit Do
@@ -901,7 +901,7 @@ ReFolder:
                             Do
                                 Me.Cursor = Cursors.WaitCursor
                                 If Not bSky_UplFilEch(o0App.nSvrNbr, qSvrDir, o0App.qFolTmp, qFilTgt, nErr, qMsg) Then
-                                    If My.Forms.zz4msb.b_ErrRetry(nErr, "ファイルエラー", qMsg) Then Continue Do
+                                    If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) Then Continue Do
                                     GoTo ExitPath
                                 End If
                                 Exit Do
@@ -921,7 +921,7 @@ ReFolder:
                             vbCrLf &
                             "再試行しますか？"
                     q0Ttl = "■ リストア ■"
-                    mbRes = My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
+                    mbRes = My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
                 Loop While mbRes = MsgBoxResult.Ok
                 GoTo ExitPath
         End Select
@@ -932,7 +932,7 @@ Process:
                 vbCrLf &
                 "整合性保持のため、『見積番８』を終了します。"
         q0Ttl = "■ リストア ■"
-        n0Dmy = My.Forms.zz4msb.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
+        n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 30, True)
         ' Set only on the success path, so the form closes after cleanup only when the restore
         ' finished.
         bSta = True                                                             'True:正しく処理された
@@ -1014,7 +1014,7 @@ RenewFolder:
                 vbCrLf &
                 "もう一度、旧『見積番』の存在するフォルダーを指定しますか？"
         q0Ttl = "■ コンバージョン ■"
-        mbRes = My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
+        mbRes = My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
         If mbRes = MsgBoxResult.Ok Then GoTo RenewFolder
         GoTo CnvPath                                                            'Return False
 
@@ -1026,7 +1026,7 @@ CnvZip:
                 vbCrLf &
                 "コンバージョンしてよろしいですか？"
         q0Ttl = "■ コンバージョン ■"
-        mbRes = My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
+        mbRes = My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True)
         If mbRes <> MsgBoxResult.Ok Then GoTo CnvPath                           'Return False
 
         Me.Cursor = Cursors.WaitCursor
@@ -1057,7 +1057,7 @@ CnvZip:
                 qPthRefA(1) = qFilSub & qZip
                 Do
                     If Not bXc1_ZipFilExp(1, qPthRefA, "C:\ProgramWxTmp\", qPwdMdbA(nFrmNow), nErr, qErr) Then
-                        If My.Forms.zz4msb.b_ErrRetry(nErr, "ファイルエラー", qErr) Then Continue Do
+                        If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qErr) Then Continue Do
                         GoTo CnvPath                                            'Return False
                     End If
                     Exit Do
@@ -1123,7 +1123,7 @@ SkoPath:
             qUrl = qRef & .qNbx & qExt                                          'リファレンス
             Do
                 If Not bSky_GetSku1(qUrl, "", "", qFilRef, 0, "", 0, "", False, qFilMal, qFilPwd, 0, "", nErr, qErr) Then
-                    If My.Forms.zz4msb.b_ErrRetry(nErr, "クラウドエラー", qErr) Then Continue Do
+                    If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qErr) Then Continue Do
                     GoTo CnvPath
                 End If
                 Exit Do
@@ -1141,7 +1141,7 @@ SkoPath:
                         vbCrLf &
                         "再度 旧製品情報を入力しますか？"
                 q0Ttl = "■ 旧製品情報相違 ■"
-                If My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) = 1 Then GoTo SkoPath
+                If My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) = 1 Then GoTo SkoPath
                 GoTo CnvPath
             End If
         End With
@@ -1151,7 +1151,7 @@ SkoPath:
                 vbCrLf &
                 "実行してよろしいですか？"
         q0Ttl = "■ コンバージョン ■"
-        If My.Forms.zz4msb.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then GoTo CnvPath   'Return False
+        If My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then GoTo CnvPath   'Return False
 
         Me.Cursor = Cursors.WaitCursor
         StatusLabel.Text = "　コンバージョン中です。長時間を要しますが、お待ちください・・・"
@@ -1167,7 +1167,7 @@ SkoPath:
         qFilGrp = qFilSub & ".grp"                                              '特定のファイル名はグループ情報のみ
         Do
             If Not bSky_DwlFilBas(qUrlGrp, o0App.qFolTmp, qFilGrp, nErr, qErr) Then
-                If My.Forms.zz4msb.b_ErrRetry(nErr, "クラウドエラー", qErr) Then Continue Do
+                If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qErr) Then Continue Do
                 GoTo CnvPath
             End If
             Exit Do
@@ -1180,7 +1180,7 @@ SkoPath:
             qFilMdb = qFilSub & q_StrRit((1000 + nIdxDay).ToString, 3, 0) & ".mdb"
             Do
                 If Not bSky_DwlFilBas(qUrlGrp, o0App.qFolTmp, qFilMdb, nErr, qErr) Then
-                    If My.Forms.zz4msb.b_ErrRetry(nErr, "クラウドエラー", qErr) Then Continue Do
+                    If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qErr) Then Continue Do
                     GoTo CnvPath
                 End If
                 Exit Do

@@ -45,7 +45,7 @@ Public Class MasterForm
                 End Using
             Catch ex As Exception
                 AppCommon.q0Msg = "マスターを読み込めませんでした。" & vbCrLf & vbCrLf & ex.Message
-                AppCommon.q0Ttl = "■ " & qTtl & " ■" : AppCommon.n0Dmy = zz4msb.n_MsgBox(4, AppCommon.q0Msg, AppCommon.q0Ttl, 30, True)
+                AppCommon.q0Ttl = "■ " & qTtl & " ■" : AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(4, AppCommon.q0Msg, AppCommon.q0Ttl, 30, True)
             End Try
         End With
     End Sub
@@ -80,7 +80,7 @@ Public Class MasterForm
                 End Using
             Catch ex As Exception
                 AppCommon.q0Msg = "マスターを保存できませんでした。" & vbCrLf & vbCrLf & ex.Message
-                AppCommon.q0Ttl = "■ マスター編集 ■" : AppCommon.n0Dmy = zz4msb.n_MsgBox(4, AppCommon.q0Msg, AppCommon.q0Ttl, 30, True)
+                AppCommon.q0Ttl = "■ マスター編集 ■" : AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(4, AppCommon.q0Msg, AppCommon.q0Ttl, 30, True)
                 Exit Sub
             End Try
         End If

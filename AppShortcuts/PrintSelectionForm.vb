@@ -118,7 +118,7 @@ Public Class PrintSelectionForm
         ' message is still cleared after End If on both paths.
         If System.IO.Directory.Exists(o1Lcl.qFolEle) = False Then
             q0Msg = "電子帳簿保存フォルダーが存在しません。" + vbCrLf + vbCrLf + "「初期値設定」で、電子帳簿保存フォルダーを設定してください。"
-            q0Ttl = "■ 電子帳簿保存フォルダー ■" : n0Dmy = zz4msb.n_MsgBox(3, q0Msg, q0Ttl, 10, True)
+            q0Ttl = "■ 電子帳簿保存フォルダー ■" : n0Dmy = MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 10, True)
         Else
             FormLauncher.MainFormInstance.Focus() '...保存する時にフォーカスはずさないと取得できない
             nKndDoc = n_Cchg(qXss_GetTxt(LeftSpread, 1, 1)) + 1 : qFilEle = qPra_EleNme(nKndDoc)
@@ -131,7 +131,7 @@ Public Class PrintSelectionForm
                 ' The success message appears only when bDiaFin is True after pri1 returns.
                 If o1Ini.bDiaFin = True Then
                     q0Msg = "電子帳簿保存しました。" : q0Ttl = "■ 電子帳簿保存 ■"
-                    n0Dmy = zz4msb.n_MsgBox(1, q0Msg, q0Ttl, 10, True)
+                    n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 10, True)
                 End If
             End If
         End If : aZzc_Msg(False, "　しばらくお待ちください・・・")
@@ -322,7 +322,7 @@ Public Class PrintSelectionForm
         q0Msg = "電子帳簿保存ファイルを 上記ファイル名で保存します。" +
                 vbNewLine + "（もし変更する場合は、直接編集してください）" +
                 vbNewLine + vbNewLine + "※保存フォルダーは、「初期値設定」の電子帳簿保存フォルダー設定値です。"
-        q0Ttl = "■ 電子帳簿保存 ■" : q1FlNme = zz4inp.q_InpBox(q0Ttl, "▼電子帳簿保存ファイル名", q1FlNme, False, q0Msg, 180)
+        q0Ttl = "■ 電子帳簿保存 ■" : q1FlNme = InputDialog.q_InpBox(q0Ttl, "▼電子帳簿保存ファイル名", q1FlNme, False, q0Msg, 180)
         ' Only trailing whitespace is removed. A name of nothing but spaces therefore becomes
         ' empty.
         qStr = q1FlNme.TrimEnd

@@ -43,11 +43,11 @@ Public Class CloudTests
 		Return CInt(Today.AddDays(nDay).ToString("yyyyMMdd"))
 	End Function
 
-	' メッセージ（本文に qTxt を含む zz4msb）のボタンを押す
+	' メッセージ（本文に qTxt を含む MessageBoxHelper）のボタンを押す
 	Private Shared Function Ans(ByVal qTxt As String, ByVal qBtn As String) As Func(Of Boolean)
-		Dim oAct As Func(Of Boolean) = Press("zz4msb", qBtn)
+		Dim oAct As Func(Of Boolean) = Press("MessageBoxHelper", qBtn)
 		Return Function()
-				   Dim f As Form = FindForm("zz4msb")
+				   Dim f As Form = FindForm("MessageBoxHelper")
 				   Return f IsNot Nothing AndAlso Ctl(f, "LblMsg1").Text.Contains(qTxt) AndAlso oAct()
 			   End Function
 	End Function
@@ -102,7 +102,7 @@ Public Class CloudTests
 		Dim o As List(Of Func(Of Boolean)) = Steps(Typ("TxtBuyE", "BtnPayE", "E0001"), Ans("クラウド接続で、エラー（403）", "BtnOk1"),
 												   Typ("TxtBuyS", "BtnPayS", "S0001"), Ans("クラウド接続で、エラー（403）", "BtnOk1"))
 		o.AddRange(DevPanel())
-		o.AddRange({Press("LaunchForm", "BtnCldE"), Act("zz4inp", Sub(f)
+		o.AddRange({Press("LaunchForm", "BtnCldE"), Act("InputDialog", Sub(f)
 																  Ctl(f, "TxtInp1").Text = "E0001"
 																  Click(f, "BtnOk1")
 															  End Sub),
@@ -133,7 +133,7 @@ Public Class CloudTests
 		Paid(1, Lmt(-1))
 		Return Steps(Tabs(), Press("LaunchForm", "BtnStt1"), Ans("有効期限が過ぎています", "BtnOk1"),
 					 Press("LaunchForm", "BtnOfl1"), Ans("オフライン稼働しますか", "BtnOk1"),
-					 Press("zz4msb", "BtnOk1"), Act("MainForm", Sub(f) f.Close()))
+					 Press("MessageBoxHelper", "BtnOk1"), Act("MainForm", Sub(f) f.Close()))
 	End Function
 
 	Public Shared Function SkyOffline() As List(Of Func(Of Boolean))
@@ -145,7 +145,7 @@ Public Class CloudTests
 										   IO.File.Move(q & "mib8x001.mdb", q & "mib8x001.mdx")
 										   Click(f, "BtnOfl1")
 									   End Sub),
-					 Ans("オフライン稼働しますか", "BtnOk1"), Press("zz4msb", "BtnOk1"),
+					 Ans("オフライン稼働しますか", "BtnOk1"), Press("MessageBoxHelper", "BtnOk1"),
 					 Act("MainForm", Sub(f)
 										 Dim q As String = App.Shortcuts.AppCommon.o0App.qFolDatS
 										 Log("mdb " & IO.File.Exists(q & "mib8x001.mdb") & " " & IO.File.Exists(q & "mib8x001.mdx"))
@@ -217,7 +217,7 @@ Public Class CloudTests
 	Public Shared Function CloudRun() As List(Of Func(Of Boolean))
 		Paid(1, Lmt(30))
 		Dim o As New List(Of Func(Of Boolean))(LclStt())
-		o.AddRange({Press("MainMenuForm", "BtnStt1"), Press("zz4msb", "BtnOk1"),
+		o.AddRange({Press("MainMenuForm", "BtnStt1"), Press("MessageBoxHelper", "BtnOk1"),
 					Act("MainForm", Sub(f)
 										Log("use " & IO.File.ReadAllText(Root() & z2Cld & "dat/" & z2Nbx & "/use.txt").Split(vbTab)(0))
 										f.Close()

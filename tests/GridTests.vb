@@ -23,7 +23,7 @@ Public Class GridTests
 											Driver.Log("aas " & String.Join("|", {13, 14, 15}.Select(Function(c) FormLauncher.SummaryFormInstance.XssAas1.ActiveSheet.GetText(0, c))))
 											Btn(x, 24, 1)
 										End Sub),
-				   Ok("SelectForm"), Ok("zz4msb"),
+				   Ok("SelectForm"), Ok("MessageBoxHelper"),
 				   Act("ItemEntryForm", Sub(f) Btn(Grid(f), 23, 6)), Ok("SelectForm"), Act("MasterForm", Sub(f) Choose(f, "")),
 				   Act("ItemEntryForm", Sub(f)
 											Cel(Grid(f), 6, 3, 5, 7, 8)
@@ -56,16 +56,16 @@ Public Class GridTests
 											Typ(x, 3, 2, "B") : Typ(x, 5, 2, "1") : Typ(x, 7, 2, "50")
 											Cel(x, 1, 8)
 											Driver.Click(f, "BtnX31b")
-										End Sub), Ok("zz4msb"),
+										End Sub), Ok("MessageBoxHelper"),
 				   Act("ItemEntryForm", Sub(f)
 											Cel(Grid(f), 1, 8) : Lbl(f)
 											Driver.Click(f, "BtnX31a")
-										End Sub), Ok("zz4msb"),
+										End Sub), Ok("MessageBoxHelper"),
 				   Act("ItemEntryForm", Sub(f)
 											Cel(Grid(f), 1, 8) : Lbl(f)
 											Btn(Grid(f), 24, 1)
-										End Sub), Ok("SelectForm"), Ok("zz4msb"),
-				   Act("ItemEntryForm", Sub(f) Btn(Grid(f), 24, 2)), Ok("SelectForm"), Ok("zz4msb"),
+										End Sub), Ok("SelectForm"), Ok("MessageBoxHelper"),
+				   Act("ItemEntryForm", Sub(f) Btn(Grid(f), 24, 2)), Ok("SelectForm"), Ok("MessageBoxHelper"),
 				   Act("ItemEntryForm", Sub(f) MasRows(f, 10)), Ok("SelectForm"),
 				   Act("Form31M", Sub(f)
 									  Driver.Log("x31m " & CType(Driver.Ctl(f, "GrdMas1"), DataGridView).Rows.Count)
@@ -74,15 +74,15 @@ Public Class GridTests
 				   Act("ItemEntryForm", Sub(f)
 											Cel(Grid(f), 10, 3, 8) : Cel(Grid(f), 11, 3, 8) : Cel(Grid(f), 12, 3)
 											MasRows(f, 50) '最後の行から２行は入らない
-										End Sub), Ok("SelectForm"), Ok("Form31M"), Ok("zz4msb"),
+										End Sub), Ok("SelectForm"), Ok("Form31M"), Ok("MessageBoxHelper"),
 				   Act("ItemEntryForm", Sub(f)
 											Typ(Grid(f), 3, 49, "C")
 											MasRows(f, 20) '使用行 49 ＋ 2 行は入らない
-										End Sub), Ok("SelectForm"), Ok("Form31M"), Ok("zz4msb"),
+										End Sub), Ok("SelectForm"), Ok("Form31M"), Ok("MessageBoxHelper"),
 				   Act("ItemEntryForm", Sub(f)
 											Driver.Log("rows " & Grid(f).ActiveSheet.RowCount & " " & Grid(f).ActiveSheet.GetText(48, 2))
 											Driver.Click(f, "BtnX31d")
-										End Sub), Ok("zz4msb"),
+										End Sub), Ok("MessageBoxHelper"),
 				   Act("ItemEntryForm", Sub(f)
 											Cel(Grid(f), 1, 7, 8, 15) : Lbl(f)
 										End Sub))
@@ -220,13 +220,13 @@ Public Class GridTests
 									   LocalSettings.o1Lcl.qFolEle &= "none/"
 									   Menu(f, "MnuPra1")
 								   End Sub),
-				   Press("PrintSelectionForm", "BtnEle1"), Ok("zz4msb"), Gone("PrintSelectionForm"),
+				   Press("PrintSelectionForm", "BtnEle1"), Ok("MessageBoxHelper"), Gone("PrintSelectionForm"),
 				   Act("MainForm", Sub(f)
 									   LocalSettings.o1Lcl.qFolEle = LocalSettings.o1Lcl.qFolEle.Replace("none/", "")
 									   Menu(f, "MnuPra1")
 								   End Sub),
 				   Press("PrintSelectionForm", "BtnEle1"),
-				   Act("zz4inp", Sub(f)
+				   Act("InputDialog", Sub(f)
 									 Driver.Log("inp " & Driver.Ctl(f, "TxtInp1").Text.StartsWith("見積書_"))
 									 Driver.Ctl(f, "TxtInp1").Text = "e1"
 									 Driver.Click(f, "BtnOk1")
@@ -234,7 +234,7 @@ Public Class GridTests
 				   Act("PrintForm", Sub(f)
 										Driver.Log("ele " & AppFlow.q1FilEle.EndsWith("/home/e1.pdf"))
 										Prn(f)
-									End Sub), Ok("zz4msb"), Gone("PrintSelectionForm"),
+									End Sub), Ok("MessageBoxHelper"), Gone("PrintSelectionForm"),
 				   Mnu("MnuPra1"), Act("PrintSelectionForm", Sub(f) Out(f, "BtnPrn1", True)),
 				   Act("PageRangeDialog", Sub(f) Pge(f, 3, 2, "BtnEnt1")), Act("PrintForm", Sub(f) Prn(f)),
 				   Mnu("MnuPra1"), Act("PrintSelectionForm", Sub(f) Out(f, "PreviewButton", True)),
@@ -257,22 +257,22 @@ Public Class GridTests
 				   Act("MainForm", Sub(f)
 									   LocalSettings.o1Lcl.bMlxPdf = True
 									   Menu(f, "MnuMlx1")
-								   End Sub), Ok("zz4msb"),
+								   End Sub), Ok("MessageBoxHelper"),
 				   Act("PrintSelectionForm", Sub(f)
 												 Driver.Log("pdf " & Driver.Ctl(f, "PdfBackLabel").Visible)
 												 Driver.Click(f, "BtnPrn1")
 											 End Sub),
 				   Press("PrintForm", "BtnCan1"), Press("MailerForm", "BtnCan1"),
-				   Mnu("MnuMlx1"), Press("zz4msb", "BtnCan1"), Press("MailerForm", "BtnCan1"))
-		o.Insert(1, Act("zz4msb", Sub(f) AppUtility.o1Fnc.bMlx = True))
+				   Mnu("MnuMlx1"), Press("MessageBoxHelper", "BtnCan1"), Press("MailerForm", "BtnCan1"))
+		o.Insert(1, Act("MessageBoxHelper", Sub(f) AppUtility.o1Fnc.bMlx = True))
 		Return o
 	End Function
 
 	<Fact>
 	Public Sub W4_MailWithPdfAttach_AsksRunsPrintSelectionThenMailer()
 		Dim q() As String = RunApp(qPrg, "GridTests.Mail")
-		Assert.Equal({"form zz4msb ■ 独自メーラー ■", "form PrintSelectionForm 印刷前　" & AppFlow.z1AppNme, "form PrintForm 印刷", "form MailerForm 独自メーラー",
-					  "form zz4msb ■ 独自メーラー ■", "form MailerForm 独自メーラー"}, q.Where(Function(s) s.StartsWith("form ")).Skip(8))
+		Assert.Equal({"form MessageBoxHelper ■ 独自メーラー ■", "form PrintSelectionForm 印刷前　" & AppFlow.z1AppNme, "form PrintForm 印刷", "form MailerForm 独自メーラー",
+					  "form MessageBoxHelper ■ 独自メーラー ■", "form MailerForm 独自メーラー"}, q.Where(Function(s) s.StartsWith("form ")).Skip(8))
 		Assert.Contains("pdf True", q)
 	End Sub
 
@@ -288,7 +288,7 @@ Public Class GridTests
 				   Act("GroupInfoForm", Sub(f)
 											Grj(f)
 											Driver.Click(f, "BtnDtl1")
-										End Sub), Ok("zz4msb"),
+										End Sub), Ok("MessageBoxHelper"),
 				   Act("GroupInfoForm", Sub(f)
 											Grj(f)
 											Driver.Click(f, "BtnClo1")
@@ -308,7 +308,7 @@ Public Class GridTests
 	' 開始（qCst があればレジストリに置く）、無料版のボタン、OS 確認、手順、メイン画面を閉じる
 	Private Shared Function Scn(ByVal qBtn As String, ByVal qCst As String, ByVal ParamArray oStpA() As Func(Of Boolean)) As List(Of Func(Of Boolean))
 		If qCst <> "" Then SaveSetting("mib8", "app", "cst", App.Shortcuts.AppCommon.q_PwdEnc(2, qCst, False))
-		Return Steps({Press("LaunchForm", qBtn), Ok("zz4msb")}.Concat(oStpA).Concat({Act("MainForm", Sub(f) f.Close())}).ToArray)
+		Return Steps({Press("LaunchForm", qBtn), Ok("MessageBoxHelper")}.Concat(oStpA).Concat({Act("MainForm", Sub(f) f.Close())}).ToArray)
 	End Function
 
 	Private Shared Function Ok(ByVal qFrm As String) As Func(Of Boolean)

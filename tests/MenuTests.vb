@@ -9,7 +9,7 @@ Public Class MenuTests
 	' ■ 手順の部品
 	' ローカルスタート（起動画面の開発用パネルは隠れているだけなので直接押す）：はい ハイパ、いいえ ライト
 	Private Shared Function LclStt(ByVal bHyp As Boolean, ByVal ParamArray oStp() As Func(Of Boolean)) As List(Of Func(Of Boolean))
-		Return Steps({Act("LaunchForm", Sub(f) Driver.Click(f, "BtnSttL")), Press("zz4msb", If(bHyp, "BtnYes1", "BtnNo1"))}.Concat(oStp).ToArray())
+		Return Steps({Act("LaunchForm", Sub(f) Driver.Click(f, "BtnSttL")), Press("MessageBoxHelper", If(bHyp, "BtnYes1", "BtnNo1"))}.Concat(oStp).ToArray())
 	End Function
 
 	Private Shared Function Menu(ByVal qBtn As String) As Func(Of Boolean)
@@ -17,7 +17,7 @@ Public Class MenuTests
 	End Function
 
 	Private Shared Function Ok(Optional ByVal qBtn As String = "BtnOk1") As Func(Of Boolean)
-		Return Press("zz4msb", qBtn)
+		Return Press("MessageBoxHelper", qBtn)
 	End Function
 
 	' フォルダ選択（Mono の FolderBrowserDialog）：利用者と同じく木でフォルダを選んで OK（木がたどれるのはホームの下）

@@ -35,7 +35,7 @@ Public Class StartTests
 
 	' 無料版（Hyper／Lite）で開始し、メイン画面で oAct を行って閉じる
 	Private Shared Function FreeStart(ByVal qBtn As String, ByVal oAct As Action(Of Form)) As List(Of Func(Of Boolean))
-		Return Steps(News(), Press("LaunchForm", qBtn), Press("zz4msb", "BtnOk1"), Cols(),
+		Return Steps(News(), Press("LaunchForm", qBtn), Press("MessageBoxHelper", "BtnOk1"), Cols(),
 					 Act("MainForm", Sub(f)
 										 Log("bounds " & f.Bounds.ToString & " cnt " & AppCommon.o0App.mCntS)
 										 oAct(f)
@@ -64,12 +64,12 @@ Public Class StartTests
 	' 前回の起動があった（レジストリの目印あり）として、ハイパで開始し、郵便番号辞書の更新のお知らせに OK する
 	Public Shared Function LaterZip() As List(Of Func(Of Boolean))
 		SaveSetting("mib8", "zzz", "app", "x")
-		Return Steps(Press("LaunchForm", "EvrHyperButton"), Press("■ 郵便番号辞書ファイル更新 ■", "BtnOk1"), Press("zz4msb", "BtnOk1"),
+		Return Steps(Press("LaunchForm", "EvrHyperButton"), Press("■ 郵便番号辞書ファイル更新 ■", "BtnOk1"), Press("MessageBoxHelper", "BtnOk1"),
 					 Act("MainForm", Sub(f) f.Close()))
 	End Function
 
 	Public Shared Function ForcedUpdate() As List(Of Func(Of Boolean))
-		Return Steps(Press("LaunchForm", "BtnUpd1"), Press("zz4msb", "BtnOk1"))
+		Return Steps(Press("LaunchForm", "BtnUpd1"), Press("MessageBoxHelper", "BtnOk1"))
 	End Function
 
 	' 起動画面で待ち、合図のファイル go ができたら終了ボタンを押す
@@ -84,14 +84,14 @@ Public Class StartTests
 
 	' メイン画面のメニューからショートカットキーガイドを開いて閉じる
 	Public Shared Function Guide() As List(Of Func(Of Boolean))
-		Return Steps(Press("LaunchForm", "EvrHyperButton"), Press("zz4msb", "BtnOk1"),
+		Return Steps(Press("LaunchForm", "EvrHyperButton"), Press("MessageBoxHelper", "BtnOk1"),
 					 Act("MainForm", Sub(f) CType(f, MainForm).MnuSht1.PerformClick()),
 					 Act("ShortcutGuideForm", Sub(f) f.Close()), Act("MainForm", Sub(f) f.Close()))
 	End Function
 
 	' FormLauncher.OpenForm：各コードの画面を開いて閉じる
 	Public Shared Function OpenAll() As List(Of Func(Of Boolean))
-		Dim oStp As List(Of Func(Of Boolean)) = Steps(Press("LaunchForm", "EvrHyperButton"), Press("zz4msb", "BtnOk1"),
+		Dim oStp As List(Of Func(Of Boolean)) = Steps(Press("LaunchForm", "EvrHyperButton"), Press("MessageBoxHelper", "BtnOk1"),
 													   Act("MainForm", Sub(f)
 																		   AppUtility.aZzc_IniPrn()                                  '印刷の流れの前の初期化
 																		   AppUtility.bZzc_DatFill(AppUtility.qZzc_FolDat())          'マスター呼出の前のデータ補充（aZzc_Mas と同じ）
@@ -255,7 +255,7 @@ Public Class StartTests
 		Finally
 			oSvr.Kill()
 		End Try
-		Assert.Contains("form zz4msb ■ 郵便番号辞書ファイル更新 ■", qLog)
+		Assert.Contains("form MessageBoxHelper ■ 郵便番号辞書ファイル更新 ■", qLog)
 		Assert.Contains(qLog, Function(q) q.StartsWith("form MainForm"))
 		For Each qFil As String In {AppFlow.z1UpyFil, "zipadr.dat"}
 			Assert.Equal(IO.File.ReadAllText(StubDir & "VendorServer/root/www/site/upy/" & qFil), IO.File.ReadAllText(qPrg & qFil))
@@ -265,8 +265,8 @@ Public Class StartTests
 	<Fact>
 	Public Sub ForcedUpdate_SameVersionList_StartsUpdaterAndEnds()
 		Dim qLog() As String = RunUpdate("StartTests.ForcedUpdate", "8.0.2.07" & vbLf & "mib8new1.txt" & vbLf)
-		Assert.Contains("form zz4msb ■ ソフト強制更新 ■", qLog)
-		Assert.DoesNotContain(qLog, Function(q) q.StartsWith("form MainForm") OrElse q.StartsWith("form zz4msb ■ OS確認"))
+		Assert.Contains("form MessageBoxHelper ■ ソフト強制更新 ■", qLog)
+		Assert.DoesNotContain(qLog, Function(q) q.StartsWith("form MainForm") OrElse q.StartsWith("form MessageBoxHelper ■ OS確認"))
 		Assert.True(IO.File.Exists(qPrg & "mib8new1.txt"))
 	End Sub
 
@@ -303,7 +303,7 @@ Public Class StartTests
 		For Each qFrm As String In qFrmA
 			Assert.Contains(qLog, Function(q) q.StartsWith("form " & qFrm & " "))
 		Next
-		Assert.DoesNotContain(qLog, Function(q) q.StartsWith("err ") OrElse q.StartsWith("form zz4msb ■ マスター"))
+		Assert.DoesNotContain(qLog, Function(q) q.StartsWith("err ") OrElse q.StartsWith("form MessageBoxHelper ■ マスター"))
 		Assert.False(IO.Directory.Exists(qPrg & "tmp"))              'すべて閉じ、終了処理まで進んだ
 	End Sub
 

@@ -4,7 +4,7 @@ Option Explicit On
 ''' <summary>
 ''' 共通入力ボックス（TxtInp1、ボタン BtnOk1／BtnCan1）
 ''' </summary>
-Public Class zz4inp
+Public Class InputDialog
 
     '@------------------------------------------------------------------------------
     '　文字入力（qTtl タイトル、qLbl 入力欄の見出し、qDef 初期値、qMsg 説明）　キャンセルは ""
@@ -13,7 +13,7 @@ Public Class zz4inp
     '-------------------------------------------------------------------------------
     Public Function q_InpBox(ByVal qTtl As String, ByVal qLbl As String, ByVal qDef As String, ByVal bEnt As Boolean,
                              ByVal qMsg As String, ByVal nSec As Integer) As String
-        Using oFrm As New zz4inp
+        Using oFrm As New InputDialog
             With oFrm
                 .Text = qTtl
                 .LblMsg1.Text = qMsg

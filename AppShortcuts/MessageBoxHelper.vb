@@ -5,7 +5,7 @@ Option Explicit On
 ''' 共通メッセージボックス（ボタン：BtnOk1 OK／再試行、BtnCan1 キャンセル、BtnYes1 はい、BtnNo1 いいえ）
 ''' 呼出ごとに新しいフォームをモーダルで表示する。
 ''' </summary>
-Public Class zz4msb
+Public Class MessageBoxHelper
 
     Private o2BtnA() As Button                                  '表示ボタン（左から）
     Private o2TmrRes As DialogResult = DialogResult.Cancel      '時間切れの答え
@@ -18,7 +18,7 @@ Public Class zz4msb
     '-------------------------------------------------------------------------------
     Public Function n_MsgBox(ByVal nKnd As Integer, ByVal qMsg As String, ByVal qTtl As String,
                              ByVal nSec As Integer, ByVal bDef As Boolean) As Integer
-        Using oFrm As New zz4msb
+        Using oFrm As New MessageBoxHelper
             With oFrm
                 Select Case nKnd
                     Case 2 : .aSet(SystemIcons.Question, .BtnOk1, .BtnCan1)
@@ -40,7 +40,7 @@ Public Class zz4msb
     '　エラー表示と再試行の確認（True：再試行）
     '-------------------------------------------------------------------------------
     Public Function b_ErrRetry(ByVal nErr As Integer, ByVal qTtl As String, ByVal qMsg As String) As Boolean
-        Using oFrm As New zz4msb
+        Using oFrm As New MessageBoxHelper
             With oFrm
                 .BtnOk1.Text = "再試行"
                 .aSet(SystemIcons.Error, .BtnOk1, .BtnCan1)
@@ -56,7 +56,7 @@ Public Class zz4msb
     '-------------------------------------------------------------------------------
     Public Function n_UnloadCnf(ByVal bChg As Boolean, ByVal qVrb As String) As Integer
         If bChg = False Then Return 1
-        Using oFrm As New zz4msb
+        Using oFrm As New MessageBoxHelper
             With oFrm
                 .aSet(SystemIcons.Question, .BtnYes1, .BtnNo1, .BtnCan1)
                 Select Case .oShw("内容が変更されています。" & vbCrLf & vbCrLf & "変更内容を" & qVrb & "しますか？" & vbCrLf &

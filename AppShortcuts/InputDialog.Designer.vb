@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
-Partial Class zz4inp
+Partial Class InputDialog
     Inherits System.Windows.Forms.Form
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
@@ -60,7 +60,7 @@ Partial Class zz4inp
         Me.BtnCan1.TabIndex = 2
         Me.BtnCan1.Text = "キャンセル"
         '
-        'zz4inp
+        'InputDialog
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.CancelButton = Me.BtnCan1
@@ -74,7 +74,7 @@ Partial Class zz4inp
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "zz4inp"
+        Me.Name = "InputDialog"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.TopMost = True

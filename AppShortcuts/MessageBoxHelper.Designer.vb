@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
-Partial Class zz4msb
+Partial Class MessageBoxHelper
     Inherits System.Windows.Forms.Form
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
@@ -74,7 +74,7 @@ Partial Class zz4msb
         Me.BtnCan1.TabIndex = 4
         Me.BtnCan1.Text = "キャンセル"
         '
-        'zz4msb
+        'MessageBoxHelper
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(360, 120)
@@ -88,7 +88,7 @@ Partial Class zz4msb
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "zz4msb"
+        Me.Name = "MessageBoxHelper"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.TopMost = True

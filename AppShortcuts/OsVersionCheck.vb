@@ -4,7 +4,7 @@ Option Explicit On
 ''' <summary>
 ''' 実行環境（OS）の確認
 ''' </summary>
-Module zz424
+Module OsVersionCheck
 
     '@------------------------------------------------------------------------------
     '　OSバージョン・ビルド番号の確認（jVerL～jVerH、nBldL 以上 nBldH 未満の Windows なら True）
@@ -30,9 +30,9 @@ Module zz424
         qMsg &= vbCrLf & vbCrLf & "◆対応OS：" & qOsx & vbCrLf & "◆お問い合わせ：" & qUrl
 
         If bCnf Then
-            Return zz4msb.n_MsgBox(2, qMsg & vbCrLf & vbCrLf & "このまま続行しますか？", "■ OS確認 ■", 0, True) = 1
+            Return MessageBoxHelper.n_MsgBox(2, qMsg & vbCrLf & vbCrLf & "このまま続行しますか？", "■ OS確認 ■", 0, True) = 1
         End If
-        AppCommon.n0Dmy = zz4msb.n_MsgBox(4, qMsg, "■ OS確認 ■", 0, True)
+        AppCommon.n0Dmy = MessageBoxHelper.n_MsgBox(4, qMsg, "■ OS確認 ■", 0, True)
         Return False
     End Function
 
