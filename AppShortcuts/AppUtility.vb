@@ -550,14 +550,14 @@ Module AppUtility
 	End Sub
 
 	'@------------------------------------------------------------------------------
-	'　印刷プレビュー（一覧 XssAas1・明細 MemoFormInstance）
+	'　印刷プレビュー（一覧 XssAas1・明細 ItemEntryFormInstance）
 	'-------------------------------------------------------------------------------
 	Public Sub aZzc_PrvAas()
 		Call aPrv_Xss(FormLauncher.SummaryFormInstance.XssAas1)
 	End Sub
 
 	Public Sub aZzc_PrvAam()
-		Call aPrv_Xss(FormLauncher.MemoFormInstance.SpreadGrid)
+		Call aPrv_Xss(FormLauncher.ItemEntryFormInstance.SpreadGrid)
 	End Sub
 
 	Private Sub aPrv_Xss(ByVal oXss As FpSpread)
@@ -569,7 +569,7 @@ Module AppUtility
 	'　明細行の見出しと列の使用（o1Hed、機能のない列は使わない）
 	'-------------------------------------------------------------------------------
 	Public Sub aZzc_AamHedFmt(ByVal nSht As Integer, ByVal bUse As Boolean)
-		Dim oSht As SheetView = FormLauncher.MemoFormInstance.SpreadGrid.Sheets(nSht - 1)
+		Dim oSht As SheetView = FormLauncher.ItemEntryFormInstance.SpreadGrid.Sheets(nSht - 1)
 		With LocalSettings.o1Hed
 			aHed_Set(oSht, bUse, z1ColAamPrp, .qAamPrp, True)
 			aHed_Set(oSht, bUse, z1ColAamHin1, .qAamHin1, True)
@@ -598,7 +598,7 @@ Module AppUtility
 	End Sub
 
 	'@------------------------------------------------------------------------------
-	'　明細行の計算（MemoFormInstance の明細行、行・列は 1 から）
+	'　明細行の計算（ItemEntryFormInstance の明細行、行・列は 1 から）
 	'　　行の種類は品名１の文字（o1Ini.qPrpSumS 小計・qPrpSumM 中計・qPrpSumL 大計・qPrpNeb 値引・
 	'　　qPrpKil 相殺・qPrpZap 雑費・qPrpMmo メモ）と行属性（q1AamPrpA(2) "-" は減量）で決まる
 	'　　端数：o1Ini.nCboCptFra（1 切捨て、2 四捨五入、3 切上げ）、小数桁：o1Hed.qClpNumFmt
@@ -613,7 +613,7 @@ Module AppUtility
 		If nRowS < 1 Then nRowS = o1Max.nAamMin
 		Dim nMax As Integer = nRowS
 		If bMsg Then aZzc_Msg(True, z2MsgWai)
-		With FormLauncher.MemoFormInstance.SpreadGrid.ActiveSheet
+		With FormLauncher.ItemEntryFormInstance.SpreadGrid.ActiveSheet
 			For nRow As Integer = 1 To .RowCount
 				nLin += 1
 				If nLin > nMax Then nPge += 1 : nLin = 1 : nMax = nRowS + nAddS
@@ -625,7 +625,7 @@ Module AppUtility
 
 	'　行属性の色（行属性セルに o1AamBakA、属性なしは列の色）
 	Public Sub aZzc_Aam3Prp(ByVal nRow1 As Integer, ByVal nRow2 As Integer, ByVal bMsg As Boolean)
-		Dim oSht As SheetView = FormLauncher.MemoFormInstance.SpreadGrid.ActiveSheet
+		Dim oSht As SheetView = FormLauncher.ItemEntryFormInstance.SpreadGrid.ActiveSheet
 		Dim nIdx As Integer
 		If bMsg Then aZzc_Msg(True, z2MsgWai)
 		For nRow As Integer = Math.Max(nRow1, 1) To Math.Min(nRow2, oSht.RowCount)
@@ -641,7 +641,7 @@ Module AppUtility
 	''' x31 は単価に組込費（標準価格列）を足す（bAbk のとき足さない）。集計行・雑費行は aZzc_Aam5CptY が計算する。
 	''' </summary>
 	Public Sub aZzc_Aam4CptX(ByVal nRow1 As Integer, ByVal nRow2 As Integer, ByVal bMsg As Boolean, ByVal bAbk As Boolean)
-		Dim oSht As SheetView = FormLauncher.MemoFormInstance.SpreadGrid.ActiveSheet
+		Dim oSht As SheetView = FormLauncher.ItemEntryFormInstance.SpreadGrid.ActiveSheet
 		Dim qHin As String
 		Dim bNul1 As Boolean, bNul2 As Boolean, bNul3 As Boolean, bNeb As Boolean
 		Dim jSuu As Decimal, jTnk As Decimal, jWrk As Decimal, jGen As Decimal, jKin As Decimal, jGenK As Decimal
@@ -684,7 +684,7 @@ Module AppUtility
 	''' （1 外税、2 内税、他 なし）、端数 o1Ini.nCboTaxFra。
 	''' </summary>
 	Public Sub aZzc_Aam5CptY(ByVal bMsg As Boolean)
-		Dim oSht As SheetView = FormLauncher.MemoFormInstance.SpreadGrid.ActiveSheet
+		Dim oSht As SheetView = FormLauncher.ItemEntryFormInstance.SpreadGrid.ActiveSheet
 		Dim oTax As New Dictionary(Of Decimal, Decimal)
 		Dim qHin As String, qTax As String
 		Dim bNul As Boolean
@@ -735,7 +735,7 @@ Module AppUtility
 
 	'　書類の合計を一覧（XssAas1）の同じ書類番号の行に書く
 	Private Sub aAas_Sum(ByVal jNon As Decimal, ByVal jTax As Decimal, ByVal jInc As Decimal)
-		Dim qAnk As String = SpreadHelper.qXss_GetTxt(FormLauncher.FileFormInstance.XssAaf1, 1, z1RowAafAnk)
+		Dim qAnk As String = SpreadHelper.qXss_GetTxt(FormLauncher.DocumentFormInstance.XssAaf1, 1, z1RowAafAnk)
 		If qAnk = "" Then Exit Sub
 		With FormLauncher.SummaryFormInstance.XssAas1.ActiveSheet
 			For nRow As Integer = 0 To .RowCount - 1
@@ -751,7 +751,7 @@ Module AppUtility
 
 	'　使用している明細行数（最後に内容のある行、計算列・税区分は見ない）
 	Public Function nZzc_AamExiRowS() As Integer
-		With FormLauncher.MemoFormInstance.SpreadGrid.ActiveSheet
+		With FormLauncher.ItemEntryFormInstance.SpreadGrid.ActiveSheet
 			For nRow As Integer = .RowCount To 1 Step -1
 				For nCol As Integer = z1ColAamPrp To z1ColAamExt2
 					Select Case nCol

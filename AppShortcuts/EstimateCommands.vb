@@ -1,7 +1,7 @@
 Module EstimateCommands
 
     Public Sub HighlightLabels(ByVal nKnd As Integer)
-        With MemoFormInstance
+        With ItemEntryFormInstance
             ' Each label turns red only for its own mode; mode 3 has no label, so all three are
             ' cleared.
             Select Case nKnd
@@ -45,7 +45,7 @@ Module EstimateCommands
                 q0Ttl = "■ 単価・組込費一括削除 ■"
                 If MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Exit Sub
                 qAbk = False
-                With MemoFormInstance
+                With ItemEntryFormInstance
                     '単価(7)・組込費(他)の削除
                     aXss_Cls(.SpreadGrid, 7, 1, 7, o1Max.nAamRowS, True)
                     aXss_Cls(.SpreadGrid, nClmS, 1, nClmS, o1Max.nAamRowS, True)
@@ -60,7 +60,7 @@ Module EstimateCommands
 
         aZzc_Msg(True, "　組込費処理中です・・・")
         nRowSm = nZzc_AamExiRowS()
-        With MemoFormInstance.SpreadGrid
+        With ItemEntryFormInstance.SpreadGrid
             .SuspendLayout()
             aZzc_Aam4CptX(1, nRowSm, False, qAbk)
             aZzc_Aam5CptY(False)
@@ -127,7 +127,7 @@ Module EstimateCommands
             If Not .bEnt Then GoTo Finish
             Dim nRowSm As Integer = nZzc_AamExiRowS()
             Dim nActRowI As Integer = 0
-            With MemoFormInstance
+            With ItemEntryFormInstance
                 ' ActiveRowIndex is zero-based; adding 1 gives the 1-based row number the grid
                 ' helpers take.
                 nActRowI = .SpreadGrid.ActiveSheet.ActiveRowIndex + 1 'アクティブ行
@@ -154,7 +154,7 @@ Module EstimateCommands
                 ' nKnd is 3001 here, so this reads q1AamPrpA(1).
                 aXss_SetTxt(.SpreadGrid, 2, nActRowI, 2, nActRowI + o1MasT.nRowS - 1, q1AamPrpA(o1MasT.nKnd - 3000)) '判別名称
             End With
-            With FileFormInstance
+            With DocumentFormInstance
                 Dim nCtg As Integer = SpreadHelper.nXss_GetNum(.XssAaf1, 1, 15)
                 Dim nSet As Integer = SpreadHelper.nXss_GetNum(.XssAaf1, 1, 16)
                 aZzc_Aam2Prw(nCtg, nSet, False)
@@ -167,7 +167,7 @@ Module EstimateCommands
             aZzc_Aam4CptX(nActRowI, nActRowI + o1MasT.nRowS - 1, False, False)
             aZzc_Aam5CptY(False)
 
-            With MemoFormInstance
+            With ItemEntryFormInstance
                 aXss_CelMve(.SpreadGrid, 3, nActRowI, True, False, False)
                 .ResumeLayout()
                 .Focus()

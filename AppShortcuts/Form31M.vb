@@ -18,7 +18,7 @@ Public Class Form31M
         Me.Text = z2FrmTtl
         '列：明細行の品名1～原価単価（見出しは明細行と同じ）
         For c = AppFlow.z1ColAamHin1 To AppFlow.z1ColAamGenTnk
-            GrdMas1.Columns.Add("Col" & c, CStr(FormLauncher.MemoFormInstance.SpreadGrid.ActiveSheet.ColumnHeader.Cells.Get(0, c - 1).Value))
+            GrdMas1.Columns.Add("Col" & c, CStr(FormLauncher.ItemEntryFormInstance.SpreadGrid.ActiveSheet.ColumnHeader.Cells.Get(0, c - 1).Value))
         Next
         With AppUtility.o1MasT
             .bEnt = False                       '決定するまでは取消

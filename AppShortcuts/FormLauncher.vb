@@ -13,9 +13,9 @@ Module FormLauncher
     ''' These are created together with the module and are shared by every caller. OpenMainForm is
     ''' the only place that disposes them.
     ''' </summary>
-    Public FileFormInstance As New DocumentForm             '各種設定　　　　　　
-    Public PdfOptionsFormInstance As New OptionForm         '入力受付部
-    Public MemoFormInstance As New ItemEntryForm            '入力前処理部　
+    Public DocumentFormInstance As New DocumentForm             '各種設定　　　　　　
+    Public OptionFormInstance As New OptionForm         '入力受付部
+    Public ItemEntryFormInstance As New ItemEntryForm            '入力前処理部　
     Public ReportFormInstance As New ReportForm             '計算部　
     Public SummaryFormInstance As New SummaryForm           '計算後処理部
 
@@ -67,8 +67,8 @@ Module FormLauncher
         ' ShowDialog blocks until the main form closes, so these shared forms are disposed only
         ' after all work inside it has finished. The module never recreates them, so nothing may
         ' use any of these instances after this point, including a second "aaa1" request.
-        ReportFormInstance.Dispose() : MemoFormInstance.Dispose()
-        PdfOptionsFormInstance.Dispose() : FileFormInstance.Dispose() : SummaryFormInstance.Dispose() : MainFormInstance.Dispose()
+        ReportFormInstance.Dispose() : ItemEntryFormInstance.Dispose()
+        OptionFormInstance.Dispose() : DocumentFormInstance.Dispose() : SummaryFormInstance.Dispose() : MainFormInstance.Dispose()
     End Sub
 
     '================================<ファンクション>
@@ -137,7 +137,7 @@ Module FormLauncher
         ' Both operands of And are always evaluated, so the text box on the shared options form is
         ' read even when the setting is off. The prompt appears only when the setting is on and
         ' the PDF path is blank or holds only trailing spaces.
-        If LocalSettings.o1Lcl.bMlxPdf = True And PdfOptionsFormInstance.TxtPdf1.Text.TrimEnd = "" Then
+        If LocalSettings.o1Lcl.bMlxPdf = True And OptionFormInstance.TxtPdf1.Text.TrimEnd = "" Then
             AppCommon.q0Msg = "現在の書類を（独自メーラーで）メール添付するため、PDF出力しますか？"
             AppCommon.q0Ttl = "■ 独自メーラー ■"
             ' Only a result of 1 starts the export. Any other answer skips it, and the mailer

@@ -22,7 +22,7 @@ Public Class MainForm
     Private Sub MainForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Dim n As Integer = 0
         ' 入力部が表示されてから共有フォームを出す（モーダル中でも操作できるように）
-        For Each oFrm As Form In New Form() {FileFormInstance, PdfOptionsFormInstance, MemoFormInstance, ReportFormInstance, SummaryFormInstance}
+        For Each oFrm As Form In New Form() {DocumentFormInstance, OptionFormInstance, ItemEntryFormInstance, ReportFormInstance, SummaryFormInstance}
             If Me.IsMdiContainer Then
                 oFrm.MdiParent = Me
             Else

@@ -26,7 +26,7 @@ Public Class MasterForm
             '列：明細行の品名1～原価単価（見出しは明細行と同じ）
             GrdMas1.ReadOnly = Not b2Edt
             For c = AppFlow.z1ColAamHin1 To AppFlow.z1ColAamGenTnk
-                GrdMas1.Columns.Add("Col" & c, CStr(FormLauncher.MemoFormInstance.SpreadGrid.ActiveSheet.ColumnHeader.Cells.Get(0, c - 1).Value))
+                GrdMas1.Columns.Add("Col" & c, CStr(FormLauncher.ItemEntryFormInstance.SpreadGrid.ActiveSheet.ColumnHeader.Cells.Get(0, c - 1).Value))
             Next
             Try
                 Using oCon As SqliteConnection = oMas_Con(),

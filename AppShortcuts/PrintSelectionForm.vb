@@ -143,9 +143,9 @@ Public Class PrintSelectionForm
     Private Sub aPra_EleSet(ByVal nKndDoc As Integer)
         Dim n1Col As Integer = 0 : Dim nSht1 As Integer = 0 : Dim qClp1 As String = ""
         '...クリップボード設定
-        With FormLauncher.FileFormInstance : n1Col = .XssAaf1.ActiveSheet.ColumnCount : End With
+        With FormLauncher.DocumentFormInstance : n1Col = .XssAaf1.ActiveSheet.ColumnCount : End With
         ' The sheet number is read from the last column of row 12 of XssAaf1.
-        nSht1 = nXss_GetNum(FormLauncher.FileFormInstance.XssAaf1, n1Col, 12) : o1PrsT = o1Prs
+        nSht1 = nXss_GetNum(FormLauncher.DocumentFormInstance.XssAaf1, n1Col, 12) : o1PrsT = o1Prs
         With o1Prs
             Select Case nSht1
                 Case 2 : qClp1 = .qClp02
@@ -183,8 +183,8 @@ Public Class PrintSelectionForm
         Dim nKndSht As Integer = 0
         Dim n1Col As Integer = 0 : Dim nSht1 As Integer = 0 : Dim qClp1 As String = "" : Dim n1Wrk As Integer = 0
         '...Sheetを調べる
-        With FormLauncher.FileFormInstance : n1Col = .XssAaf1.ActiveSheet.ColumnCount : End With
-        nSht1 = nXss_GetNum(FormLauncher.FileFormInstance.XssAaf1, n1Col, 12) : o1PrsT = o1Prs
+        With FormLauncher.DocumentFormInstance : n1Col = .XssAaf1.ActiveSheet.ColumnCount : End With
+        nSht1 = nXss_GetNum(FormLauncher.DocumentFormInstance.XssAaf1, n1Col, 12) : o1PrsT = o1Prs
         aZzc_IniPrn()
         With o1PrnT : .nKndFlw = nKndFlw : .nKndDoc = nKndDoc
             .nStt = nXss_GetNum(RightSpread, 1, 1) : .nEnd = nXss_GetNum(RightSpread, 1, 2) : .nCpyS = nXss_GetNum(RightSpread, 1, 3)
@@ -279,7 +279,7 @@ Public Class PrintSelectionForm
     Private Sub aPra_SetCon()
         ' The previous form's tab index is used directly as the document-type option index. The
         ' tab order must therefore match the nine items, from 見積書 to その他.
-        Dim nPos1 As Integer = FormLauncher.PdfOptionsFormInstance.TabAao2.SelectedIndex
+        Dim nPos1 As Integer = FormLauncher.OptionFormInstance.TabAao2.SelectedIndex
         aXss_SetTxt(LeftSpread, 1, 1, nPos1.ToString) '前フォームの情報セット
         With o1PrnT
             aXss_SetTxt(RightSpread, 1, 1, .nStt.ToString) : aXss_SetTxt(RightSpread, 1, 2, .nEnd.ToString) : aXss_SetTxt(RightSpread, 1, 3, .nCpyS.ToString)
@@ -314,10 +314,10 @@ Public Class PrintSelectionForm
         ' nCboEle picks the suffix source. 2 and 3 use other cells of XssAaf1, 4 uses XssAao1, and
         ' any other value uses cell 1,1 of XssAaf1.
         Select Case o1Lcl.nCboEle
-            Case 2 : q1FlNme += qXss_GetTxt(FormLauncher.FileFormInstance.XssAaf1, 1, 2)
-            Case 3 : q1FlNme += qXss_GetTxt(FormLauncher.FileFormInstance.XssAaf1, 1, 3)
-            Case 4 : q1FlNme += qXss_GetTxt(FormLauncher.PdfOptionsFormInstance.XssAao1, 1, 1)
-            Case Else : q1FlNme += qXss_GetTxt(FormLauncher.FileFormInstance.XssAaf1, 1, 1)
+            Case 2 : q1FlNme += qXss_GetTxt(FormLauncher.DocumentFormInstance.XssAaf1, 1, 2)
+            Case 3 : q1FlNme += qXss_GetTxt(FormLauncher.DocumentFormInstance.XssAaf1, 1, 3)
+            Case 4 : q1FlNme += qXss_GetTxt(FormLauncher.OptionFormInstance.XssAao1, 1, 1)
+            Case Else : q1FlNme += qXss_GetTxt(FormLauncher.DocumentFormInstance.XssAaf1, 1, 1)
         End Select
         q0Msg = "電子帳簿保存ファイルを 上記ファイル名で保存します。" +
                 vbNewLine + "（もし変更する場合は、直接編集してください）" +

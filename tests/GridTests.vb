@@ -143,7 +143,7 @@ Public Class GridTests
 		AppFlow.q1TaxNumA = {"", "－", "10%", "8%", "5%", "3%", "非課税", Nothing}
 		AppCommon.o0App.qCst = "" : AppUtility.o1Fnc.bSuuS = False
 		Doc(9)
-		Dim oSht As SheetView = FormLauncher.MemoFormInstance.SpreadGrid.ActiveSheet
+		Dim oSht As SheetView = FormLauncher.ItemEntryFormInstance.SpreadGrid.ActiveSheet
 		oSht.RowCount = 10
 		Dim qRowA() As String = {"||1.5|333|201", "|【 値引 】|0.5|333", "|【 小計 】", "||2", "-||2|50", "|【 雑費 】", "|【 大計 】", "||1|1000||8%", "|【 中計 】"}
 		For r As Integer = 0 To 8 '行属性|品名１|数量|単価|原価単価|税区分
@@ -177,8 +177,8 @@ Public Class GridTests
 	Public Shared Function PrintSel() As List(Of Func(Of Boolean))
 		Return Scn("EvrHyperButton", "",
 				   Act("MainForm", Sub(f)
-									   CType(Driver.Ctl(FormLauncher.PdfOptionsFormInstance, "TabAao2"), TabControl).SelectedIndex = 3
-									   FormLauncher.FileFormInstance.XssAaf1.ActiveSheet.SetText(11, 0, "3")
+									   CType(Driver.Ctl(FormLauncher.OptionFormInstance, "TabAao2"), TabControl).SelectedIndex = 3
+									   FormLauncher.DocumentFormInstance.XssAaf1.ActiveSheet.SetText(11, 0, "3")
 									   Menu(f, "MnuPra1")
 								   End Sub),
 				   Act("PrintSelectionForm", Sub(f)
@@ -353,7 +353,7 @@ Public Class GridTests
 
 	' 書類番号 n の書類を開いている（各種設定の書類番号と、一覧のその行）
 	Private Shared Sub Doc(ByVal n As Integer)
-		FormLauncher.FileFormInstance.XssAaf1.ActiveSheet.SetText(0, 0, CStr(n))
+		FormLauncher.DocumentFormInstance.XssAaf1.ActiveSheet.SetText(0, 0, CStr(n))
 		With FormLauncher.SummaryFormInstance.XssAas1.ActiveSheet : .RowCount = 1 : .SetText(0, 1, CStr(n)) : End With
 	End Sub
 
@@ -398,7 +398,7 @@ Public Class GridTests
 
 	' 印刷プレビュー：明細のスプレッドなら PrintPreviewShowing で明細画面のアイコンが付く
 	Private Shared Sub Prv(ByVal f As Form)
-		Driver.Log("prv " & If(f.Icon Is FormLauncher.MemoFormInstance.Icon, "ItemEntryForm", "SummaryForm"))
+		Driver.Log("prv " & If(f.Icon Is FormLauncher.ItemEntryFormInstance.Icon, "ItemEntryForm", "SummaryForm"))
 		f.Close()
 	End Sub
 

@@ -51,7 +51,7 @@ Public Class StartTests
 	Public Shared Function LiteMove() As List(Of Func(Of Boolean))
 		Return FreeStart("EvrLiteButton", Sub(f)
 											  f.SetBounds(60, 50, 900, 700)
-											  CType(FormLauncher.MemoFormInstance, ItemEntryForm).SpreadGrid.ActiveSheet.Columns(AppFlow.z1ColAamHin1 - 1).Width = 333
+											  FormLauncher.ItemEntryFormInstance.SpreadGrid.ActiveSheet.Columns(AppFlow.z1ColAamHin1 - 1).Width = 333
 										  End Sub)
 	End Function
 
