@@ -1,7 +1,7 @@
 Imports Xunit
 Imports App.Shortcuts
 
-' クラウド（issue 5）：起動画面の有料版の流れ（A3, A4, A6, A7, C1）と、クラウド部品のエラー処理
+' クラウド：起動画面の有料版の流れと、クラウド部品のエラー処理
 Public Class CloudTests
 	Private qPrg, qRoot As String
 	Private Const z2Nbx As String = "E0001"
@@ -97,7 +97,7 @@ Public Class CloudTests
 		Return IO.File.ReadAllText(App.Shortcuts.AppCommon.q_AppPth(True) & "root.txt")
 	End Function
 
-	'--- A3：有料版変更・クラウド接続はライセンスサーバーに拒否され、何も切り替わらない ---
+	'--- 有料版変更・クラウド接続はライセンスサーバーに拒否され、何も切り替わらない ---
 	Public Shared Function PayRefused() As List(Of Func(Of Boolean))
 		Dim o As List(Of Func(Of Boolean)) = Steps(Typ("TxtBuyE", "BtnPayE", "E0001"), Ans("クラウド接続で、エラー（403）", "BtnOk1"),
 												   Typ("TxtBuyS", "BtnPayS", "S0001"), Ans("クラウド接続で、エラー（403）", "BtnOk1"))
@@ -117,7 +117,7 @@ Public Class CloudTests
 	End Function
 
 	<Fact>
-	Public Sub A3_PaySwitchAndCloudConnect_RefusedNothingSwitched()
+	Public Sub PaySwitchAndCloudConnect_RefusedNothingSwitched()
 		Dim qLog() As String = Run("PayRefused")
 		Assert.True(Has(qLog, "msg クラウド接続で、エラー（403）") = 3, String.Join(vbLf, qLog))
 		Assert.Contains("tabs True False False", qLog)
@@ -127,7 +127,7 @@ Public Class CloudTests
 		Assert.Equal(2, Has(qLog, "tabs False True False"))
 	End Sub
 
-	'--- A4：有料版の起動画面、直接稼働の有効期限、オフライン稼働（エバー・スカイ） ---
+	'--- 有料版の起動画面、直接稼働の有効期限、オフライン稼働（エバー・スカイ） ---
 	' 直接稼働（BtnStt1）は接続成功後の稼働タブにある：ライセンスサーバーは常に拒否するため、ボタンの処理を直接押す
 	Public Shared Function EvrExpired() As List(Of Func(Of Boolean))
 		Paid(1, Lmt(-1))
@@ -154,7 +154,7 @@ Public Class CloudTests
 	End Function
 
 	<Fact>
-	Public Sub A4_PaidInstall_ExpiryAndOfflineStart()
+	Public Sub PaidInstall_ExpiryAndOfflineStart()
 		Dim qLog() As String = Run("EvrExpired")
 		Assert.True(qLog.Contains("tabs False True False"), String.Join(vbLf, qLog))
 		Assert.Equal(1, Has(qLog, "msg 有効期限が過ぎています"))
@@ -165,7 +165,7 @@ Public Class CloudTests
 		Assert.Contains("mdb True False", qLog)
 	End Sub
 
-	'--- A6：弊社ページ（確認してから開く）・フォルダ・ヘルプ ---
+	'--- 弊社ページ（確認してから開く）・フォルダ・ヘルプ ---
 	Public Shared Function Pages() As List(Of Func(Of Boolean))
 		Dim o As New List(Of Func(Of Boolean))
 		For Each q As String In {"BtnSitW", "BtnSitM", "BtnSec1", "BtnSpc1", "BtnBuy1", "BtnQue1"}
@@ -184,7 +184,7 @@ Public Class CloudTests
 	End Function
 
 	<Fact>
-	Public Sub A6_PageButtons_AskThenOpenMappedPages()
+	Public Sub PageButtons_AskThenOpenMappedPages()
 		Dim qSit As String = "http://127.0.0.1:" & PortA(0) & "/site/"
 		Run("Pages")
 		Dim qExp() As String = {qSit, qSit & "mib8/", qSit & "bas/BasSec.html", qSit & "mib8/MibSpc.html", qSit & "mib8/MibBuy.html",
@@ -196,7 +196,7 @@ Public Class CloudTests
 		Assert.Equal({qSit & "mib8/MibBuy.html", qSit & "qfrm/SslUsr.html"}, IO.File.ReadAllLines(qPrg & "xdg.log"))
 	End Sub
 
-	'--- A7：通信速度確認、隠し開発パネルのローカルスタート ---
+	'--- 通信速度確認、隠し開発パネルのローカルスタート ---
 	Public Shared Function SpeedDev() As List(Of Func(Of Boolean))
 		Dim o As List(Of Func(Of Boolean)) = Steps(Press("LaunchForm", "BtnSpd1"), Ans("Mbps", "BtnOk1"))
 		o.AddRange(LclStt())
@@ -205,7 +205,7 @@ Public Class CloudTests
 	End Function
 
 	<Fact>
-	Public Sub A7_SpeedCheckAndDevPanelLocalStart()
+	Public Sub SpeedCheckAndDevPanelLocalStart()
 		Dim qLog() As String = Run("SpeedDev")
 		Dim nLen As Long = New IO.FileInfo(qRoot & "www/cloud/mib8/mib8spd.dat").Length
 		Assert.True(Has(qLog, "Mbps  （" & nLen.ToString("#,0") & " バイト") = 1, String.Join(vbLf, qLog))
@@ -213,7 +213,7 @@ Public Class CloudTests
 		Assert.Equal(1, Has(qLog, "form MainMenuForm"))
 	End Sub
 
-	'--- C1：ローカルスタート（エバー）のクラウド処理：使用開始・終了、バックアップ、アクセス記録 ---
+	'--- ローカルスタート（エバー）のクラウド処理：使用開始・終了、バックアップ、アクセス記録 ---
 	Public Shared Function CloudRun() As List(Of Func(Of Boolean))
 		Paid(1, Lmt(30))
 		Dim o As New List(Of Func(Of Boolean))(LclStt())
@@ -234,7 +234,7 @@ Public Class CloudTests
 	End Function
 
 	<Fact>
-	Public Sub C1_LocalStartEvr_UseRecordsBackupAndAccess()
+	Public Sub LocalStartEvr_UseRecordsBackupAndAccess()
 		Dim qLog() As String = Run("CloudRun")
 		Assert.True(qLog.Contains("use 1"), String.Join(vbLf, qLog))
 		Assert.Equal("", IO.File.ReadAllText(qRoot & z2Cld & "dat/" & z2Nbx & "/use.txt"))

@@ -2,14 +2,14 @@ Imports Xunit
 Imports App.Shortcuts
 Imports FarPoint.Win.Spread
 
-' 明細行・マスター・印刷前・メール・グループ情報（issue 7）：無料版で開始し、メイン画面の共有フォームとメニューから操作する。
+' 明細行・マスター・印刷前・メール・グループ情報：無料版で開始し、メイン画面の共有フォームとメニューから操作する。
 ' 明細行への入力は利用者と同じ道（セルを選び、編集を始めてエディターに文字を入れ、編集を終える）で行う。
 ' x31・x32 は子プロセスのレジストリ app\cst（aZza_RegGet が q_PwdDec(2) で読む）に置いて開始する。
 ' 体験版には PDF 出力・電子帳簿保存・独自メーラーがないため、それを試す手順だけ o1Fnc.bPdf・bEle・bMlx を入れる（bMlx はメイン画面が開く前に）。
 Public Class GridTests
 	Private ReadOnly qPrg As String = NewPrg()
 
-	' W2：入力で行の計算・小計・一覧の合計、変更フラグは表示の後だけ。商品マスターの登録・呼出・編集
+	' 入力で行の計算・小計・一覧の合計、変更フラグは表示の後だけ。商品マスターの登録・呼出・編集
 	Public Shared Function LineGrid() As List(Of Func(Of Boolean))
 		Return Scn("EvrHyperButton", "",
 				   Act("ItemEntryForm", Sub(f)
@@ -35,7 +35,7 @@ Public Class GridTests
 	End Function
 
 	<Fact>
-	Public Sub W2_LineGrid_TypingFillsRowsAndTotals_MasterRegisterCallEdit()
+	Public Sub LineGrid_TypingFillsRowsAndTotals_MasterRegisterCallEdit()
 		Dim q() As String = RunApp(qPrg, "GridTests.LineGrid")
 		Assert.Equal({"chg False", "chg True"}, q.Where(Function(s) s.StartsWith("chg ")))
 		Assert.Contains("r1 ¥3,003|¥1,800|¥401|¥1,203|40.06", q) '金額・原価金額・粗利単価・粗利金額・粗利率
@@ -46,7 +46,7 @@ Public Class GridTests
 		Assert.Contains("r8 ボルト|¥3,003", q) '編集した内容を呼び出す
 	End Sub
 
-	' W2（x31）：組込費の除去・付加・一括削除（確認・再計算・表示）、商品マスター複数行呼出（挿入、入りきらなければ拒否）
+	' x31：組込費の除去・付加・一括削除（確認・再計算・表示）、商品マスター複数行呼出（挿入、入りきらなければ拒否）
 	Public Shared Function X31() As List(Of Func(Of Boolean))
 		Return Scn("EvrHyperButton", "x31",
 				   Act("ItemEntryForm", Sub(f)
@@ -89,7 +89,7 @@ Public Class GridTests
 	End Function
 
 	<Fact>
-	Public Sub W2_X31_BuiltInFeeAddRemoveDelete_MultiRowMasterFit()
+	Public Sub X31_BuiltInFeeAddRemoveDelete_MultiRowMasterFit()
 		Dim q() As String = RunApp(qPrg, "GridTests.X31")
 		Assert.Contains("panel True", q)
 		Assert.Equal({"r1 ¥260", "r1 ¥200", "r1 ¥260"}, q.Where(Function(s) s.StartsWith("r1 ¥"))) '2×(100+30) → 除去 → 付加
@@ -102,7 +102,7 @@ Public Class GridTests
 		Assert.Contains("r1 ||", q) '単価・組込費を消して金額も空
 	End Sub
 
-	' W2（ライト・x32）：ライトは原価・税区分の列を出さない。品名１が【数量合計】の行にそこまでの数量の合計
+	' ライト・x32：ライトは原価・税区分の列を出さない。品名１が【数量合計】の行にそこまでの数量の合計
 	Public Shared Function LiteX32() As List(Of Func(Of Boolean))
 		Return Scn("EvrLiteButton", "x32",
 				   Act("ItemEntryForm", Sub(f)
@@ -115,7 +115,7 @@ Public Class GridTests
 	End Function
 
 	<Fact>
-	Public Sub W2_LiteColumns_X32QuantityTotal()
+	Public Sub LiteColumns_X32QuantityTotal()
 		Dim q() As String = RunApp(qPrg, "GridTests.LiteX32")
 		Assert.Contains("vis 1,2,3,4,5,6,7,8,9,12", q)
 		Assert.Contains("r3 8.50", q)
@@ -172,7 +172,7 @@ Public Class GridTests
 		Assert.Equal({500D, -167D}, {1, 2}.Select(Function(r) CDec(Kin(r, 8))))
 	End Sub
 
-	' W3：書類種類は入力受付部のタブ、範囲・部数を表示。印刷で範囲（逆は入れ替え）・部数・オプションを残し、選んだ定型設定を
+	' 書類種類は入力受付部のタブ、範囲・部数を表示。印刷で範囲（逆は入れ替え）・部数・オプションを残し、選んだ定型設定を
 	' XssPrf1 に読んで印刷画面。次に開くと前回の値。閉じるだけなら何も開かない
 	Public Shared Function PrintSel() As List(Of Func(Of Boolean))
 		Return Scn("EvrHyperButton", "",
@@ -196,7 +196,7 @@ Public Class GridTests
 	End Function
 
 	<Fact>
-	Public Sub W3_PrintSelection_StoresRangeCopiesOptions_LoadsFormat_OpensPrint()
+	Public Sub PrintSelection_StoresRangeCopiesOptions_LoadsFormat_OpensPrint()
 		Dim q() As String = RunApp(qPrg, "GridTests.PrintSel")
 		Assert.Contains("pra 3 1|99,999|1|False", q) '請求書、既定の範囲・部数
 		Assert.Contains("prn 11 4 2 5 2 ＜定型設定3＞ True False 1 0", q) '5～2 は 2～5、2部、白黒、定型設定3
@@ -251,7 +251,7 @@ Public Class GridTests
 		Assert.Contains("inp True", q) : Assert.Contains("ele True", q)
 	End Sub
 
-	' W4：メール（PDF 添付あり、PDF 出力先なし）は確認し、［OK］で印刷前（PDF 出力を指す）を経てメーラー、［キャンセル］ならすぐメーラー
+	' メール（PDF 添付あり、PDF 出力先なし）は確認し、［OK］で印刷前（PDF 出力を指す）を経てメーラー、［キャンセル］ならすぐメーラー
 	Public Shared Function Mail() As List(Of Func(Of Boolean))
 		Dim o As List(Of Func(Of Boolean)) = Scn("EvrHyperButton", "",
 				   Act("MainForm", Sub(f)
@@ -269,14 +269,14 @@ Public Class GridTests
 	End Function
 
 	<Fact>
-	Public Sub W4_MailWithPdfAttach_AsksRunsPrintSelectionThenMailer()
+	Public Sub MailWithPdfAttach_AsksRunsPrintSelectionThenMailer()
 		Dim q() As String = RunApp(qPrg, "GridTests.Mail")
 		Assert.Equal({"form MessageBoxHelper ■ 独自メーラー ■", "form PrintSelectionForm 印刷前　" & AppFlow.z1AppNme, "form PrintForm 印刷", "form MailerForm 独自メーラー",
 					  "form MessageBoxHelper ■ 独自メーラー ■", "form MailerForm 独自メーラー"}, q.Where(Function(s) s.StartsWith("form ")).Skip(8))
 		Assert.Contains("pdf True", q)
 	End Sub
 
-	' W5：グループごとの書類数／上限と全体。厳密調査はデータファイルから数え直す
+	' グループごとの書類数／上限と全体。厳密調査はデータファイルから数え直す
 	Public Shared Function GroupInfo() As List(Of Func(Of Boolean))
 		Return Scn("EvrHyperButton", "",
 				   Act("MainForm", Sub(f)
@@ -296,7 +296,7 @@ Public Class GridTests
 	End Function
 
 	<Fact>
-	Public Sub W5_GroupInfo_CountsOverLimits_StrictRecount()
+	Public Sub GroupInfo_CountsOverLimits_StrictRecount()
 		Dim q() As String = RunApp(qPrg, "GridTests.GroupInfo")
 		Assert.Contains("grj ＜グループ1＞|3/10 3/10 True 0", q) '開いているグループは一覧の件数、上限 10
 		Assert.Contains("msg グループ情報のファイル数を、厳密に調査します。  少し時間を要しますが、実行してよろしいですか？", q)

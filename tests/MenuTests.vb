@@ -2,7 +2,7 @@ Imports Xunit
 Imports App.Shortcuts
 Imports AC = App.Shortcuts.AppCommon
 
-' 初期メニュー（issue 6）：ローカルスタートから開く初期メニューの仕事（M1～M8）と、その土台の規則
+' 初期メニュー：ローカルスタートから開く初期メニューの仕事と、その土台の規則
 Public Class MenuTests
 	Private ReadOnly qPrg As String = NewPrg()
 
@@ -99,7 +99,7 @@ Public Class MenuTests
 		Return qLog.Any(Function(q) q.Contains(qTxt))
 	End Function
 
-	' ■ M1 稼働・グループ選択・グループ管理
+	' ■ 稼働・グループ選択・グループ管理
 	Private Shared Function GrpCel(ByVal f As Form) As DataGridViewCell
 		Return Driver.Controls(Driver.Ctl(f, "GroupSpread")).OfType(Of DataGridView)().First()(2, 1)  'グループ 2 の名称
 	End Function
@@ -132,7 +132,7 @@ Public Class MenuTests
 	End Function
 
 	<Fact>
-	Public Sub M1_StartGroupSelectAndManage()
+	Public Sub StartGroupSelectAndManage()
 		Dim oSvr As Process = StartServer(Root())
 		Try
 			Dim qLog() As String = RunApp(qPrg, "MenuTests.Groups1", 90)
@@ -147,7 +147,7 @@ Public Class MenuTests
 		End Try
 	End Sub
 
-	' ■ M2 バックアップ・リストア
+	' ■ バックアップ・リストア
 	Public Shared Function BackupRestore() As List(Of Func(Of Boolean))
 		DatFill()
 		IO.Directory.CreateDirectory(BinDir & "home/bak")
@@ -160,7 +160,7 @@ Public Class MenuTests
 	End Function
 
 	<Fact>
-	Public Sub M2_BackupToDatedZipsAndRestore()
+	Public Sub BackupToDatedZipsAndRestore()
 		Dim qLog() As String = RunApp(qPrg, "MenuTests.BackupRestore", 60)
 		Dim qFol() As String = IO.Directory.GetDirectories(qPrg & "home/bak")
 		Assert.Single(qFol)
@@ -184,7 +184,7 @@ Public Class MenuTests
 	End Function
 
 	<Fact>
-	Public Sub M2_Backup_RefusesTargetWithTooLittleRoom()
+	Public Sub Backup_RefusesTargetWithTooLittleRoom()
 		Dim qUsb As String = qPrg & "home/usb"
 		IO.Directory.CreateDirectory(qUsb)
 		Dim p As Process = Process.Start("mount", "-t tmpfs -o size=4k /dev/mib8usb " & qUsb)  'Mono は /dev/ 名のものだけをドライブとする
@@ -199,7 +199,7 @@ Public Class MenuTests
 		End Try
 	End Sub
 
-	' ■ M3 コンバージョン
+	' ■ コンバージョン
 	' 旧版 nVer のファイル（グループ情報 .grp、データ 000・001）をフォルダに作る：bZip はパスワード zip で
 	Private Shared Sub OldFiles(ByVal qFol As String, ByVal nVer As Integer, ByVal qGrp As String, ByVal bZip As Boolean)
 		Dim qTmp As String = NewDir()
@@ -240,7 +240,7 @@ Public Class MenuTests
 	End Function
 
 	<Fact>
-	Public Sub M3_Conversion_SkyRefusedThenV7FromZips()
+	Public Sub Conversion_SkyRefusedThenV7FromZips()
 		Dim oSvr As Process = StartServer(Root())
 		Try
 			Dim qLog() As String = RunApp(qPrg, "MenuTests.Conv", 90)
@@ -264,12 +264,12 @@ Public Class MenuTests
 	End Function
 
 	<Fact>
-	Public Sub M3_Conversion_PrefersMdbOverZip()
+	Public Sub Conversion_PrefersMdbOverZip()
 		RunApp(qPrg, "MenuTests.ConvertMdb", 60)
 		Assert.Equal("MDB", Sql(qPrg & "date/mib8xgrp.mdb", "SELECT Nme FROM TblGrp WHERE Grp = 1"))
 	End Sub
 
-	' ■ M4 データフォルダー設定・データ補充
+	' ■ データフォルダー設定・データ補充
 	Public Shared Function FillData() As List(Of Func(Of Boolean))
 		IO.Directory.CreateDirectory(BinDir & "date")
 		Sql(BinDir & "date/mib8x000.mdb", "CREATE TABLE Mark (V TEXT)", "INSERT INTO Mark VALUES ('keep')")
@@ -286,7 +286,7 @@ Public Class MenuTests
 	End Function
 
 	<Fact>
-	Public Sub M4_DataFillKeepsExistingAndDataFolderSet()
+	Public Sub DataFillKeepsExistingAndDataFolderSet()
 		Dim qLog() As String = RunApp(qPrg, "MenuTests.FillData", 60)
 		Assert.True(Has(qLog, "msg データ補充を完了しました"), String.Join(vbLf, qLog))
 		Assert.Equal("keep", Sql(qPrg & "date/mib8x000.mdb", "SELECT V FROM Mark"))  '既存のファイルはそのまま
@@ -301,7 +301,7 @@ Public Class MenuTests
 		Assert.Equal(qPrg & "home/shared/", RegDec(qPrg, "fol"))
 	End Sub
 
-	' ■ M5 エバー排他クリア・排他クリア
+	' ■ エバー排他クリア・排他クリア
 	Public Shared Function ExcClear() As List(Of Func(Of Boolean))
 		RegSet("nbx", "T001", "mal", "user@example.jp")
 		IO.Directory.CreateDirectory(BinDir & "date")
@@ -317,7 +317,7 @@ Public Class MenuTests
 	End Function
 
 	<Fact>
-	Public Sub M5_ExclusiveClear_FileAndCloud()
+	Public Sub ExclusiveClear_FileAndCloud()
 		Dim qRot As String = Root()
 		Dim qUse As String = qRot & "ftp/public_html/mib8/evr/dat/T001/use.txt"
 		IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(qUse))
@@ -337,7 +337,7 @@ Public Class MenuTests
 		End Try
 	End Sub
 
-	' ■ M6 ライセンス情報・ライセンス削除
+	' ■ ライセンス情報・ライセンス削除
 	Public Shared Function Licence() As List(Of Func(Of Boolean))
 		RegSet("sbs", "1", "knd", "1", "edi", "lit", "nbx", "T001", "app", "見本ソフト ライトエディション", "lmt", "20991231")
 		Return LclStt(False, Menu("BtnInf1"), Ok(), Menu("BtnLix1"), Ok(), Ok())
@@ -351,7 +351,7 @@ Public Class MenuTests
 	End Function
 
 	<Fact>
-	Public Sub M6_LicenceInfoAndDelete()
+	Public Sub LicenceInfoAndDelete()
 		Dim qLog() As String = RunApp(qPrg, "MenuTests.Licence", 60)
 		Assert.True(Has(qLog, "msg ◆製品名：見本ソフト ライトエディション ◇有効期限：2099/12/31"), String.Join(vbLf, qLog))
 		Assert.True(Has(qLog, "msg ライセンスを 削除しました"))
@@ -360,7 +360,7 @@ Public Class MenuTests
 		Assert.Contains("sbs 0 edi  nbx ", qLog)
 	End Sub
 
-	' ■ M7 共有伝言・バージョン情報
+	' ■ 共有伝言・バージョン情報
 	Public Shared Function Message() As List(Of Func(Of Boolean))
 		RegSet("nbx", "T001")
 		Return LclStt(True, Menu("BtnMes1"), Enter("MessageForm", "TxtMes1", "明日は休業です"),
@@ -391,7 +391,7 @@ Public Class MenuTests
 	End Function
 
 	<Fact>
-	Public Sub M7_SharedMessageAndVersion()
+	Public Sub SharedMessageAndVersion()
 		Dim qRot As String = Root()
 		Dim qOth As String = NewPrg()
 		Dim oSvr As Process = StartServer(qRot)
@@ -411,7 +411,7 @@ Public Class MenuTests
 		End Try
 	End Sub
 
-	' ■ M8 データベース最適化・パスワード変更
+	' ■ データベース最適化・パスワード変更
 	Public Shared Function PakPwd() As List(Of Func(Of Boolean))
 		DatFill()
 		Sql(BinDir & "date/mib8x001.mdb", "INSERT INTO TblAax (Ank, Aas) VALUES (1, 'keep')", "CREATE TABLE Big (B BLOB)",
@@ -425,7 +425,7 @@ Public Class MenuTests
 	End Function
 
 	<Fact>
-	Public Sub M8_CompactAndPasswordChange()
+	Public Sub CompactAndPasswordChange()
 		Dim oSvr As Process = StartServer(Root())
 		Try
 			Dim qLog() As String = RunApp(qPrg, "MenuTests.PakPwd", 90)

@@ -2,7 +2,7 @@ Imports Xunit
 Imports System.Reflection
 Imports App.Shortcuts
 
-' 起動の流れ（issue 4）：AppFlow.Main から起動画面、無料版の開始、メイン画面、終了まで
+' 起動の流れ：AppFlow.Main から起動画面、無料版の開始、メイン画面、終了まで
 Public Class StartTests
 	Private ReadOnly qPrg As String = NewPrg()
 	Private Shared ReadOnly qCodA() As String = {"amx1", "dcp1", "dio1", "flx1", "fnd1", "fst1", "grj1", "grp1", "hed1", "ini1", "mas1", "mes1", "mlx1", "pgs1", "pra1", "pri1", "prs1", "prv1", "rmx1", "sch1", "sel1", "selg", "sht1", "srt1", "tnk1", "ver1", "x31m", "x31p"}
@@ -198,7 +198,7 @@ Public Class StartTests
 	End Function
 
 	<Fact>
-	Public Sub A1_FreeHyperStart_OpensMainFormAndSaves()
+	Public Sub FreeHyperStart_OpensMainFormAndSaves()
 		Dim oSvr As Process = StartServer(Root("", "サーバーメンテ 3:00～5:00"))
 		Dim qLog() As String
 		Try
@@ -221,7 +221,7 @@ Public Class StartTests
 	End Sub
 
 	<Fact>
-	Public Sub W1_LiteStart_LiteColumns_NextLaunchKeepsPlacementAndLocalData()
+	Public Sub LiteStart_LiteColumns_NextLaunchKeepsPlacementAndLocalData()
 		Dim qLog() As String = RunApp(qPrg, "StartTests.LiteMove")
 		Assert.Equal(qColLit, ColA(qLog))
 		Assert.Equal(Enc("lit"), Reg(qPrg, "app", "edi"))
@@ -237,7 +237,7 @@ Public Class StartTests
 	End Sub
 
 	<Fact>
-	Public Sub A2_LaterLaunch_NewerList_OkStartsUpdaterAndEnds()
+	Public Sub LaterLaunch_NewerList_OkStartsUpdaterAndEnds()
 		Dim qLog() As String = RunUpdate("StartTests.LaterUpdate", "")
 		Assert.Contains("form MessageBoxForm ■ ソフト更新 ■", qLog)
 		Assert.DoesNotContain(qLog, Function(q) q.StartsWith("form MainForm"))
@@ -245,9 +245,9 @@ Public Class StartTests
 		Assert.True(IO.File.Exists(qPrg & "mib8new1.txt"))
 	End Sub
 
-	' C1：2 回目以降のオンライン起動（ハイパ）は、代替サーバーの郵便番号辞書の更新リストが新しければ記載ファイルとリストを取得する
+	' 2 回目以降のオンライン起動（ハイパ）は、代替サーバーの郵便番号辞書の更新リストが新しければ記載ファイルとリストを取得する
 	<Fact>
-	Public Sub C1_LaterOnlineHyperLaunch_UpdatesZipDictionary()
+	Public Sub LaterOnlineHyperLaunch_UpdatesZipDictionary()
 		Dim oSvr As Process = StartServer(Root("8.0.2.07" & vbLf, ""))
 		Dim qLog() As String
 		Try
@@ -271,7 +271,7 @@ Public Class StartTests
 	End Sub
 
 	<Fact>
-	Public Sub A5_SecondStartDoesNotOpen_EndButtonEndsWithoutSaving()
+	Public Sub SecondStartDoesNotOpen_EndButtonEndsWithoutSaving()
 		Dim p As Process = StartApp(qPrg, "StartTests.EndButton")
 		Try
 			Assert.True(WaitFor(Function() IO.File.Exists(qPrg & "drive.log") AndAlso IO.File.ReadAllText(qPrg & "drive.log").Contains("news ")))
@@ -291,14 +291,14 @@ Public Class StartTests
 	End Sub
 
 	<Fact>
-	Public Sub W6_ShortcutGuideOpensFromMainForm()
+	Public Sub ShortcutGuideOpensFromMainForm()
 		Dim qLog() As String = RunApp(qPrg, "StartTests.Guide")
 		Assert.Contains(qLog, Function(q) q.StartsWith("form ShortcutGuideForm"))
 		Assert.DoesNotContain(qLog, Function(q) q.StartsWith("err "))
 	End Sub
 
 	<Fact>
-	Public Sub F1_OpenForm_OpensEachCodesForm()
+	Public Sub OpenForm_OpensEachCodesForm()
 		Dim qLog() As String = RunApp(qPrg, "StartTests.OpenAll", 240)
 		For Each qFrm As String In qFrmA
 			Assert.Contains(qLog, Function(q) q.StartsWith("form " & qFrm & " "))

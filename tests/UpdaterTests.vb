@@ -1,7 +1,7 @@
 Imports Xunit
 Imports AutoUpdater
 
-' U1：自動更新（AutoUpdater.exe を別プロセスで起動し、レジストリ mib8\zzz\upx で指令する）
+' 自動更新（AutoUpdater.exe を別プロセスで起動し、レジストリ mib8\zzz\upx で指令する）
 Public Class UpdaterTests
 	Private ReadOnly qRoot As String = NewDir()
 	Private ReadOnly qPrg As String = NewDir()
