@@ -307,8 +307,8 @@ Module AppCommon
 
 		nRetFilS = qLin.Length - 1
 		ReDim qRetFilA(nRetFilS)
-		For nG_c As Integer = 1 To nRetFilS
-			qRetFilA(nG_c) = qLin(nG_c).Trim
+		For nIdx As Integer = 1 To nRetFilS
+			qRetFilA(nIdx) = qLin(nIdx).Trim
 		Next
 		Return True
 	End Function
@@ -345,7 +345,7 @@ Module AppCommon
 		Catch ex As Exception
 			Return False
 		End Try
-		For nG_c As Integer = 1 To 120                  '自動更新の応答待ち（最大60秒）
+		For nIdx As Integer = 1 To 120                  '自動更新の応答待ち（最大60秒）
 			Threading.Thread.Sleep(500)
 			Application.DoEvents()
 			If b_Reg(1, qIda, qSec, qKey, qGet) Then
@@ -423,11 +423,11 @@ Module AppCommon
 				Return 1
 			End If
 			If IO.File.Exists(qFil) Then oLin.AddRange(IO.File.ReadAllLines(qFil))
-			For nG_c As Integer = oLin.Count - 1 To 0 Step -1
-				Dim qCol() As String = (oLin(nG_c) & vbTab & vbTab).Split(CChar(vbTab))
+			For nIdx As Integer = oLin.Count - 1 To 0 Step -1
+				Dim qCol() As String = (oLin(nIdx) & vbTab & vbTab).Split(CChar(vbTab))
 				If Val(qCol(0)) = nGrp Then
 					If qCol(1) = qPc Then
-						oLin.RemoveAt(nG_c)
+						oLin.RemoveAt(nIdx)
 					ElseIf nKnd = 1 Then
 						oExc.nGrp = nGrp : oExc.qPc = qCol(1) : oExc.qDte = qCol(2)
 						bRetExc = True
@@ -494,8 +494,8 @@ Module AppCommon
 		Catch ex As Exception
 		End Try
 		If b_WebUpx(qUrl & qFil, qVer, nFilS, qFilA) = False Then Return 0
-		For nG_c As Integer = 1 To nFilS
-			If b_WebHttpDwl(qUrl & qFilA(nG_c), qFol & qFilA(nG_c), nRetErr, qRetErr) = False Then Return -1
+		For nIdx As Integer = 1 To nFilS
+			If b_WebHttpDwl(qUrl & qFilA(nIdx), qFol & qFilA(nIdx), nRetErr, qRetErr) = False Then Return -1
 		Next
 		If b_WebHttpDwl(qUrl & qFil, qFol & qFil, nRetErr, qRetErr) = False Then Return -1
 		Return 21

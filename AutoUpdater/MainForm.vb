@@ -3,15 +3,14 @@ Public Class MainForm
     Private Const z2ExeCpy As String = "cpy.exe"
     Private Const z2FrmTtl As String = "自動更新"
     Private Const z2RegSec As String = "zzz"
-    Private Const z2RegKnd As String = "upx"
+    Private Const z2RegKey As String = "upx"
     Private Const z2TmeSpan As Integer = 3
 
     Private n2FilS As Integer = 0           '更新対象のファイル総数
     Private q2FilA() As String              '更新対象のファイル群
-    Public o1Cmd As CmdStr                 '指令群１
+    Public o2Cmd As CmdStr                 '指令群１
 
     Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim bSts As Boolean = True
         Dim qRet As String = ""
 
         'アプリケーションの二重起動をチェック
@@ -27,7 +26,7 @@ Public Class MainForm
         'コマンドライン取得（引数文字に全角文字使えない不具合対応）
         If bUpx_Cmd() = False Then
             '異常があれば停止
-            Call aUpx_end()
+            Call aUpx_End()
             GoTo TPass
         End If
         '更新対象をレジストリからの取得
@@ -36,19 +35,19 @@ Public Class MainForm
         If qRet = "nec" Then
             'タイマー起動
             With Me.UpdateTimer
-                .Interval = (500)
+                .Interval = 500
                 .Enabled = True
             End With
             GoTo TPass
         End If
 
         '更新ファイルの取得
-        If AppCommon.b_WebUpx(o1Cmd.qPth & o1Cmd.qUpx, o1Cmd.qVer, n2FilS, q2FilA) = bSts Then
+        If AppCommon.b_WebUpx(o2Cmd.qPth & o2Cmd.qUpx, o2Cmd.qVer, n2FilS, q2FilA) = True Then
             '指令：可動
             Call aUpx_Reg(2, "nec")
             'タイマー起動
             With Me.UpdateTimer
-                .Interval = (500)
+                .Interval = 500
                 .Enabled = True
             End With
         Else
@@ -75,12 +74,12 @@ Public Class MainForm
                 Call aUpx_Upd()
             Case "end"      '終了指示
                 Me.UpdateTimer.Enabled = False
-                Call aUpx_end()
+                Call aUpx_End()
             Case Else
         End Select
     End Sub
 
-    Private Sub aUpx_end()
+    Private Sub aUpx_End()
         '終了
         Call aUpx_Reg(4, "")
         Me.Close()
@@ -103,18 +102,17 @@ Public Class MainForm
     End Sub
 
     Private Sub aUpx_Reg(ByVal nKnd As Integer, ByRef qRetGet As String)
-        Dim bSts As Boolean = True
         Dim qGet As String = ""
 
-        Dim qIda As String = o1Cmd.qIda
+        Dim qIda As String = o2Cmd.qIda
 
         Select Case nKnd
             Case 2
-                AppCommon.b0Dmy = AppCommon.b_Reg(2, qIda, z2RegSec, z2RegKnd, qRetGet, 0, "")
+                AppCommon.b0Dmy = AppCommon.b_Reg(2, qIda, z2RegSec, z2RegKey, qRetGet, 0, "")
             Case 4
-                AppCommon.b0Dmy = AppCommon.b_Reg(4, qIda, z2RegSec, z2RegKnd, "", 0, "")
+                AppCommon.b0Dmy = AppCommon.b_Reg(4, qIda, z2RegSec, z2RegKey, "", 0, "")
             Case Else
-                If AppCommon.b_Reg(1, qIda, z2RegSec, z2RegKnd, qGet, 0, "") = bSts Then
+                If AppCommon.b_Reg(1, qIda, z2RegSec, z2RegKey, qGet, 0, "") = True Then
                     qRetGet = qGet
                 Else
                     qRetGet = ""
@@ -124,7 +122,6 @@ Public Class MainForm
     End Sub
 
     Private Sub aUpx_Upd()
-        Dim bSts As Boolean = True          '成功
         Dim bRet As Boolean = False         '結果
         Dim nRet As Integer = 0             'エラー結果
         Dim qRet As String = ""             'エラー結果
@@ -147,7 +144,7 @@ Public Class MainForm
         AppCommon.a_Sleep(z2TmeSpan)
 
         'ラベル
-        Me.StatusLabel.Text = o1Cmd.qNme & " 更新処理中です・・・" & vbCrLf &
+        Me.StatusLabel.Text = o2Cmd.qNme & " 更新処理中です・・・" & vbCrLf &
                                         "しばらくお待ちください。"
         'フォーカス
         Me.BackColor = Color.Brown
@@ -178,16 +175,16 @@ Public Class MainForm
         '開始待機開始(s)
         AppCommon.a_Sleep(z2TmeSpan)
 
-        If bRet = bSts Then
+        If bRet = True Then
             Me.StatusLabel.Text = "更新を終了しました。 " & vbCrLf &
-                                            o1Cmd.qNme & "を再起動します。"
+                                            o2Cmd.qNme & "を再起動します。"
             'フォーカス
             Me.BackColor = Color.Black
             'リフレッシュ(エラー内容)
             Me.Refresh()
         Else
             Me.StatusLabel.Text = "更新途中でエラー(" & nRet.ToString & ")があり、更新できませんでした。 " & vbCrLf &
-                                            o1Cmd.qNme & "を再起動します。"
+                                            o2Cmd.qNme & "を再起動します。"
             'フォーカス
             Me.BackColor = Color.DeepPink
             'リフレッシュ(エラー内容)
@@ -209,20 +206,18 @@ Public Class MainForm
 
         '再起動
         Try
-            Process.Start(AppCommon.q_AppPth(True) & o1Cmd.qExe)
+            Process.Start(AppCommon.q_AppPth(True) & o2Cmd.qExe)
         Catch ex As Exception
         End Try
 
-        Call aUpx_end()
+        Call aUpx_End()
     End Sub
 
     Private Function bUpx_Cmd() As Boolean
         Dim bPrm As Boolean = False
         Dim bPrg As Boolean = False
         Dim nCnt As Integer = 0
-        Dim qArg() As String = New String(0) {}
-
-        qArg = Environment.GetCommandLineArgs()
+        Dim qArg() As String = Environment.GetCommandLineArgs()
         For Each qArg2 In qArg
             Select Case qArg2
                 Case "<stt>"
@@ -236,17 +231,17 @@ Public Class MainForm
                 nCnt += 1
                 Select Case nCnt
                     Case 1      '識別非英数半角のため
-                        Me.o1Cmd.qIda = qArg2
+                        Me.o2Cmd.qIda = qArg2
                     Case 2
-                        Me.o1Cmd.qVer = qArg2
+                        Me.o2Cmd.qVer = qArg2
                     Case 3
-                        Me.o1Cmd.qExe = qArg2
+                        Me.o2Cmd.qExe = qArg2
                     Case 4
-                        Me.o1Cmd.qNme = qArg2
+                        Me.o2Cmd.qNme = qArg2
                     Case 5
-                        Me.o1Cmd.qPth = qArg2
+                        Me.o2Cmd.qPth = qArg2
                     Case 6
-                        Me.o1Cmd.qUpx = qArg2
+                        Me.o2Cmd.qUpx = qArg2
                 End Select
             End If
         Next
@@ -259,9 +254,9 @@ Public Class MainForm
                                 Optional ByRef nRetErr As Integer = 0,
                                 Optional ByRef qRetErr As String = "") As Boolean
         Dim bSts As Boolean = False     '成否
-        Dim nG_c As Integer = 0         'count
+        Dim nIdx As Integer = 0         'count
         Dim qDwlSrc As String = ""      'ダウンロード元
-        Dim qDwlDir As String = ""      'ダウンロード先
+        Dim qDwlFil As String = ""      'ダウンロード先
 
         '初期化（古いフォルダが残っていたら消す)
         AppCommon.b0Dmy = AppCommon.b_FolDel(qFolTmp, 0, "")
@@ -271,18 +266,18 @@ Public Class MainForm
         End If
 
         '対象ファイルの数だけループ
-        For nG_c = 1 To Me.n2FilS
+        For nIdx = 1 To Me.n2FilS
             '元
-            qDwlSrc = Me.o1Cmd.qPth & Me.q2FilA(nG_c)
+            qDwlSrc = Me.o2Cmd.qPth & Me.q2FilA(nIdx)
             '先
-            qDwlDir = qFolTmp & Me.q2FilA(nG_c)
+            qDwlFil = qFolTmp & Me.q2FilA(nIdx)
             '先が更新フォルダ内であることの確認
-            If bUpx_InFol(qFolTmp, qDwlDir) = False Then
-                nRetErr = -1 : qRetErr = qDwlDir
+            If bUpx_InFol(qFolTmp, qDwlFil) = False Then
+                nRetErr = -1 : qRetErr = qDwlFil
                 Exit Function
             End If
             'ダウンロード
-            If AppCommon.b_WebHttpDwl(qDwlSrc, qDwlDir, nRetErr, qRetErr) = False Then
+            If AppCommon.b_WebHttpDwl(qDwlSrc, qDwlFil, nRetErr, qRetErr) = False Then
                 Exit Function
             End If
         Next
