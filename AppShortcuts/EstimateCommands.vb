@@ -20,9 +20,8 @@ Module EstimateCommands
     End Sub
 
     Public Sub RecalculateBuiltInCost(ByVal nKnd As Integer)
-        Dim qAbk As Boolean = False
+        Dim bAbk As Boolean = False
         Dim nRowSm As Integer = 0
-        Const nClmS As Integer = 15
 
         Select Case nKnd
 
@@ -31,24 +30,24 @@ Module EstimateCommands
                 q0Ttl = "■ 組込費付加再計算 ■"
                 ' Any answer other than 1 cancels.
                 If MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Exit Sub
-                qAbk = False
+                bAbk = False
 
             Case 2 '組込費除去再(g)計算
                 q0Msg = "組込費除去再計算を実行します。" & vbNewLine & vbNewLine & "よろしいですか？"
                 q0Ttl = "■ 組込費除去再計算 ■"
                 If MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Exit Sub
                 ' Only mode 2 passes True, which removes the fee; modes 1 and 4 add it.
-                qAbk = True
+                bAbk = True
 
             Case 4 '単価・組込費一括削除
                 q0Msg = "単価・組込費一括削除を実行します。" & vbNewLine & vbNewLine & "よろしいですか？"
                 q0Ttl = "■ 単価・組込費一括削除 ■"
                 If MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) <> 1 Then Exit Sub
-                qAbk = False
+                bAbk = False
                 With ItemEntryFormInstance
                     '単価(7)・組込費(他)の削除
-                    aXss_Cls(.SpreadGrid, 7, 1, 7, o1Max.nAamRowS, True)
-                    aXss_Cls(.SpreadGrid, nClmS, 1, nClmS, o1Max.nAamRowS, True)
+                    aXss_Cls(.SpreadGrid, z1ColAamTnk, 1, z1ColAamTnk, o1Max.nAamRowS, True)
+                    aXss_Cls(.SpreadGrid, z1ColAamHyo, 1, z1ColAamHyo, o1Max.nAamRowS, True)
                 End With
 
             ' Mode 3 and unknown modes return without recalculating or changing the labels.
@@ -62,7 +61,7 @@ Module EstimateCommands
         nRowSm = nZzc_AamExiRowS()
         With ItemEntryFormInstance.SpreadGrid
             .SuspendLayout()
-            aZzc_Aam4CptX(1, nRowSm, False, qAbk)
+            aZzc_Aam4CptX(1, nRowSm, False, bAbk)
             aZzc_Aam5CptY(False)
             .Focus()
             .ResumeLayout()
@@ -77,7 +76,7 @@ Module EstimateCommands
         '　商品マスター(x31)複数行呼出
         '***************************************
 
-        Dim r As Integer
+        Dim nRow As Integer
         aZzc_Msg(True, "　しばらくお待ちください・・・")
 
         '-------------------------------------------------
@@ -86,25 +85,23 @@ Module EstimateCommands
 
         '○マスター・選択の初期化
         aZzc_IniMas()
-        With o1MasT
-            '　カテゴリー(同時)
-            If o1Max.nCtgS > 1 Then
-                '○選択の初期化
-                aZzc_IniSel()
-                With o1SelT
-                    .qKnd = "ctg"
-                    .qDsp = "カテゴリー"
-                    .nSel = o0App.nCtg
-                    OpenForm("sel1")
-                    ' Cancelling the selection skips the load; every jump to Finish happens before
-                    ' SuspendLayout, so layout is never left suspended.
-                    If Not .bEnt Then GoTo Finish
-                    o1MasT.nCtg = .nSel
-                    ' Saving to o0App.nCtg makes this choice the default the next time.
-                    o0App.nCtg = .nSel
-                End With
-            End If
-        End With
+        '　カテゴリー(同時)
+        If o1Max.nCtgS > 1 Then
+            '○選択の初期化
+            aZzc_IniSel()
+            With o1SelT
+                .qKnd = "ctg"
+                .qDsp = "カテゴリー"
+                .nSel = o0App.nCtg
+                OpenForm("sel1")
+                ' Cancelling the selection skips the load; every jump to Finish happens before
+                ' SuspendLayout, so layout is never left suspended.
+                If Not .bEnt Then GoTo Finish
+                o1MasT.nCtg = .nSel
+                ' Saving to o0App.nCtg makes this choice the default the next time.
+                o0App.nCtg = .nSel
+            End With
+        End If
 
         '-------------------------------------------------
         '　マスター処理
@@ -150,25 +147,23 @@ Module EstimateCommands
                 ' The insert grows the sheet by nRowS; trimming back drops the rows pushed past
                 ' the end, which the check above keeps empty.
                 .SpreadGrid.ActiveSheet.RowCount -= o1MasT.nRowS 'シートの拡張前の最終行へ戻す
-                aXss_SetClp(.SpreadGrid, 3, nActRowI, 16, nActRowI + o1MasT.nRowS - 1, o1MasT.qClp, False, True)
+                aXss_SetClp(.SpreadGrid, z1ColAamHin1, nActRowI, z1ColAamGenTnk, nActRowI + o1MasT.nRowS - 1, o1MasT.qClp, False, True)
                 ' nKnd is 3001 here, so this reads q1AamPrpA(1).
-                aXss_SetTxt(.SpreadGrid, 2, nActRowI, 2, nActRowI + o1MasT.nRowS - 1, q1AamPrpA(o1MasT.nKnd - 3000)) '判別名称
+                aXss_SetTxt(.SpreadGrid, z1ColAamPrp, nActRowI, z1ColAamPrp, nActRowI + o1MasT.nRowS - 1, q1AamPrpA(o1MasT.nKnd - 3000)) '判別名称
             End With
             With DocumentFormInstance
-                Dim nCtg As Integer = SpreadHelper.nXss_GetNum(.XssAaf1, 1, 15)
-                Dim nSet As Integer = SpreadHelper.nXss_GetNum(.XssAaf1, 1, 16)
-                aZzc_Aam2Prw(nCtg, nSet, False)
+                aZzc_Aam2Prw(SpreadHelper.nXss_GetNum(.XssAaf1, 1, z1RowAafAamRowS), SpreadHelper.nXss_GetNum(.XssAaf1, 1, z1RowAafAamAddS), False)
             End With
             ' Only the inserted rows are prepared and re-totalled, then the sheet totals are
             ' recalculated.
-            For r = nActRowI To nActRowI + o1MasT.nRowS - 1
-                aZzc_Aam3Prp(r, r, False)
-            Next r
+            For nRow = nActRowI To nActRowI + o1MasT.nRowS - 1
+                aZzc_Aam3Prp(nRow, nRow, False)
+            Next nRow
             aZzc_Aam4CptX(nActRowI, nActRowI + o1MasT.nRowS - 1, False, False)
             aZzc_Aam5CptY(False)
 
             With ItemEntryFormInstance
-                aXss_CelMve(.SpreadGrid, 3, nActRowI, True, False, False)
+                aXss_CelMve(.SpreadGrid, z1ColAamHin1, nActRowI, True, False, False)
                 .ResumeLayout()
                 .Focus()
             End With

@@ -381,11 +381,11 @@ Public Class ItemEntryForm
 
         '---------- (1)
         Select Case nCol
-            Case 23                                         'ボタン呼出の確認  --> (2)
+            Case AppFlow.z1ColAamMasCll                                         'ボタン呼出の確認  --> (2)
                 nFun = 1
-            Case 24                                         'ボタン登録の確認  --> (2)
+            Case AppFlow.z1ColAamMasReg                                         'ボタン登録の確認  --> (2)
                 nFun = 2
-            Case 25                                         'ボタン編集の確認  --> (2)
+            Case AppFlow.z1ColAamMasEdt                                         'ボタン編集の確認  --> (2)
                 nFun = 3
             Case Else
                 Exit Sub
@@ -418,7 +418,7 @@ Public Class ItemEntryForm
 
             Case "x31"
                 Select Case nCol
-                    Case 5, 7, 10, 15, 16
+                    Case AppFlow.z1ColAamSuu1, AppFlow.z1ColAamTnk, AppFlow.z1ColAamSuu2, AppFlow.z1ColAamHyo, AppFlow.z1ColAamGenTnk
                         '---------- (1)
                         With SpreadGrid
                             ' SuspendLayout and ResumeLayout bracket both recalculation calls, so
@@ -431,7 +431,7 @@ Public Class ItemEntryForm
                 End Select
             Case Else
                 Select Case nCol
-                    Case 5, 7, 10, 16
+                    Case AppFlow.z1ColAamSuu1, AppFlow.z1ColAamTnk, AppFlow.z1ColAamSuu2, AppFlow.z1ColAamGenTnk
                         '---------- (1)
                         With SpreadGrid
                             .SuspendLayout()
@@ -447,11 +447,10 @@ Public Class ItemEntryForm
         Select Case AppCommon.o0App.qCst
             Case "x32"
                 '---------- (2)
-                If nCol = 3 Then
-                    Dim strCel As String = SpreadHelper.qXss_GetTxt(SpreadGrid, 3, nRow)
+                If nCol = AppFlow.z1ColAamHin1 Then
                     ' Only an exact match with the marker text triggers the re-total, so any extra
                     ' space or different bracket in the cell prevents it.
-                    If strCel = z2x32Sum Then
+                    If SpreadHelper.qXss_GetTxt(SpreadGrid, AppFlow.z1ColAamHin1, nRow) = z2x32Sum Then
                         aAam_x32Sum(nRow)
                     End If
                 End If
@@ -479,19 +478,19 @@ Public Class ItemEntryForm
             If Not AppUtility.o1Fnc.bSuuS Then
                 ' The loop counter is one-based, so columns 9 and 10 (数量予備 and 単位予備) are the ones
                 ' hidden.
-                For nCol = 10 To 11
+                For nCol = AppFlow.z1ColAamSuu2 To AppFlow.z1ColAamTni2
                     .Columns(nCol - 1).Visible = False
                 Next nCol
             End If
 
             '---------- (2)
-            .Columns(12).Visible = AppUtility.o1Fnc.bTax
+            .Columns(AppFlow.z1ColAamTax - 1).Visible = AppUtility.o1Fnc.bTax
 
             '---------- (3)
             If Not AppUtility.o1Fnc.bCost Then
                 ' The loop counter is one-based, so columns 14 to 19 (標準価格 through 粗利率) are the
                 ' ones hidden.
-                For nCol = 15 To 20
+                For nCol = AppFlow.z1ColAamHyo To AppFlow.z1ColAamAraRte
                     .Columns(nCol - 1).Visible = False
                 Next nCol
             End If
@@ -534,26 +533,26 @@ Public Class ItemEntryForm
 
             End With
 
-            SpreadHelper.aXss_FmtCboSet(SpreadGrid, 13, -1, 6, AppFlow.q1TaxNumA, 8, False, _
+            SpreadHelper.aXss_FmtCboSet(SpreadGrid, AppFlow.z1ColAamTax, -1, AppFlow.z1TaxNumS, AppFlow.q1TaxNumA, 8, False, _
                            True, False)
 
             '---------- (4)
-            SpreadHelper.aXss_Clr(SpreadGrid, 8, -1, Color.Black, AppFlow.o1AamBakA(1))
+            SpreadHelper.aXss_Clr(SpreadGrid, AppFlow.z1ColAamKin, -1, Color.Black, AppFlow.o1AamBakA(1))
             ' Columns 8 and 17 to 20 passed to aXss_Clr here are one higher than the zero-based
             ' columns 7 and 16 to 19 made non-focusable below.
-            SpreadHelper.aXss_Clr(SpreadGrid, 17, -1, Color.Black, AppFlow.o1AamBakA(1))
-            SpreadHelper.aXss_Clr(SpreadGrid, 18, -1, Color.Black, AppFlow.o1AamBakA(1))
-            SpreadHelper.aXss_Clr(SpreadGrid, 19, -1, Color.Black, AppFlow.o1AamBakA(1))
-            SpreadHelper.aXss_Clr(SpreadGrid, 20, -1, Color.Black, AppFlow.o1AamBakA(1))
-            SpreadHelper.aXss_Clr(SpreadGrid, 12, -1, Color.Black, Color.AntiqueWhite)
+            SpreadHelper.aXss_Clr(SpreadGrid, AppFlow.z1ColAamGenKin, -1, Color.Black, AppFlow.o1AamBakA(1))
+            SpreadHelper.aXss_Clr(SpreadGrid, AppFlow.z1ColAamAraTnk, -1, Color.Black, AppFlow.o1AamBakA(1))
+            SpreadHelper.aXss_Clr(SpreadGrid, AppFlow.z1ColAamAraKin, -1, Color.Black, AppFlow.o1AamBakA(1))
+            SpreadHelper.aXss_Clr(SpreadGrid, AppFlow.z1ColAamAraRte, -1, Color.Black, AppFlow.o1AamBakA(1))
+            SpreadHelper.aXss_Clr(SpreadGrid, AppFlow.z1ColAamOboe, -1, Color.Black, Color.AntiqueWhite)
 
             ' 金額 and columns 16 to 19 (原価金額 through 粗利率) cannot take focus, so keyboard navigation
             ' skips these computed cells.
-            .ActiveSheet.Columns(7).CanFocus = False
-            .ActiveSheet.Columns(16).CanFocus = False
-            .ActiveSheet.Columns(17).CanFocus = False
-            .ActiveSheet.Columns(18).CanFocus = False
-            .ActiveSheet.Columns(19).CanFocus = False
+            .ActiveSheet.Columns(AppFlow.z1ColAamKin - 1).CanFocus = False
+            .ActiveSheet.Columns(AppFlow.z1ColAamGenKin - 1).CanFocus = False
+            .ActiveSheet.Columns(AppFlow.z1ColAamAraTnk - 1).CanFocus = False
+            .ActiveSheet.Columns(AppFlow.z1ColAamAraKin - 1).CanFocus = False
+            .ActiveSheet.Columns(AppFlow.z1ColAamAraRte - 1).CanFocus = False
 
         End With
 
@@ -583,7 +582,7 @@ Public Class ItemEntryForm
     Private Sub aAam_x32Sum(ByVal nRowNow As Integer)
 
         Dim nRow As Integer = 0                             '行位置
-        Dim dSum As Decimal = 0                             '再計算値
+        Dim jSum As Decimal = 0                             '再計算値
 
         With SpreadGrid.ActiveSheet
             ' The loop runs from row 1 through the row above nRowNow, so the total row's own
@@ -591,10 +590,10 @@ Public Class ItemEntryForm
             ' row 3, the sum is 8. A blank cell adds nothing. If nRowNow is 1 the loop does not run
             ' and 0 is written.
             For nRow = 1 To nRowNow - 1
-                dSum += .GetValue(nRow - 1, 4)
+                jSum += .GetValue(nRow - 1, AppFlow.z1ColAamSuu1 - 1)
             Next nRow
         End With
-        SpreadHelper.aXss_SetTxt(SpreadGrid, 5, nRowNow, dSum.ToString)
+        SpreadHelper.aXss_SetTxt(SpreadGrid, AppFlow.z1ColAamSuu1, nRowNow, jSum.ToString)
 
     End Sub
 

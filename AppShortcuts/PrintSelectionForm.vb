@@ -57,18 +57,15 @@ Public Class PrintSelectionForm
     Private Sub BtnPdf1_Click(sender As Object, e As EventArgs) Handles PdfButton.Click
         ' Flow codes: 11 is print, 12 is preview, 13 is PDF. aPra_Prp uses the same codes to
         ' highlight a button.
-        Dim Txt1 As String = "" : Dim nKndFlw As Integer = 13
         ' The option index is zero-based, so +1 gives nKndDoc 1 to 9. For example, 請求書 is index 3,
         ' which becomes 4 and matches Case 4 in qPra_EleNme.
-        Txt1 = qXss_GetTxt(LeftSpread, 1, 1) : aPra_Out(nKndFlw, n_Cchg(Txt1) + 1)
+        aPra_Out(13, n_Cchg(qXss_GetTxt(LeftSpread, 1, 1)) + 1)
     End Sub
     Private Sub BtnPrn1_Click(sender As Object, e As EventArgs) Handles BtnPrn1.Click
-        Dim Txt1 As String = "" : Dim nKndFlw As Integer = 11
-        Txt1 = qXss_GetTxt(LeftSpread, 1, 1) : aPra_Out(nKndFlw, n_Cchg(Txt1) + 1)
+        aPra_Out(11, n_Cchg(qXss_GetTxt(LeftSpread, 1, 1)) + 1)
     End Sub
     Private Sub BtnPrv1_Click(sender As Object, e As EventArgs) Handles PreviewButton.Click
-        Dim Txt1 As String = "" : Dim nKndFlw As Integer = 12
-        Txt1 = qXss_GetTxt(LeftSpread, 1, 1) : aPra_Out(nKndFlw, n_Cchg(Txt1) + 1)
+        aPra_Out(12, n_Cchg(qXss_GetTxt(LeftSpread, 1, 1)) + 1)
     End Sub
     Private Sub BtnAasI_Click(sender As Object, e As EventArgs) Handles BtnAasI.Click
         ' Negative document kinds mark the list (-1) and detail (-2) previews. aPra_Out skips the
@@ -141,11 +138,11 @@ Public Class PrintSelectionForm
     '　日　付：2021/08/26
     '------------------------------------------------------------------------------------------------------------------------
     Private Sub aPra_EleSet(ByVal nKndDoc As Integer)
-        Dim n1Col As Integer = 0 : Dim nSht1 As Integer = 0 : Dim qClp1 As String = ""
+        Dim nCol As Integer = 0 : Dim nSht1 As Integer = 0 : Dim qClp1 As String = ""
         '...クリップボード設定
-        With FormLauncher.DocumentFormInstance : n1Col = .XssAaf1.ActiveSheet.ColumnCount : End With
+        With FormLauncher.DocumentFormInstance : nCol = .XssAaf1.ActiveSheet.ColumnCount : End With
         ' The sheet number is read from the last column of row 12 of XssAaf1.
-        nSht1 = nXss_GetNum(FormLauncher.DocumentFormInstance.XssAaf1, n1Col, 12) : o1PrsT = o1Prs
+        nSht1 = nXss_GetNum(FormLauncher.DocumentFormInstance.XssAaf1, nCol, z1RowAafSelPrf) : o1PrsT = o1Prs
         With o1Prs
             Select Case nSht1
                 Case 2 : qClp1 = .qClp02
@@ -170,7 +167,7 @@ Public Class PrintSelectionForm
                 Case Else : qClp1 = .qClp01
             End Select
         End With
-        With FormLauncher.MainFormInstance : aXss_SetClp(.XssPrf1, 1, 1, 14, 110, qClp1, False, True) : End With
+        With FormLauncher.MainFormInstance : aXss_SetClp(.XssPrf1, 1, 1, z1PrfColS, z1PrfRowS, qClp1, False, True) : End With
         ' Flow code 31 is set only here, to mark an electronic-record save. nKndDoc carries the
         ' document kind.
         aZzc_IniPrn() : With o1PrnT : .nKndFlw = 31 : .nKndDoc = nKndDoc : End With
@@ -180,16 +177,15 @@ Public Class PrintSelectionForm
     '　日　付：2020/07/01
     '------------------------------------------------------------------------------------------------------------------------
     Private Sub aPra_Out(ByVal nKndFlw As Integer, ByVal nKndDoc As Integer)
-        Dim nKndSht As Integer = 0
-        Dim n1Col As Integer = 0 : Dim nSht1 As Integer = 0 : Dim qClp1 As String = "" : Dim n1Wrk As Integer = 0
+        Dim nCol As Integer = 0 : Dim nSht1 As Integer = 0 : Dim qClp1 As String = "" : Dim nWrk As Integer = 0
         '...Sheetを調べる
-        With FormLauncher.DocumentFormInstance : n1Col = .XssAaf1.ActiveSheet.ColumnCount : End With
-        nSht1 = nXss_GetNum(FormLauncher.DocumentFormInstance.XssAaf1, n1Col, 12) : o1PrsT = o1Prs
+        With FormLauncher.DocumentFormInstance : nCol = .XssAaf1.ActiveSheet.ColumnCount : End With
+        nSht1 = nXss_GetNum(FormLauncher.DocumentFormInstance.XssAaf1, nCol, z1RowAafSelPrf) : o1PrsT = o1Prs
         aZzc_IniPrn()
         With o1PrnT : .nKndFlw = nKndFlw : .nKndDoc = nKndDoc
             .nStt = nXss_GetNum(RightSpread, 1, 1) : .nEnd = nXss_GetNum(RightSpread, 1, 2) : .nCpyS = nXss_GetNum(RightSpread, 1, 3)
             ' A reversed range is swapped, so start 5 and end 2 print pages 2 to 5.
-            If .nStt > .nEnd Then : n1Wrk = .nStt : .nStt = .nEnd : .nEnd = n1Wrk : End If
+            If .nStt > .nEnd Then : nWrk = .nStt : .nStt = .nEnd : .nEnd = nWrk : End If
             Select Case o0App.qCst
                 ' Page selection exists only for the x31 customer. Its form opens before the
                 ' options below are stored.
@@ -204,9 +200,8 @@ Public Class PrintSelectionForm
                 .bPrvSmt = SmartSizeCheck.Checked
                 .bPrvMono = MonoPreviewCheck.Checked '2022/07/11
             End With
-            nKndSht = o1PrnT.nKndDoc
             ' Only real document kinds (1 to 9) load the clipboard template for the current sheet.
-            If nKndSht <> -2 And nKndSht <> -1 Then
+            If o1PrnT.nKndDoc <> -2 And o1PrnT.nKndDoc <> -1 Then
                 With o1Prs
                     ' This mapping repeats the one in aPra_EleSet, and both must stay the same.
                     ' Sheet numbers 2 to 20 pick their own template. Any other value, including 0,
@@ -234,7 +229,7 @@ Public Class PrintSelectionForm
                         Case Else : qClp1 = .qClp01
                     End Select
                 End With
-                With FormLauncher.MainFormInstance : aXss_SetClp(.XssPrf1, 1, 1, 14, 110, qClp1, False, True) : End With
+                With FormLauncher.MainFormInstance : aXss_SetClp(.XssPrf1, 1, 1, z1PrfColS, z1PrfRowS, qClp1, False, True) : End With
             End If
         End With : b2Clo = True : Me.Close()
     End Sub
@@ -243,7 +238,7 @@ Public Class PrintSelectionForm
     '　日　付：2020/07/01
     '------------------------------------------------------------------------------------------------------------------------
     Private Sub aPra_Prp()
-        Dim nKnd1 As Integer = 0 : Dim nMax1 As Double = 999 : Dim nMax2 As Double = 99999
+        Dim nRow As Integer = 0 : Dim dMax1 As Double = 999 : Dim dMax2 As Double = 99999
         '...コントロール初期化
         aZzc_FrmSty(Me, StatusLabel, z2FrmTtl, z2FrmMsg)
         a_TolTip(HelpButton, "表示しているウインドウのヘルプを表示します", 500, 5000)
@@ -258,9 +253,9 @@ Public Class PrintSelectionForm
         aXss_Clr(LeftSpread, 1, 1, Color.Black, Color.Azure) : LeftSpread.EditModePermanent = True
         ' The start and end rows accept 0 to 99999. The accepted range is shown as a hint in
         ' column 2.
-        For nKnd1 = 1 To 2 : aXss_FmtNum(RightSpread, 1, nKnd1, True, True, True, True, 0, True, 0, nMax2, True) : aXss_SetTxt(RightSpread, 2, nKnd1, "（0～" + nMax2.ToString + "）") : Next
+        For nRow = 1 To 2 : aXss_FmtNum(RightSpread, 1, nRow, True, True, True, True, 0, True, 0, dMax2, True) : aXss_SetTxt(RightSpread, 2, nRow, "（0～" + dMax2.ToString + "）") : Next
         ' Copies accept 1 to 999.
-        aXss_FmtNum(RightSpread, 1, 3, True, True, True, True, 0, True, 1, nMax1, True) : aXss_SetTxt(RightSpread, 2, 3, "（1～" + nMax1.ToString + "）")
+        aXss_FmtNum(RightSpread, 1, 3, True, True, True, True, 0, True, 1, dMax1, True) : aXss_SetTxt(RightSpread, 2, 3, "（1～" + dMax1.ToString + "）")
         ' The coloured label behind the button for the requested action is shown, framing it by 8
         ' pixels on each side.
         Select Case o1PrnT.nKndFlw
@@ -279,8 +274,7 @@ Public Class PrintSelectionForm
     Private Sub aPra_SetCon()
         ' The previous form's tab index is used directly as the document-type option index. The
         ' tab order must therefore match the nine items, from 見積書 to その他.
-        Dim nPos1 As Integer = FormLauncher.OptionFormInstance.TabAao2.SelectedIndex
-        aXss_SetTxt(LeftSpread, 1, 1, nPos1.ToString) '前フォームの情報セット
+        aXss_SetTxt(LeftSpread, 1, 1, FormLauncher.OptionFormInstance.TabAao2.SelectedIndex.ToString) '前フォームの情報セット
         With o1PrnT
             aXss_SetTxt(RightSpread, 1, 1, .nStt.ToString) : aXss_SetTxt(RightSpread, 1, 2, .nEnd.ToString) : aXss_SetTxt(RightSpread, 1, 3, .nCpyS.ToString)
         End With '印刷オプション
@@ -295,37 +289,36 @@ Public Class PrintSelectionForm
     '　　　　　保存用ファイル名は直接入力とする、ただし、初期値として保存年月日＋保存時刻をセットする
     '------------------------------------------------------------------------------------------------------------------------
     Private Function qPra_EleNme(ByVal nKndDoc As Integer) As String
-        Dim q1FlNme As String = "" : Dim qStr As String = ""
+        Dim qFilNme As String = ""
         '...初期ファイル名を取得
         Select Case nKndDoc
-            Case 2 : q1FlNme = "注文請書"
-            Case 3 : q1FlNme = "納品書"
-            Case 4 : q1FlNme = "請求書"
-            Case 5 : q1FlNme = "領収書"
-            Case 6 : q1FlNme = "注文書"
-            Case 7 : q1FlNme = "受領書"
-            Case 8 : q1FlNme = "検収書"
-            Case 9 : q1FlNme = "その他"
-            Case Else : q1FlNme = "見積書"
+            Case 2 : qFilNme = "注文請書"
+            Case 3 : qFilNme = "納品書"
+            Case 4 : qFilNme = "請求書"
+            Case 5 : qFilNme = "領収書"
+            Case 6 : qFilNme = "注文書"
+            Case 7 : qFilNme = "受領書"
+            Case 8 : qFilNme = "検収書"
+            Case 9 : qFilNme = "その他"
+            Case Else : qFilNme = "見積書"
         End Select
         ' The default name is type, date, time, then a suffix chosen below, all joined by
         ' underscores.
-        q1FlNme += "_" + n_Dte("now").ToString() + "_" + n_Tme("now").ToString() + "_"
+        qFilNme += "_" + n_Dte("now").ToString() + "_" + n_Tme("now").ToString() + "_"
         ' nCboEle picks the suffix source. 2 and 3 use other cells of XssAaf1, 4 uses XssAao1, and
         ' any other value uses cell 1,1 of XssAaf1.
         Select Case o1Lcl.nCboEle
-            Case 2 : q1FlNme += qXss_GetTxt(FormLauncher.DocumentFormInstance.XssAaf1, 1, 2)
-            Case 3 : q1FlNme += qXss_GetTxt(FormLauncher.DocumentFormInstance.XssAaf1, 1, 3)
-            Case 4 : q1FlNme += qXss_GetTxt(FormLauncher.OptionFormInstance.XssAao1, 1, 1)
-            Case Else : q1FlNme += qXss_GetTxt(FormLauncher.DocumentFormInstance.XssAaf1, 1, 1)
+            Case 2 : qFilNme += qXss_GetTxt(FormLauncher.DocumentFormInstance.XssAaf1, 1, z1RowAafOboe1)
+            Case 3 : qFilNme += qXss_GetTxt(FormLauncher.DocumentFormInstance.XssAaf1, 1, z1RowAafOboe2)
+            Case 4 : qFilNme += qXss_GetTxt(FormLauncher.OptionFormInstance.XssAao1, 1, z1RowAaoNbr)
+            Case Else : qFilNme += qXss_GetTxt(FormLauncher.DocumentFormInstance.XssAaf1, 1, z1RowAafAnk)
         End Select
         q0Msg = "電子帳簿保存ファイルを 上記ファイル名で保存します。" +
                 vbNewLine + "（もし変更する場合は、直接編集してください）" +
                 vbNewLine + vbNewLine + "※保存フォルダーは、「初期値設定」の電子帳簿保存フォルダー設定値です。"
-        q0Ttl = "■ 電子帳簿保存 ■" : q1FlNme = InputDialog.q_InpBox(q0Ttl, "▼電子帳簿保存ファイル名", q1FlNme, False, q0Msg, 180)
+        q0Ttl = "■ 電子帳簿保存 ■" : qFilNme = InputDialog.q_InpBox(q0Ttl, "▼電子帳簿保存ファイル名", qFilNme, False, q0Msg, 180)
         ' Only trailing whitespace is removed. A name of nothing but spaces therefore becomes
         ' empty.
-        qStr = q1FlNme.TrimEnd
-        Return (qStr)
+        Return qFilNme.TrimEnd
     End Function
 End Class

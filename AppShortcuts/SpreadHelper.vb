@@ -294,7 +294,7 @@ Module SpreadHelper
 	'@------------------------------------------------------------------------------
 	'　セル型（nRow が -1 なら列全体、他はそのセル）
 	'　　aXss_FmtNum：数値。bEdt 編集できる、bSpn スピンボタン、bFix 小数桁を固定、bRgt 右寄せ、nDec 小数桁、
-	'　　　bLmt nMin～nMax に制限、bSep 桁区切り
+	'　　　bLmt dMin～dMax に制限、bSep 桁区切り
 	'　　aXss_FmtTxt：文字。bEdt 編集できる、nLen 文字数（0 は制限なし）、
 	'　　　bMul 複数行・qChr 入力できる文字・bIme 日本語入力（代替スプレッドの文字セルは一行・文字も入力方式も自由）
 	'　　aXss_FmtCboSet：コンボ。項目は qItmA(1)～qItmA(nItmS)、bIdx 値を項目の番号（False は項目の文字）、
@@ -302,9 +302,9 @@ Module SpreadHelper
 	'-------------------------------------------------------------------------------
 	Public Sub aXss_FmtNum(ByVal oXss As FpSpread, ByVal nCol As Integer, ByVal nRow As Integer, ByVal bEdt As Boolean, ByVal bSpn As Boolean,
 						   ByVal bFix As Boolean, ByVal bRgt As Boolean, ByVal nDec As Integer, ByVal bLmt As Boolean,
-						   ByVal nMin As Double, ByVal nMax As Double, ByVal bSep As Boolean)
+						   ByVal dMin As Double, ByVal dMax As Double, ByVal bSep As Boolean)
 		Dim oTyp As New NumberCellType With {.SpinButton = bSpn, .FixedPoint = bFix, .DecimalPlaces = nDec, .ShowSeparator = bSep}
-		If bLmt Then oTyp.MinimumValue = nMin : oTyp.MaximumValue = nMax
+		If bLmt Then oTyp.MinimumValue = dMin : oTyp.MaximumValue = dMax
 		With oSty_Get(oXss, nCol, nRow)
 			.CellType = oTyp
 			.Locked = Not bEdt
