@@ -247,7 +247,7 @@ Module AppFlow
 	'*** 共用情報 ***
 	'
 	Public n1WinBldH As Integer = 0		'対応ＯＳバージョン（最新）
-	Public n1WInBldL As Integer = 0		'対応ＯＳバージョン（最古）
+	Public n1WinBldL As Integer = 0		'対応ＯＳバージョン（最古）
 	Public n1KtaKin As Integer = 0		'金額項目最大桁数
 	Public n1KtaSuu As Integer = 0		'数量項目最大桁数
 	Public j1KtaKin As Decimal = 0		'金額項目最大値
@@ -395,7 +395,7 @@ Module AppFlow
 					End If
 					' If the OS check fails, the main form is never opened and nothing is saved
 					' back to the registry or local data.
-					If OsVersionCheck.bSrt_WinVer(j1WinVerL, j1WinVerH, n1WInBldL, n1WinBldH, z1AppNme, q1WinOsx, True, z1UrlQst) = True Then     'OSバージョン・ビルド番号を確認する
+					If OsVersionCheck.bSrt_WinVer(j1WinVerL, j1WinVerH, n1WinBldL, n1WinBldH, z1AppNme, q1WinOsx, True, z1UrlQst) = True Then     'OSバージョン・ビルド番号を確認する
 						' After aaa1 returns, "abt" or "end" skips every exit-time save below; any
 						' other value saves cloud, registry and local data.
 						Call FormLauncher.OpenForm("aaa1")                    '顧客マスター編集処理
@@ -586,7 +586,7 @@ ExitRoutine:
 		j1KtaSuu = "9999999999.9999"
 		j1WinVerL = "10.0"
 		j1WinVerH = "11.0"
-		n1WInBldL = 10240                                             'vbNon「未満」時のビルド番号を設定
+		n1WinBldL = 10240                                             'vbNon「未満」時のビルド番号を設定
 		n1WinBldH = 22622                                             'vbNon「以上」時のビルド番号を設定
 		q1WinOsx = "日本語 Windows 11(大型アップデート考慮制限) / Windows 10"							'Os名称
 
@@ -710,7 +710,6 @@ ExitRoutine:
 	''' </summary>
 	Public Sub aZza_EvrEnd()
 
-		Dim bRet As Boolean
 		Dim nErr As Integer = 0
 		Dim qErr As String = ""
 
@@ -721,8 +720,7 @@ aEvrEnd_Loop:
 				' Mode 2 here pairs with mode 1 in aZza_EvrFst. The GoTo retries for as long as
 				' b_ErrRetry returns True; on False, q1Flw becomes "end" and the backup below is
 				' skipped.
-				bRet = CloudService.bSky_UseSttEnd(2, .qNbx, 0, 0, .qClpSkv, nErr, qErr)            '新規作成番号ファイルをクラウドサーバーから呼び出す
-				If bRet = False Then           'クラウドエラー処理
+				If CloudService.bSky_UseSttEnd(2, .qNbx, 0, 0, .qClpSkv, nErr, qErr) = False Then           '新規作成番号ファイルをクラウドサーバーから呼び出す（クラウドエラー処理）
 					If MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qErr) = True Then
 						GoTo aEvrEnd_Loop
 					Else
@@ -749,7 +747,6 @@ aEvrEnd_Loop:
 	''' </summary>
 	Private Sub aZza_EvrFst()
 
-		Dim bRet As Boolean
 		Dim nErr As Integer = 0
 		Dim qErr As String = ""
 
@@ -759,8 +756,7 @@ aEvrEnd_Loop:
 aEvrFst_Loop:
 				' On False from b_ErrRetry, q1Flw becomes "end", which Main checks right after
 				' this call.
-				bRet = CloudService.bSky_UseSttEnd(1, .qNbx, AppCommon.o0App.nGrpNow, 0, .qClpSkv, nErr, qErr)            '新規作成番号ファイルをクラウドサーバーから呼び出す
-				If bRet = False Then           'クラウドエラー処理
+				If CloudService.bSky_UseSttEnd(1, .qNbx, AppCommon.o0App.nGrpNow, 0, .qClpSkv, nErr, qErr) = False Then           '新規作成番号ファイルをクラウドサーバーから呼び出す（クラウドエラー処理）
 					If MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qErr) = True Then
 						GoTo aEvrFst_Loop
 					Else
@@ -1500,10 +1496,10 @@ aEvrFst_Loop:
 		qSrc = AppUtility.qZzc_FilNme("bas", AppCommon.o0App.nGrpNow)                 'システムグループ・ファイルパス名を取得する
 ' If b_ErrRetry returns False for any upload, the sub exits at once and the later uploads and
 ' renames are skipped.
-Aaa200_Loop:
+aZza_SkyEnd_LoopGrp:
 		If CloudService.bSky_UseUpl(qSrc, nErr, qMsg) = False Then           'Skyサーバーファイル送信処理
 			If MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) = True Then
-				GoTo Aaa200_Loop                            'ファイルエラーが発生した場合のリトライ処理
+				GoTo aZza_SkyEnd_LoopGrp                            'ファイルエラーが発生した場合のリトライ処理
 			Else
 				Exit Sub
 			End If
@@ -1513,10 +1509,10 @@ Aaa200_Loop:
 			' The group 0 upload is gated by bSkyMdb0B, while its download in aZza_SkyFst is gated
 			' by bSkyMdb0A.
 			qSrc = AppUtility.qZzc_FilNme("bas", 0)
-Aaa200B_Loop:
+aZza_SkyEnd_LoopSys:
 			If CloudService.bSky_UseUpl(qSrc, nErr, qMsg) = False Then           'Skyサーバーファイル送信処理
 				If MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) = True Then
-					GoTo Aaa200B_Loop                            'ファイルエラーが発生した場合のリトライ処理
+					GoTo aZza_SkyEnd_LoopSys                            'ファイルエラーが発生した場合のリトライ処理
 				Else
 					Exit Sub
 				End If
@@ -1527,10 +1523,10 @@ Aaa200B_Loop:
 			' This upload is gated by bSkyTplB; the matching download in aZza_SkyFst uses
 			' bSkyTplA.
 			qSrc = AppUtility.qZzc_FilNme("bas", -1)
-Aaa200C_Loop:
+aZza_SkyEnd_LoopTpl:
 			If CloudService.bSky_UseUpl(qSrc, nErr, qMsg) = False Then           'Skyサーバーファイル送信処理
 				If MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) = True Then
-					GoTo Aaa200C_Loop                            'ファイルエラーが発生した場合のリトライ処理
+					GoTo aZza_SkyEnd_LoopTpl                            'ファイルエラーが発生した場合のリトライ処理
 				Else
 					Exit Sub
 				End If

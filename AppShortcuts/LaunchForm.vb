@@ -174,7 +174,7 @@ Public Class LaunchForm
 
     Private Sub BtnSpd1_Click(sender As Object, e As EventArgs) Handles BtnSpd1.Click
 
-        aSky_Spd("mib8")
+        aSky_Spd(AppFlow.z1AppId)
 
     End Sub
 
@@ -280,18 +280,15 @@ Public Class LaunchForm
 
     Private Sub aFst_Fst()
 
-        Dim qLogFst As String = ""
+        Dim qInfTxt As String = ""
         Dim qWebTxt As String = ""
 
         LaunchTimer.Enabled = False
 
-        Dim n1Flw As Integer = 1
-        Dim q1Url As String = "https://www.vendor.example/mib8/mib8inf.dat"
-
         Dim nErrNbr As Integer = 0
         Dim qErrMsg As String = ""
-        If b_WebHttpGet(n1Flw, q1Url, qLogFst, nErrNbr, qErrMsg) = True Then
-            qWebTxt = qLogFst
+        If b_WebHttpGet(1, "https://www.vendor.example/mib8/mib8inf.dat", qInfTxt, nErrNbr, qErrMsg) = True Then
+            qWebTxt = qInfTxt
         End If
 
         With TxtInf1
@@ -304,7 +301,7 @@ Public Class LaunchForm
             End If
         End With
 
-        StatusLabel.Text = "　詳細バージョン番号： " & AppCommon.q_StrLft("8.0.2.07.a", 8, 0)
+        StatusLabel.Text = "　詳細バージョン番号： " & AppCommon.q_StrLft(AppFlow.z1AppVer, 8, 0)
 
     End Sub
 
@@ -451,7 +448,7 @@ Public Class LaunchForm
 
         '　オフライン処理された場合
 
-        Dim b1Day As Boolean = False
+        Dim bExi As Boolean = False
 
         Dim nErr1 As Integer = 0
         Dim qErr1 As String = ""
@@ -459,19 +456,19 @@ Public Class LaunchForm
         Dim nGrpIdx As Integer = 0
         Dim qFilNme As String = ""
         Dim qPthFrm As String = ""
-        Dim qPth9 As String = ""
+        Dim qPthToo As String = ""
 
-        Dim q_Txt As String = ""
+        Dim qTxt As String = ""
         Dim bNxt As Boolean = True
 
         Select Case o0App.nPrdKnd
             Case 2
-                q_Txt = "オフライン稼働は、前回終了グループファイルのみの使用で、あらゆる制限を伴う大変リスキーな処理となります。"
+                qTxt = "オフライン稼働は、前回終了グループファイルのみの使用で、あらゆる制限を伴う大変リスキーな処理となります。"
             Case Else
-                q_Txt = "オフライン稼働は、前回終了グループファイルのみの使用で、種々の制限があり、クラウドバックアップ機能も利用できません。"
+                qTxt = "オフライン稼働は、前回終了グループファイルのみの使用で、種々の制限があり、クラウドバックアップ機能も利用できません。"
         End Select
 
-        q0Msg = q_Txt & vbCrLf _
+        q0Msg = qTxt & vbCrLf _
             & vbCrLf & "※この処理は、今だけ クラウド接続できない等、特殊な事情時のみご使用ください。" _
             & vbCrLf & vbCrLf & "オフライン稼働しますか？"
 
@@ -486,12 +483,12 @@ Public Class LaunchForm
                             nGrpIdx = i
                             If nGrpIdx <> 0 Then
 
-                                qPth9 = AppUtility.qZzc_FolDat & AppUtility.qZzc_FilNme("bas", nGrpIdx)
+                                qPthToo = AppUtility.qZzc_FolDat & AppUtility.qZzc_FilNme("bas", nGrpIdx)
                                 qFilNme = AppUtility.qZzc_FilNme("mdx", nGrpIdx)
                                 qPthFrm = AppUtility.qZzc_FolDat & qFilNme
 
                                 Do
-                                Loop Until b_FilMve(qPthFrm, qPth9, nErr1, qErr1) = True OrElse MessageBoxHelper.b_ErrRetry(nErr1, "ファイルエラー", qErr1) = False
+                                Loop Until b_FilMve(qPthFrm, qPthToo, nErr1, qErr1) = True OrElse MessageBoxHelper.b_ErrRetry(nErr1, "ファイルエラー", qErr1) = False
 
                             End If
 
@@ -499,12 +496,12 @@ Public Class LaunchForm
 
                             qFilNme = AppUtility.qZzc_FilNme("bas", nGrpIdx)
 
-                            If b_Dir1(AppUtility.qZzc_FolDat & qFilNme, b1Day, nErr1, qErr1) = False Then
+                            If b_Dir1(AppUtility.qZzc_FolDat & qFilNme, bExi, nErr1, qErr1) = False Then
                                 bNxt = False
                                 Exit For
                             End If
 
-                            If b1Day = False Then
+                            If bExi = False Then
                                 nErr1 = -1
                                 qErr1 = "必要ファイルが存在しません。"
                                 bNxt = False
@@ -705,7 +702,7 @@ Public Class LaunchForm
 
         a_TolTip(HelpButton, "表示しているウインドウのヘルプを表示します", 500, 5000)
 
-        LblTtl1.Text = "バックアップ強化で安心の、見積書／請求書作成ソフト"
+        LblTtl1.Text = AppFlow.z1AppTtl
 
         Me.Width = FormWidth
 

@@ -54,9 +54,8 @@ Public Class MainMenuForm
 
 
     Private Sub BtnDat1_Click(sender As Object, e As EventArgs) Handles BtnDat1.Click
-        Dim bChk As Boolean = bZzc_FolSet(True)
         ' The menu closes only when bZzc_FolSet returns True.
-        If bChk Then Me.Close()
+        If bZzc_FolSet(True) Then Me.Close()
     End Sub
 
 
@@ -133,7 +132,7 @@ Public Class MainMenuForm
 
 
     Private Sub BtnSpd1_Click(sender As Object, e As EventArgs) Handles BtnSpd1.Click
-        aSky_Spd("mib8")
+        aSky_Spd(AppFlow.z1AppId)
     End Sub
 
 
@@ -152,11 +151,11 @@ Public Class MainMenuForm
     ''' file, check free space, then copy the zips into a new dated folder.
     ''' </summary>
     Private Sub aFst_Bak()
-        Dim nLenFil As Long = 0
-        Dim nLenFre As Long = 0
+        Dim mLenFil As Long = 0
+        Dim mLenFre As Long = 0
         Dim nWrk As Integer = 0
         Dim nErr As Integer = 0
-        Dim nIdxDay As Integer = 0
+        Dim nIdx As Integer = 0
         Dim qMsg As String = ""
         Dim qFilTgt As String = ""
         Dim qFolTgt As String = ""
@@ -195,7 +194,7 @@ Public Class MainMenuForm
         Me.Cursor = Cursors.WaitCursor
 
         Select Case o0App.nPrdKnd
-            Case = 2        'Skyの場合の処理
+            Case 2          'Skyの場合の処理
                 StatusLabel.Text = "　バックアップを実行中です（スカイ製品ですので、長時間を要します）・・・"
             Case Else
                 StatusLabel.Text = "　バックアップを実行中です・・・"
@@ -206,10 +205,10 @@ Public Class MainMenuForm
         '一時フォルダーの準備
         a_FolDelMak(o0App.qFolTmp)
         Select Case o0App.nPrdKnd
-            Case = 2        'Skyの場合の処理
+            Case 2          'Skyの場合の処理
                 qSvrFol = o0SksA(o0App.nSvrNbr).qFtpSkyDat & o0App.qNbx & "/"
-                For nIdxDay = -2 To o1Max.nGrpS
-                    qFilTgt = qZzc_FilNme("bas", nIdxDay)
+                For nIdx = -2 To o1Max.nGrpS
+                    qFilTgt = qZzc_FilNme("bas", nIdx)
                     Do
                         Me.Cursor = Cursors.WaitCursor
                         ' Continue Do retries the same file; declining aborts the whole backup.
@@ -222,9 +221,9 @@ Public Class MainMenuForm
                 Next
             Case Else
                 Do
-                    ' Success jumps to label 1; on failure, OK repeats the whole copy and any
+                    ' Success jumps to ZipPath; on failure, OK repeats the whole copy and any
                     ' other answer ends the backup.
-                    If b_FilCpyWil(True, qZzc_FolDat, "mib8x*.*", o0App.qFolTmp, nErr, qMsg) Then GoTo 1
+                    If b_FilCpyWil(True, qZzc_FolDat, "mib8x*.*", o0App.qFolTmp, nErr, qMsg) Then GoTo ZipPath
                     q0Msg = "ファイル処理でエラーがありました。" &
                             vbCrLf &
                             vbCrLf &
@@ -237,11 +236,11 @@ Public Class MainMenuForm
                 GoTo ExitPath
         End Select
 
-1:      'COMパッケージファイル全体をコピーした場合、zip（Bak）化は必要ないが、
+ZipPath: 'COMパッケージファイル全体をコピーした場合、zip（Bak）化は必要ないが、
         '今後の理由付与により、敢えてzip化
-        For nIdxDay = -2 To o1Max.nGrpS
+        For nIdx = -2 To o1Max.nGrpS
             nWrk += 1
-            qFilTgt = qZzc_FilNme("bas", nIdxDay)                               '共通
+            qFilTgt = qZzc_FilNme("bas", nIdx)                                  '共通
             qPthMdbA(1) = o0App.qFolTmp & qFilTgt                               '.Mdb path
             qFilNmeA(nWrk) = qPthMdbA(1) & ".zip"
             Do
@@ -255,8 +254,8 @@ Public Class MainMenuForm
         Next
 
         'DBサイズを計算（得られた値は処理を要する）
-        nLenFil = mZzc_DatCapacity(nZipMax, qFilNmeA, nErr, qMsg)
-        If nLenFil = -1 Then
+        mLenFil = mZzc_DatCapacity(nZipMax, qFilNmeA, nErr, qMsg)
+        If mLenFil = -1 Then
             q0Msg = "データ処理でエラーがありました。" &
                     vbCrLf &
                     vbCrLf &
@@ -270,21 +269,21 @@ Public Class MainMenuForm
         End If
 
         'バックアップ先OSメディアの空き容量を算出し、次の判断に供する
-        Dim objDrv As System.IO.DriveInfo = Nothing
+        Dim oDrv As System.IO.DriveInfo = Nothing
         Try
-            objDrv = New System.IO.DriveInfo(qPthTgt)
+            oDrv = New System.IO.DriveInfo(qPthTgt)
         Catch ex As ArgumentException                                           'ネットワーク上のフォルダ等はドライブとして扱えず、空き容量は確認しない
         End Try
-        If objDrv IsNot Nothing AndAlso objDrv.IsReady Then
-            nLenFre = objDrv.TotalFreeSpace                                     'ドライブの空き容量が返る（バイト単位）
-            ' nLenFil is the size computed from the zip files, not from the original databases.
-            If nLenFre < nLenFil Then
+        If oDrv IsNot Nothing AndAlso oDrv.IsReady Then
+            mLenFre = oDrv.TotalFreeSpace                                       'ドライブの空き容量が返る（バイト単位）
+            ' mLenFil is the size computed from the zip files, not from the original databases.
+            If mLenFre < mLenFil Then
                 q0Msg = "バックアップ先の空き容量が、不足しています。" &
                         vbCrLf &
                         vbCrLf &
-                        "●ソフトデータ容量： " & Format(nLenFil, "#,###,###,###,###,##0") & "バイト" &
+                        "●ソフトデータ容量： " & Format(mLenFil, "#,###,###,###,###,##0") & "バイト" &
                         vbCrLf &
-                        "◯バックアップ先空き容量： " & Format(nLenFre, "#,###,###,###,###,##0") & "バイト" &
+                        "◯バックアップ先空き容量： " & Format(mLenFre, "#,###,###,###,###,##0") & "バイト" &
                         vbCrLf &
                         vbCrLf &
                         "別の空き容量の多い USBメモリー等を用意し、処理をやり直してください。"
@@ -293,7 +292,6 @@ Public Class MainMenuForm
                 GoTo ExitPath
             End If
         End If
-        objDrv = Nothing
 
         'フォルダーはOSの標準は採用せず独自設定とした
         qFolTgt = qPthTgt &
@@ -304,7 +302,7 @@ Public Class MainMenuForm
         Do
             ' Only the .zip files are copied, so the unzipped database copies left in the temp
             ' folder never reach the backup media.
-            If b_FilCpyWil(True, o0App.qFolTmp, "mib8x*.*.zip", qFolTgt, nErr, qMsg) Then GoTo 2
+            If b_FilCpyWil(True, o0App.qFolTmp, "mib8x*.*.zip", qFolTgt, nErr, qMsg) Then GoTo DonePath
             q0Msg = "ファイル処理でエラーがありました。" &
                     vbCrLf &
                     vbCrLf &
@@ -316,7 +314,8 @@ Public Class MainMenuForm
         Loop While My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) = 1
         GoTo ExitPath
 
-2:      q0Msg = "バックアップを完了いたしました。" &
+DonePath:
+        q0Msg = "バックアップを完了いたしました。" &
                 vbCrLf &
                 vbCrLf &
                 "バックアップ先：" & qFolTgt
@@ -374,7 +373,7 @@ ExitPath:
         q0Ttl = "■ コンバージョン ■"
         If My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 60, True) = 1 Then
             Select Case o0App.nPrdKnd
-                Case = 2        'Skyの場合の処理
+                Case 2          'Skyの場合の処理
                     If Not bFst_CnvSky(nDat7, qPthChkMdbA) Then GoTo ExitPath
                 Case Else
                     If Not bFst_CnvEvr(nDat6, nDat7, qPthChkMdbA, qPthChkZipA, qPwdMdbA) Then GoTo ExitPath
@@ -481,13 +480,12 @@ ExcSend:
             q0Msg = .qApp & "製品で、ユーザー様のPC ≪" & .qMyPc & "≫ により 排他管理クリアされました。"
         End With
 
-        Dim qMalSndMsg As String = q0Msg
         ' Both outputs are reset so the mail call does not start with the values left by the
         ' lock-clear call.
         nErr = 0
         qMsg = ""
         ' The mail result is not checked; the completion message is shown either way.
-        b0Dmy = bSky_MalSnd(qMalSndMsg, nErr, qMsg)
+        b0Dmy = bSky_MalSnd(q0Msg, nErr, qMsg)
 
         q0Msg = "排他管理情報を、全クリアしました。"
         q0Ttl = "■ 排他クリア ■"
@@ -551,9 +549,8 @@ Exec:
         With o0App                                                              'ユーザー様への通知メール
             q0Msg = .qApp & "製品で、ユーザー様のPC ≪" & .qMyPc & "≫ により 排他管理クリアされました。"
         End With
-        Dim qMalSndMsg As String = q0Msg
         ' The error outputs are passed as literals, so any mail error detail is dropped.
-        b0Dmy = bSky_MalSnd(qMalSndMsg, 0, "")
+        b0Dmy = bSky_MalSnd(q0Msg, 0, "")
 
         q0Msg = "排他管理情報を、全クリアしました。"
         q0Ttl = "■ エバー排他クリア ■"
@@ -639,7 +636,7 @@ ExitPath:
     ''' then copies or uploads them back.
     ''' </summary>
     Private Sub aFst_Pak()
-        Dim bEvr As Boolean = False
+        Dim bExi As Boolean = False
         Dim nErr As Integer = 0
         Dim nIdx As Integer = 0
         Dim qCmd As String = ""
@@ -664,7 +661,7 @@ ExitPath:
         '一時フォルダーの準備
         a_FolDelMak(o0App.qFolTmp)
         Select Case o0App.nPrdKnd
-            Case = 2        'Skyの場合の処理
+            Case 2          'Skyの場合の処理
                 qSvrFol = o0SksA(o0App.nSvrNbr).qFtpSkyDat & o0App.qNbx & "/"
                 ' Starts at -1, while backup and restore start at -2.
                 For nIdx = -1 To o1Max.nGrpS
@@ -698,14 +695,14 @@ ExitPath:
 
         '作業ドライブにコピー戻し
         Select Case o0App.nPrdKnd
-            Case = 2        'Skyの場合の処理
+            Case 2          'Skyの場合の処理
                 qSvrFol = o0SksA(o0App.nSvrNbr).qFtpSkyDat & o0App.qNbx & "/"
                 For nIdx = -1 To o1Max.nGrpS
                     qFil = qZzc_FilNme("bas", nIdx)
                     ' Only files present in the temp folder are uploaded; when b_Dir1 returns
                     ' False, the file is skipped like a missing one.
-                    If b_Dir1(o0App.qFolTmp & qFil, bEvr, nErr, qMsg) Then      '該当ファイルが存在するか(True:存在)
-                        If bEvr Then
+                    If b_Dir1(o0App.qFolTmp & qFil, bExi, nErr, qMsg) Then      '該当ファイルが存在するか(True:存在)
+                        If bExi Then
                             Do
                                 If Not bSky_UplGrp(qSvrFol, o0App.qFolTmp, qFil, nErr, qMsg) Then
                                     If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qMsg) Then Continue Do
@@ -744,7 +741,7 @@ ExitPath:
         a_TolTip(HelpButton, "表示しているウインドウのヘルプを表示します", 500, 5000)
         ' nPrdKnd 2 shows the Sky logo, and every other value shows the Ever logo.
         Select Case o0App.nPrdKnd
-            Case = 2        'Skyの場合の処理
+            Case 2          'Skyの場合の処理
                 SkyLogoPicture.Visible = True
             Case Else
                 EverLogoPicture.Visible = True
@@ -793,10 +790,10 @@ ExitPath:
     ''' the results; missing archives are skipped.
     ''' </summary>
     Private Sub aFst_Res()
-        Dim bEvr As Boolean = False
+        Dim bExi As Boolean = False
         Dim bSta As Boolean = False
         Dim nErr As Integer = 0
-        Dim nIdxDay As Integer = 0
+        Dim nFilS As Integer = 0
         Dim nIdx As Integer = 0
         Dim qMsg As String = ""
         Dim qFilTgt As String = ""
@@ -832,9 +829,9 @@ ReFolder:
         If qPthTgt = "" Then GoTo ExitPath
 
         qPthTgt = q_AddYen(qPthTgt)
-        ' nIdxDay gets the match count; only a count above zero lets restore go on, and zero
+        ' nFilS gets the match count; only a count above zero lets restore go on, and zero
         ' offers to pick the folder again.
-        If Not b_Dir2(qPthTgt & "mib8x*.*", nIdxDay, nErr, qMsg) Then           '.mdbが７ファイルと 管理ファイル一式の存在で評価
+        If Not b_Dir2(qPthTgt & "mib8x*.*", nFilS, nErr, qMsg) Then             '.mdbが７ファイルと 管理ファイル一式の存在で評価
             q0Msg = "データ処理でエラーがありました。" &
                     vbCrLf &
                     vbCrLf &
@@ -845,7 +842,7 @@ ReFolder:
             q0Ttl = "■ リストア ■"
             n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
             GoTo ExitPath
-        ElseIf nIdxDay > 0 Then                                                 'リストア対象条件を満たしている
+        ElseIf nFilS > 0 Then                                                   'リストア対象条件を満たしている
         Else
             q0Msg = "バックアップ元に 必要なファイルがないようです。" &
                     vbCrLf &
@@ -862,7 +859,7 @@ ReFolder:
         Me.Cursor = Cursors.WaitCursor
 
         Select Case o0App.nPrdKnd
-            Case = 2        'Skyの場合の処理
+            Case 2          'Skyの場合の処理
                 StatusLabel.Text = "　リストアを実行中です（スカイ製品ですので、長時間を要します）・・・"
             Case Else
                 StatusLabel.Text = "　リストアを実行中です・・・"
@@ -878,8 +875,8 @@ ReFolder:
             qPthRefA(1) = qPthTgt & qFilTgt & ".zip"
             ' The error outputs are passed as literals, so a failed lookup is silently treated as
             ' a missing archive.
-            If b_Dir1(qPthRefA(1), bEvr, 0, "") Then                            '該当ファイルが存在するか(True:存在)
-                If bEvr Then
+            If b_Dir1(qPthRefA(1), bExi, 0, "") Then                            '該当ファイルが存在するか(True:存在)
+                If bExi Then
                     Do
                         If Not bXc1_ZipFilExp(1, qPthRefA, o0App.qFolTmp, "mib8pwd", nErr, qMsg) Then
                             If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) Then Continue Do
@@ -892,12 +889,12 @@ ReFolder:
         Next
 
         Select Case o0App.nPrdKnd
-            Case = 2        'Skyの場合の処理
+            Case 2          'Skyの場合の処理
                 qSvrDir = o0SksA(o0App.nSvrNbr).qFtpSkyDat & o0App.qNbx & "/"
                 For nIdx = -2 To o1Max.nGrpS
                     qFilTgt = qZzc_FilNme("bas", nIdx)
-                    If b_Dir1(o0App.qFolTmp & qFilTgt, bEvr, 0, "") Then           '該当ファイルが存在するか(True:存在)
-                        If bEvr Then
+                    If b_Dir1(o0App.qFolTmp & qFilTgt, bExi, 0, "") Then           '該当ファイルが存在するか(True:存在)
+                        If bExi Then
                             Do
                                 Me.Cursor = Cursors.WaitCursor
                                 If Not bSky_UplFilEch(o0App.nSvrNbr, qSvrDir, o0App.qFolTmp, qFilTgt, nErr, qMsg) Then
@@ -976,7 +973,7 @@ ExitPath:
         Dim bZip As Boolean = False
         Dim nErr As Integer = 0
         Dim nIdx As Integer = 0
-        Dim nFrmNow As Integer = 0
+        Dim nVerNow As Integer = 0
         Dim qErr As String = ""
         Dim qZip As String = ""
         Dim qFilSub As String = ""
@@ -993,15 +990,15 @@ RenewFolder:
         qPthRef = q_FolRef(q0Msg, "", False)
         If qPthRef = "" Then GoTo CnvPath                                       'Return False
         ' Versions are tried from nVer2 down to nVer1 (7, then 6), so when both are present the
-        ' newer one wins; within a version the .mdb is checked before the .zip, and nFrmNow keeps
+        ' newer one wins; within a version the .mdb is checked before the .zip, and nVerNow keeps
         ' the version that was found.
-        For nFrmNow = nVer2 To nVer1 Step -1
+        For nVerNow = nVer2 To nVer1 Step -1
             '.mdbは単体ファイルが存在するか
-            If b_Dir1(q_AddYen(qPthRef) & qChkMdbA(nFrmNow), bExi, 0, "") Then
+            If b_Dir1(q_AddYen(qPthRef) & qChkMdbA(nVerNow), bExi, 0, "") Then
                 If bExi Then GoTo CnvZip                                        '（バージョンの新・旧関わりなく）チェック対象ファイルが１つでも存在したら終了
             End If
             'Zipファイルが存在するか
-            If b_Dir1(q_AddYen(qPthRef) & qChkZipA(nFrmNow), bExi, 0, "") Then
+            If b_Dir1(q_AddYen(qPthRef) & qChkZipA(nVerNow), bExi, 0, "") Then
                 If bExi Then
                     bZip = True
                     GoTo CnvZip
@@ -1037,7 +1034,7 @@ CnvZip:
         ' instead of the chosen folder.
         If bZip Then
             a_FolDelMak("C:\ProgramWxTmp\")
-            If nFrmNow = 6 Then
+            If nVerNow = 6 Then
                 qFilSub = q_AddYen(qPthRef) & "mib6x"
             Else
                 qFilSub = q_AddYen(qPthRef) & "mib7x"
@@ -1056,7 +1053,7 @@ CnvZip:
                 End If
                 qPthRefA(1) = qFilSub & qZip
                 Do
-                    If Not bXc1_ZipFilExp(1, qPthRefA, "C:\ProgramWxTmp\", qPwdMdbA(nFrmNow), nErr, qErr) Then
+                    If Not bXc1_ZipFilExp(1, qPthRefA, "C:\ProgramWxTmp\", qPwdMdbA(nVerNow), nErr, qErr) Then
                         If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qErr) Then Continue Do
                         GoTo CnvPath                                            'Return False
                     End If
@@ -1068,7 +1065,7 @@ CnvZip:
         End If
 
         qPthRef = q_AddYen(qPthRef)
-        aZzv_Aaa(StaStr1, StatusLabel, nFrmNow, qPthRef, True)
+        aZzv_Aaa(StaStr1, StatusLabel, nVerNow, qPthRef, True)
 
         ' Clears the fixed folder after conversion, both for zip input and for direct .mdb input.
         a_DelTmp("C:\ProgramWxTmp\")
@@ -1090,7 +1087,7 @@ CnvPath:
         bFst_CnvSky = False                                                     'True:処理終了
 
         Dim nErr As Integer = 0
-        Dim nIdxDay As Integer = 0
+        Dim nIdx As Integer = 0
         Dim qMsgSub As String
         Dim qErr As String = ""
         Dim qFilGrp As String = ""
@@ -1174,10 +1171,10 @@ SkoPath:
         Loop
 
         'mdb
-        For nIdxDay = 0 To o1Max.nGrpS
-            ' Same padding: 1000 + nIdxDay gives a 4-digit string, and 3 characters of it form the
+        For nIdx = 0 To o1Max.nGrpS
+            ' Same padding: 1000 + nIdx gives a 4-digit string, and 3 characters of it form the
             ' database suffix.
-            qFilMdb = qFilSub & q_StrRit((1000 + nIdxDay).ToString, 3, 0) & ".mdb"
+            qFilMdb = qFilSub & q_StrRit((1000 + nIdx).ToString, 3, 0) & ".mdb"
             Do
                 If Not bSky_DwlFilBas(qUrlGrp, o0App.qFolTmp, qFilMdb, nErr, qErr) Then
                     If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "クラウドエラー", qErr) Then Continue Do
