@@ -436,14 +436,14 @@ Module AppUtility
 	'　クラウドバックアップの通知（前回から qCldBax のスパン「毎日／毎週／毎月」を過ぎていれば確認、［OK］で True）
 	'-------------------------------------------------------------------------------
 	Public Function bZzc_CldBak() As Boolean
-		Dim dLst As Date
-		Dim dNxt As Date
+		Dim oLst As Date
+		Dim oNxt As Date
 		With AppCommon.o0App
-			If Date.TryParseExact(.qCldBak, {"yyyy/MM/dd", "yyyyMMdd", "yyyy-MM-dd", "yyyy年MM月dd日"}, Nothing, Globalization.DateTimeStyles.None, dLst) Then
-				dNxt = dLst.AddDays(1)
-				If InStr(.qCldBax, "毎週") > 0 Then dNxt = dLst.AddDays(7)
-				If InStr(.qCldBax, "毎月") > 0 Then dNxt = dLst.AddMonths(1)
-				If Today < dNxt Then Return False
+			If Date.TryParseExact(.qCldBak, {"yyyy/MM/dd", "yyyyMMdd", "yyyy-MM-dd", "yyyy年MM月dd日"}, Nothing, Globalization.DateTimeStyles.None, oLst) Then
+				oNxt = oLst.AddDays(1)
+				If InStr(.qCldBax, "毎週") > 0 Then oNxt = oLst.AddDays(7)
+				If InStr(.qCldBax, "毎月") > 0 Then oNxt = oLst.AddMonths(1)
+				If Today < oNxt Then Return False
 			End If
 			q0Msg = "クラウドバックアップを実行しますか？" & vbCrLf & vbCrLf &
 					"前回クラウドバックアップ日付：" & If(.qCldBak = "", "－", .qCldBak) & vbCrLf & .qCldBax & vbCrLf & vbCrLf & .qCldBaq

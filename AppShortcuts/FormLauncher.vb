@@ -242,12 +242,4 @@ Module FormLauncher
         Dim o1Frm As New PageRangeDialog                   '３１確認未確認一覧表
         o1Frm.Cursor = Cursors.WaitCursor : o1Frm.ShowDialog() : o1Frm.Dispose()
     End Sub
-
-    '================================================================================
-    '変数定義
-    '================================================================================
-    Private Sub DeclareVariables()
-        Dim ii As Integer : Dim sTxt As String = "" : Dim sTmp As String = ""
-        Dim sDBN_ As String = ""
-    End Sub
 End Module

@@ -31,7 +31,7 @@ Public Class GroupInfoForm
         '-------------------------------------------------------------------------------
 
         ' フォームの表示設定
-        aPrj_SetCon()
+        aGrj_SetCon()
         AppCommon.a_FrmCtr(Me, False)
         Me.Cursor = Cursors.Default
     End Sub
@@ -85,7 +85,7 @@ Public Class GroupInfoForm
         '-------------------------------------------------------------------------------
 
         Dim nRecCnt As Integer = 0
-        Dim sErrHed As String = ""
+        Dim qErr As String = ""
 
         ' 実行してよいか
         AppCommon.q0Msg = "グループ情報のファイル数を、厳密に調査します。" & vbCrLf & vbCrLf & "少し時間を要しますが、実行してよろしいですか？"
@@ -101,7 +101,7 @@ Public Class GroupInfoForm
             StaStr1.Refresh()
             ' The list is refreshed only when the recount succeeds. The status text and cursor
             ' below are restored in every case, even when the user declines.
-            If LocalSettings.bZzf_Dat("grj", 0, nRecCnt, sErrHed) Then aPrj_SetCon()
+            If LocalSettings.bZzf_Dat("grj", 0, nRecCnt, qErr) Then aGrj_SetCon()
         End If
         StatusLabel.Text = z2FrmMsg
         Me.Cursor = Cursors.Default
@@ -130,7 +130,7 @@ Public Class GroupInfoForm
         SpreadHelper.aXss_Ini(GroupSpread, 2, True, True, True, False, True, False, False, True, True)
         AppUtility.aZzc_XssClr(GroupSpread, 1, 1)
         With GroupSpread
-            ' The spread stays hidden until aPrj_SetCon has filled it.
+            ' The spread stays hidden until aGrj_SetCon has filled it.
             .Visible = False
             .Dock = DockStyle.Fill
         End With
@@ -149,7 +149,7 @@ Public Class GroupInfoForm
         Me.Height = CInt(nHei * 0.95)
     End Sub
 
-    Private Sub aPrj_SetCon()
+    Private Sub aGrj_SetCon()
         '-------------------------------------------------------------------------------
         ' 処理概要：グループ情報を更新する
         ' 　　引数：なし
@@ -159,13 +159,12 @@ Public Class GroupInfoForm
         Dim nFilS As Integer = 0
         Dim nRow As Integer = 0
         Dim nAll As Integer = 0
-        Dim sCnt As String = ""
 
         ' 表示書式
-        Dim sFmt1 As String = "/" & AppCommon.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, AppUtility.o1Max.nAasRowS)                                 ' 1行当たり
+        Dim qFmt1 As String = "/" & AppCommon.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, AppUtility.o1Max.nAasRowS)                                 ' 1行当たり
         ' The overall limit is the per-group limit times the group count. For example, 500 rows
         ' per group and 20 groups gives a denominator of 10000.
-        Dim sFmt2 As String = "/" & AppCommon.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, AppUtility.o1Max.nAasRowS * AppUtility.o1Max.nGrpS)      ' 全体
+        Dim qFmt2 As String = "/" & AppCommon.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, AppUtility.o1Max.nAasRowS * AppUtility.o1Max.nGrpS)      ' 全体
 
         ' 全体のカウント数を表示する
         With GroupSpread
@@ -190,8 +189,7 @@ Public Class GroupInfoForm
                     Else
                         nFilS = AppCommon.o0GrpA(nRow).nFilS                                 ' 内部設定のレコード数
                     End If
-                    sCnt = AppCommon.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, nFilS) & sFmt1
-                    .SetValue(nRow - 1, 3, sCnt)
+                    .SetValue(nRow - 1, 3, AppCommon.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, nFilS) & qFmt1)
 
                     ' レコードが一件も無い場合は、網掛けにする（ある場合は戻す）
                     .Rows(nRow - 1).ForeColor = If(nFilS = 0, Color.Gray, Color.Empty)
@@ -206,6 +204,6 @@ Public Class GroupInfoForm
         End With
 
         ' 全体集計を表示
-        LblAllD.Text = AppCommon.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, nAll) & sFmt2
+        LblAllD.Text = AppCommon.q_NumFmt(True, True, AppFlow.n1KtaSuu, 0, nAll) & qFmt2
     End Sub
 End Class

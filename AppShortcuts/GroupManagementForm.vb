@@ -186,14 +186,14 @@ Public Class GroupManagementForm
     End Sub
     Private Function bGrp_Sve() As Boolean
 
-        Dim nFun As Integer = 0
+        Dim nErr As Integer = 0
         Dim qMsg As String = ""
 
         aGrp_SetDat()
 
         ' Success is only an empty return; on failure b2Chg stays True, so closing asks again.
         ' o0GrpA has already been overwritten by then.
-        If AppUtility.qZzc_GrpSveLod("sve", 0, 0, nFun, qMsg) = "" Then
+        If AppUtility.qZzc_GrpSveLod("sve", 0, 0, nErr, qMsg) = "" Then
 
             b2Chg = False
             If LocalSettings.o1Ini.bDiaFin Then

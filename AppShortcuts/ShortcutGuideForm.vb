@@ -2,28 +2,23 @@ Option Strict Off
 Option Explicit On
 
 Public Class ShortcutGuideForm
-#Const DebugMode = False 'デバック時に「True」
 
 #Region "Windows フォーム デザイナーで生成されたコード"
 
 #End Region
 
 #Region "Const"
-    Const mFrmTtl = "ショートカットキーガイド"             'フォームタイトル
-    Const mFrmMsg = "　ショートカットキーガイドを表示しています。"  'フォームメッセージ
+    Private Const z2FrmTtl As String = "ショートカットキーガイド"             'フォームタイトル
+    Private Const z2FrmMsg As String = "　ショートカットキーガイドを表示しています。"  'フォームメッセージ
 #End Region
 
 #Region "　フォームクロース"
-
-    Private Sub ShortcutGuideForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-
-    End Sub
 
     Private Sub ShortcutGuideForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' The form stays hidden while properties are set here. Centering and focus wait for Shown.
         Call AppCommon.a_FrmHid(Me, True)       'フォームを不可視とする
         '-------------------プロパティ設定
-        Call g2rj_Prp()
+        Call aSht_Prp()
 
     End Sub
 
@@ -68,10 +63,10 @@ Public Class ShortcutGuideForm
     '-----------------------------------------------------------------------------------------------------
     '               プロパティ設定
     '-----------------------------------------------------------------------------------------------------
-    Private Sub g2rj_Prp()
+    Private Sub aSht_Prp()
 
         '---------------------フォームタイトル
-        Call AppUtility.aZzc_FrmSty(Me, StatusLabel, mFrmTtl, mFrmMsg)
+        Call AppUtility.aZzc_FrmSty(Me, StatusLabel, z2FrmTtl, z2FrmMsg)
         '--------------------見出しツールチップ
         Call AppCommon.a_TolTip(HelpButton, "表示しているウインドウのヘルプを表示します", 500, 5000)
         '--------------------スプレッド初期化
