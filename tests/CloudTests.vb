@@ -27,7 +27,7 @@ Public Class CloudTests
 		End Try
 	End Function
 
-	Private Shared Function Has(ByVal qLog() As String, ByVal qTxt As String) As Integer
+	Private Shared Function CountOf(ByVal qLog() As String, ByVal qTxt As String) As Integer
 		Return qLog.Count(Function(q) q.Contains(qTxt))
 	End Function
 
@@ -66,7 +66,7 @@ Public Class CloudTests
 								 End Sub)
 	End Function
 
-	Private Shared Sub Sh(ByVal qArg As String)
+	Private Shared Sub Xdo(ByVal qArg As String)
 		Process.Start(New ProcessStartInfo("xdotool", qArg) With {.UseShellExecute = False}).WaitForExit()
 	End Sub
 
@@ -74,15 +74,15 @@ Public Class CloudTests
 	Private Shared Function DevPanel() As Func(Of Boolean)()
 		Return {Act("LaunchForm", Sub(f)
 									  Dim o As Point = Ctl(f, "CopyrightPicture").PointToScreen(New Point(40, 20))
-									  Sh("mousemove " & o.X & " " & o.Y & " keydown shift ctrl alt")
+									  Xdo("mousemove " & o.X & " " & o.Y & " keydown shift ctrl alt")
 								  End Sub),
 				Function()
 					If Control.ModifierKeys <> (Keys.Shift Or Keys.Control Or Keys.Alt) Then Return False
-					Sh("click 1")
+					Xdo("click 1")
 					Return True
 				End Function,
 				Function()
-					Sh("keyup shift ctrl alt")
+					Xdo("keyup shift ctrl alt")
 					Return True
 				End Function,
 				Act("LaunchForm", Sub(f) Log("dev " & Ctl(f, "GrpDev1").Visible))}
@@ -119,12 +119,12 @@ Public Class CloudTests
 	<Fact>
 	Public Sub PaySwitchAndCloudConnect_RefusedNothingSwitched()
 		Dim qLog() As String = Run("PayRefused")
-		Assert.True(Has(qLog, "msg クラウド接続で、エラー（403）") = 3, String.Join(vbLf, qLog))
+		Assert.True(CountOf(qLog, "msg クラウド接続で、エラー（403）") = 3, String.Join(vbLf, qLog))
 		Assert.Contains("tabs True False False", qLog)
 		Assert.Equal("", Reg(qPrg, "app", "sbs"))
 		qLog = Run("AttRefused")
-		Assert.True(Has(qLog, "msg クラウド接続で、エラー（403）") = 1, String.Join(vbLf, qLog))
-		Assert.Equal(2, Has(qLog, "tabs False True False"))
+		Assert.True(CountOf(qLog, "msg クラウド接続で、エラー（403）") = 1, String.Join(vbLf, qLog))
+		Assert.Equal(2, CountOf(qLog, "tabs False True False"))
 	End Sub
 
 	'--- 有料版の起動画面、直接稼働の有効期限、オフライン稼働（エバー・スカイ） ---
@@ -157,11 +157,11 @@ Public Class CloudTests
 	Public Sub PaidInstall_ExpiryAndOfflineStart()
 		Dim qLog() As String = Run("EvrExpired")
 		Assert.True(qLog.Contains("tabs False True False"), String.Join(vbLf, qLog))
-		Assert.Equal(1, Has(qLog, "msg 有効期限が過ぎています"))
-		Assert.Equal(1, Has(qLog, "form MainForm"))
+		Assert.Equal(1, CountOf(qLog, "msg 有効期限が過ぎています"))
+		Assert.Equal(1, CountOf(qLog, "form MainForm"))
 		Assert.False(IO.Directory.Exists(qRoot & z2Cld & "dat/" & z2Nbx))
 		qLog = Run("SkyOffline")
-		Assert.True(Has(qLog, "msg 前回使用した必要ファイルがないか") = 1, String.Join(vbLf, qLog))
+		Assert.True(CountOf(qLog, "msg 前回使用した必要ファイルがないか") = 1, String.Join(vbLf, qLog))
 		Assert.Contains("mdb True False", qLog)
 	End Sub
 
@@ -208,9 +208,9 @@ Public Class CloudTests
 	Public Sub SpeedCheckAndDevPanelLocalStart()
 		Dim qLog() As String = Run("SpeedDev")
 		Dim nLen As Long = New IO.FileInfo(qRoot & "www/cloud/mib8/mib8spd.dat").Length
-		Assert.True(Has(qLog, "Mbps  （" & nLen.ToString("#,0") & " バイト") = 1, String.Join(vbLf, qLog))
+		Assert.True(CountOf(qLog, "Mbps  （" & nLen.ToString("#,0") & " バイト") = 1, String.Join(vbLf, qLog))
 		Assert.Contains("dev True", qLog)
-		Assert.Equal(1, Has(qLog, "form MainMenuForm"))
+		Assert.Equal(1, CountOf(qLog, "form MainMenuForm"))
 	End Sub
 
 	'--- ローカルスタート（エバー）のクラウド処理：使用開始・終了、バックアップ、アクセス記録 ---
@@ -246,8 +246,8 @@ Public Class CloudTests
 		Assert.Contains(z2Nbx, IO.File.ReadAllText(qRoot & z2Cld & "log/mib8" & z2Nbx & ".acs"))
 		' 使用記録を書けないサーバー：再試行を断ると、メイン画面を開かずに終わる
 		qLog = Run("CloudFail", Sub() IO.File.WriteAllText(qRoot & z2Cld & "dat/" & z2Nbx, ""))
-		Assert.True(Has(qLog, "msg エラーが発生しました") = 2, String.Join(vbLf, qLog))
-		Assert.Equal(0, Has(qLog, "form MainForm"))
+		Assert.True(CountOf(qLog, "msg エラーが発生しました") = 2, String.Join(vbLf, qLog))
+		Assert.Equal(0, CountOf(qLog, "form MainForm"))
 		Assert.False(IO.File.Exists(qRoot & z2Cld & "log/mib8" & z2Nbx & ".acs"))
 	End Sub
 
@@ -260,8 +260,8 @@ Public Class CloudTests
 	<Fact>
 	Public Sub Errors_LicenceRefusedExpiryPcNotPermitted()
 		Dim qLog() As String = Run("NotPermitted")
-		Assert.True(Has(qLog, "msg 現在ご使用のPCは、使用許可PCでありません") = 1, String.Join(vbLf, qLog))
-		Assert.Equal(0, Has(qLog, "有効期限が過ぎています"))
+		Assert.True(CountOf(qLog, "msg 現在ご使用のPCは、使用許可PCでありません") = 1, String.Join(vbLf, qLog))
+		Assert.Equal(0, CountOf(qLog, "有効期限が過ぎています"))
 		Dim oSvr As Process = StartServer(qRoot)
 		Try
 			Dim nErr As Integer = 0, qErr As String = ""

@@ -1251,7 +1251,7 @@ Namespace FarPoint.Win.Spread
 		Private Sub SyncStructure(s As SheetView)
 			If s Is Nothing OrElse s.ColumnCount = 0 Then G.RowCount = 0
 			If s Is Nothing Then G.ColumnCount = 0 : Return
-			G.ScrollBars = CType(If(_hPolicy = ScrollBarPolicy.Never, 0, 1) Or If(_vPolicy = ScrollBarPolicy.Never, 0, 2), ScrollBars)
+			G.ScrollBars = If(_hPolicy = ScrollBarPolicy.Never, ScrollBars.None, ScrollBars.Horizontal) Or If(_vPolicy = ScrollBarPolicy.Never, ScrollBars.None, ScrollBars.Vertical)
 			G.RowHeadersVisible = s.RowHeader.Visible
 			G.RowHeadersWidth = Math.Max(4, CInt(s.RowHeader.Columns(0).W))
 			G.RowHeadersWidthSizeMode = If(s.RowHeader.Columns.Default.Resizable, DataGridViewRowHeadersWidthSizeMode.EnableResizing,
